@@ -15,7 +15,7 @@ Partial Public Class cls9000
                     ' Idx is written in decimal and Idx2 as four-digit hex, e.g. Idx 2 and Idx2 26
                     ' give "L9,R,2,001A,".
                     setDummyData = cmd & Idx.ToString & "," & Idx2.ToString("X4") & ","
-                    With get_cmdL9(Idx).R
+                    With cmdL9(Idx).R
                         setDummyData &= .List(Idx2).GasName3
                         setDummyData &= "," & .List(Idx2).GasName
                         setDummyData &= ","

@@ -504,7 +504,6 @@ Partial Public Class frmMain
 
   End Function
 
-  Private Delegate Sub DelegateStr(ByVal sText As String)
 
   'ListBox表示の各行に対する処理
   Private Sub WriteLogList(ByVal logText As String)

@@ -202,25 +202,6 @@ Partial Public Class frmMain
         Me.Close()
     End Sub
 
-    ''' <summary>
-    ''' Points outside 0 to 4 fall back to whole numbers.
-    ''' </summary>
-    Private Function GasValueAtFormat(ByVal GasData As Single, ByVal Points As Integer) As String
-        Select Case Points
-            Case 0
-                GasValueAtFormat = Format(GasData, "#0")
-            Case 1
-                GasValueAtFormat = Format(GasData, "#0.0")
-            Case 2
-                GasValueAtFormat = Format(GasData, "#0.00")
-            Case 3
-                GasValueAtFormat = Format(GasData, "#0.000")
-            Case 4
-                GasValueAtFormat = Format(GasData, "#0.0000")
-            Case Else
-                GasValueAtFormat = Format(GasData, "#0")
-        End Select
-    End Function
 
     ''' <summary>
     ''' Scales a value to an integer count of 10^-Points units. 20.9 with Points 1 gives 209.

@@ -33,7 +33,7 @@ Namespace General
             ' InStr is 1-based. For "abc" followed by a null it returns 4, and Substring(0, 3)
             ' gives "abc". If sectionName is Nothing the API returns all section names separated
             ' by nulls, and only the first survives this cut.
-            sRetStr = sRetStr.Substring(0, InStr(sRetStr, Chr$(0)) - 1)
+            sRetStr = sRetStr.Substring(0, InStr(sRetStr, Chr(0)) - 1)
 
             ReadValueFromIniFile = sRetStr
         End Function
