@@ -34,11 +34,13 @@ Module Device9000
         Log("Device9000 on " & args(0) & ", registered as " & m_Port & " (USB\VID_10C4&PID_EA60\" & m_Instance & ")")
         Dim buf(4095) As Byte
         Dim pend As New List(Of Byte)
+        Dim lastErr As String = ""
         Do
             Dim rd As FileStream = Nothing, wr As FileStream = Nothing
             Try
                 rd = New FileStream(args(0), FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
                 wr = New FileStream(args(0), FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                lastErr = ""
                 Do
                     Dim n As Integer = rd.Read(buf, 0, buf.Length)
                     If n <= 0 Then Exit Do
@@ -54,7 +56,8 @@ Module Device9000
                 Loop
                 Log("pty closed, waiting for it to come back")
             Catch ex As Exception
-                Log("pty: " & ex.Message)
+                If ex.Message <> lastErr Then Log("pty: " & ex.Message)
+                lastErr = ex.Message
             Finally
                 If rd IsNot Nothing Then rd.Dispose()
                 If wr IsNot Nothing Then wr.Dispose()
@@ -72,7 +75,8 @@ Module Device9000
         Dim e As Integer = pend.IndexOf(3)
         If e < 0 OrElse pend.Count < e + 4 Then Return Nothing
         Dim f As Byte() = pend.GetRange(0, e + 4).ToArray()
-        pend.RemoveRange(0, e + 4)
+        ' a missing delimiter must not swallow the next request's STX
+        pend.RemoveRange(0, If(f(e + 3) = 2, e + 3, e + 4))
         Return f
     End Function
 

@@ -217,7 +217,7 @@ Public Class Instrument9000
                 Next
                 Return head & ACK
         End Select
-        If kind = "C" Then
+        If kind = "C" AndAlso (Actions.Contains(code) OrElse "LK LC LE LN LI LS".Contains(code)) Then
             Dim busy As Integer = 0
             If m_Busy.TryGetValue(code, busy) AndAlso busy > 0 Then
                 m_Busy(code) = busy - 1
