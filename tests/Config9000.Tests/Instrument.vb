@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Text
+Imports Microsoft.Win32
+
+' Plugs in the instrument for a test: a socat pseudo-terminal pair and the instrument stand-in
+' (stubs/Device9000) on one end; PortName is the other end, which the stand-in registers as a CP210x
+' port in the registry of this process (a private MONO_REGISTRY_PATH shared with it). Log is what
+' the stand-in has printed (one line per request). Dispose unplugs: it stops the stand-in (SIGTERM,
+' so it removes its registry entries) and socat.
+' With New Instrument(False) no stand-in is started: the test plays the instrument on DeviceEnd.
+Public Class Instrument
+    Implements IDisposable
+
+    Public Shared ReadOnly RegistryPath As String = PrivateRegistry()
+    Public ReadOnly PortName As String
+    Public ReadOnly DeviceEnd As String
+    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "link" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_Socat As Process
+    Private ReadOnly m_Device As Process
+    Private ReadOnly m_Log As New StringBuilder
+
+    Public Sub New(Optional ByVal withDevice As Boolean = True)
+        Directory.CreateDirectory(m_Dir)
+        DeviceEnd = Path.Combine(m_Dir, "dev9000")
+        PortName = Path.Combine(m_Dir, "ttyUSB9000")
+        m_Socat = Start("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", DeviceEnd, PortName))
+        WaitFor(Function() File.Exists(PortName) AndAlso File.Exists(DeviceEnd), "socat link")
+        If Not withDevice Then Exit Sub
+        Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory,
+                                             "../../../../../stubs/Device9000/bin/Debug/net48/Device9000.exe"))
+        m_Device = Start("mono", String.Format("""{0}"" ""{1}"" ""{2}""", exe, DeviceEnd, PortName))
+        WaitFor(Function() Registered(), "instrument stand-in")
+    End Sub
+
+    Public ReadOnly Property Log As String
+        Get
+            SyncLock m_Log
+                Return m_Log.ToString()
+            End SyncLock
+        End Get
+    End Property
+
+    ' Unplugs the instrument (the stand-in removes its registry entries as it stops).
+    Public Sub Unplug()
+        If m_Device Is Nothing OrElse m_Device.HasExited Then Exit Sub
+        Process.Start("kill", m_Device.Id.ToString()).WaitForExit()
+        If Not m_Device.WaitForExit(5000) Then m_Device.Kill()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Unplug()
+        If Not m_Socat.HasExited Then m_Socat.Kill()
+        m_Socat.WaitForExit()
+        Directory.Delete(m_Dir, True)
+    End Sub
+
+    Private Function Start(ByVal exe As String, ByVal args As String) As Process
+        Dim psi As New ProcessStartInfo(exe, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        psi.EnvironmentVariables("MONO_REGISTRY_PATH") = RegistryPath
+        Dim p As Process = Process.Start(psi)
+        Dim add As DataReceivedEventHandler = Sub(s, e)
+                                                  If e.Data Is Nothing Then Exit Sub
+                                                  SyncLock m_Log
+                                                      m_Log.AppendLine(e.Data)
+                                                  End SyncLock
+                                              End Sub
+        AddHandler p.OutputDataReceived, add
+        AddHandler p.ErrorDataReceived, add
+        p.BeginOutputReadLine()
+        p.BeginErrorReadLine()
+        Return p
+    End Function
+
+    ' True when some CP210x instance's Device Parameters name this link's port.
+    Private Function Registered() As Boolean
+        Using usb As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Enum\USB\VID_10C4&PID_EA60")
+            If usb Is Nothing Then Return False
+            For Each instance As String In usb.GetSubKeyNames()
+                Using params As RegistryKey = usb.OpenSubKey(instance & "\Device Parameters")
+                    If params IsNot Nothing AndAlso CStr(params.GetValue("PortName")) = PortName Then Return True
+                End Using
+            Next
+        End Using
+        Return False
+    End Function
+
+    Private Sub WaitFor(ByVal ready As Func(Of Boolean), ByVal what As String)
+        Dim limit As Date = Now.AddSeconds(15)
+        While Not ready()
+            If Now > limit Then Throw New TimeoutException(what & " did not start: " & Log)
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    ' Mono reads MONO_REGISTRY_PATH once, at the first registry access of the process; this runs
+    ' before the tests that plug in an instrument touch the registry.
+    Private Shared Function PrivateRegistry() As String
+        Dim dir As String = Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH")
+        If String.IsNullOrEmpty(dir) Then
+            dir = Path.Combine(Path.GetTempPath(), "registry" & Guid.NewGuid().ToString("N"))
+            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", dir)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                 If Directory.Exists(dir) Then Directory.Delete(dir, True)
+                                                             End Sub
+        End If
+        Return dir
+    End Function
+End Class
