@@ -6,8 +6,6 @@
 ''' current one is right and the new one is typed the same twice; the caller saves it.
 ''' </summary>
 Public Class frmPassword
-    Private Const MsgWrongPassword As String = "STRING_PWD_001"
-    Private Const MsgNewPasswordDiffers As String = "STRING_PWD_002"
     Private m_changeMode As Boolean
 
     Public Property PasswordType As enumPasswordTypes = enumPasswordTypes.enumUser
@@ -31,29 +29,31 @@ Public Class frmPassword
     ''' <summary>
     ''' Checks what was typed. Login: sets PasswordType to the first level whose password it is.
     ''' Change mode: stores the new password of PasswordType's level in g_Password.
-    ''' Returns "" when accepted, or the AppMessage key of the reason it was refused.
+    ''' Returns 0 when accepted, 1 when the (current) password is wrong, 2 when the new password
+    ''' is empty or not typed the same twice.
     ''' </summary>
-    Friend Function CheckPassword() As String
+    Friend Function CheckPassword() As Integer
         If m_changeMode = False Then
             For i As Integer = enumPasswordTypes.enumUser To enumPasswordTypes.enumFactory
                 If txtPassword.Text <> "" AndAlso txtPassword.Text = g_Password(i) Then
                     PasswordType = CType(i, enumPasswordTypes)
-                    Return ""
+                    Return 0
                 End If
             Next
-            Return MsgWrongPassword
+            Return 1
         End If
-        If txtPassword.Text <> g_Password(PasswordType) Then Return MsgWrongPassword
-        If txtNewPassword.Text = "" OrElse txtNewPassword.Text <> txtConfirm.Text Then Return MsgNewPasswordDiffers
+        If txtPassword.Text <> g_Password(PasswordType) Then Return 1
+        If txtNewPassword.Text = "" OrElse txtNewPassword.Text <> txtConfirm.Text Then Return 2
         g_Password(PasswordType) = txtNewPassword.Text
-        Return ""
+        Return 0
     End Function
 
     Private Sub IDOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IDOK.Click
-        Dim msg As String = CheckPassword()
-        If msg <> "" Then
+        Dim result As Integer = CheckPassword()
+        If result <> 0 Then
             ' Refused: the dialog stays open for another try.
-            MessageBox.Show(g_ClsAppMessage.GetMessage(msg), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If result = 1 Then MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PWD_001"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If result = 2 Then MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PWD_002"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtPassword.SelectAll()
             txtPassword.Focus()
             Return

@@ -52,9 +52,9 @@ Public Class PasswordTests
         Using f As New frmPassword
             f.PasswordType = enumPasswordTypes.enumUser
             f.txtPassword.Text = "factory900"
-            Assert.Equal("STRING_PWD_001", f.CheckPassword())
+            Assert.Equal(1, f.CheckPassword())
             f.txtPassword.Text = ""
-            Assert.Equal("STRING_PWD_001", f.CheckPassword())
+            Assert.Equal(1, f.CheckPassword())
             Assert.Equal(enumPasswordTypes.enumUser, f.PasswordType)
             Assert.Equal(DialogResult.None, f.DialogResult)
         End Using
@@ -84,10 +84,10 @@ Public Class PasswordTests
             f.txtPassword.Text = "mainte9000"
             f.txtNewPassword.Text = "abc"
             f.txtConfirm.Text = "abc"
-            Assert.Equal("STRING_PWD_001", f.CheckPassword())
+            Assert.Equal(1, f.CheckPassword())
             f.txtPassword.Text = "user9000"
             f.txtConfirm.Text = "abd"
-            Assert.Equal("STRING_PWD_002", f.CheckPassword())
+            Assert.Equal(2, f.CheckPassword())
             Assert.Equal("user9000", g_Password(enumPasswordTypes.enumUser))
         End Using
     End Sub
