@@ -90,7 +90,7 @@ Public Class frmPID
 
 #Region "機器パラメータ"
     ''' <summary>
-    ''' Holds 1-based row numbers in favourites order, with 0 for an empty slot.
+    ''' Holds row ids in favourites order, with 0 for an empty slot.
     ''' </summary>
     Public UsualDown(maxUsualCnt - 1) As Integer    '通常リスト
     Public LastDown(6) As Integer                  '最終接続リスト
@@ -495,6 +495,13 @@ Public Class frmPID
             ' Encoding.Default is the system ANSI code page, and both readers use the same
             ' encoding.
             Dim swHTMLWrite As New StreamWriter(FS, System.Text.Encoding.Default)
+            ' The header holds the default gas as its data line number in this file.
+            For Each row As DataGridViewRow In gridGasTable.Rows
+                If Not IsEmptyRow(row) AndAlso (AllSave OrElse row.Cells(ColNumber.upload18).Value = True) Then
+                    cnt += 1
+                    If CType(row.Tag, stTag).id = defSelId Then SelectedPID = cnt
+                End If
+            Next
             swHTMLWrite.WriteLine("Gas name,Formula,Factor,Short name,1st Alarm,2nd Alarm,STEL,TWA,1st Alarm,2nd Alarm,STEL,TWA," & _
                                   SelectedPID & "," & DataVersion & ",ppbAlarmType, ppmAlarmType")
             cnt = 0
@@ -514,9 +521,8 @@ Public Class frmPID
                         strData(9) = escComma(row.Cells(ColNumber.ppmAlarm2_15).Value)
                         strData(10) = escComma(row.Cells(ColNumber.ppmStel_16).Value)
                         strData(11) = escComma(row.Cells(ColNumber.ppmTwa_17).Value)
-                        ' FindUsualItem is given cnt, the 1-based row position. Adding 1 turns its
-                        ' -1 into 0.
-                        strData(12) = FindUsualItem(cnt) + 1
+                        ' FindUsualItem is given the row id. Adding 1 turns its -1 into 0.
+                        strData(12) = FindUsualItem(CType(row.Tag, stTag).id) + 1
                         strData(13) = escComma(row.Cells(ColNumber.Molecular5).Value)
                         strData(14) = escComma(row.Cells(ColNumber.ppbAlarmtype_13).Value)
                         strData(15) = escComma(row.Cells(ColNumber.ppmAlarmtype_18).Value)
@@ -961,10 +967,10 @@ Public Class frmPID
                         row.Cells(ColNumber.ppmAlarm2_15).Value = ppmFormat(strData(9))
                         row.Cells(ColNumber.ppmStel_16).Value = ppmFormat(strData(10))
                         row.Cells(ColNumber.ppmTwa_17).Value = ppmFormat(strData(11))
-                        ' Field 12 is the favourites position, and the row number is stored in
+                        ' Field 12 is the favourites position, and the row id is stored in
                         ' that slot. A position above 30 throws and ends the load.
                         If CDbl(strData(12)) > 0 Then
-                            UsualDown(CInt(CDbl(strData(12)) - 1)) = line - 1
+                            UsualDown(CInt(CDbl(strData(12)) - 1)) = CType(row.Tag, stTag).id
                         End If
                         If strData.Length >= 14 AndAlso IsNumeric(strData(13)) Then
                             row.Cells(ColNumber.Molecular5).Value = CSngComma(strData(13))
@@ -1281,8 +1287,8 @@ Public Class frmPID
 
     ''' <summary>
     ''' Rebuilds the favourites by selecting one row at a time and running btnAdd_Click, so the
-    ''' duplicate and upload rules apply. UsualDown holds 1-based row numbers in favourites order. 0
-    ''' and numbers past the row count are skipped. The gas table selection is cleared as a side
+    ''' duplicate and upload rules apply. UsualDown holds row ids in favourites order. 0
+    ''' and ids of no row are skipped. The gas table selection is cleared as a side
     ''' effect.
     ''' </summary>
     Private Sub setUsual()
@@ -1290,10 +1296,10 @@ Public Class frmPID
         gridUsual.Rows.Clear()
         gridGasTable.ClearSelection()
         For i = 0 To maxUsualCnt - 1
-            If (UsualDown(i) > 0) AndAlso ((UsualDown(i) - 1) < gridGasTable.Rows.Count) Then
-                gridGasTable.Rows(UsualDown(i) - 1).Selected = True
+            If (UsualDown(i) > 0) AndAlso FindGasTableItem(UsualDown(i)) >= 0 Then
+                gridGasTable.Rows(FindGasTableItem(UsualDown(i))).Selected = True
                 btnAdd_Click(Nothing, Nothing)
-                gridGasTable.Rows(UsualDown(i) - 1).Selected = False
+                gridGasTable.Rows(FindGasTableItem(UsualDown(i))).Selected = False
             End If
         Next
     End Sub
@@ -1528,7 +1534,7 @@ Public Class frmPID
                 ContextMenuStrip1.Items("mnuSelectF2").Enabled = False
                 ContextMenuStrip1.Items("mnuSelectF3").Enabled = False
             Else
-                ContextMenuStrip1.Items("mnuDelete").Enabled = True
+                ContextMenuStrip1.Items("mnuDelete").Enabled = nUserLevel >= UserLevel.Mente
                 ContextMenuStrip1.Items("mnuDefault").Enabled = True
                 Dim work As stTag = CType(gridGasTable.SelectedRows(0).Tag, stTag)
                 If g_SelectedPID = work.id Then
@@ -1698,7 +1704,10 @@ Public Class frmPID
             ret = False
         Finally
             f2.Close()
-            cs.Close()
+            Try
+                cs.Close()
+            Catch ex As Exception
+            End Try
             ct.Dispose()
             f1.Close()
         End Try
@@ -2266,10 +2275,10 @@ Public Class frmPID
                 gasCnt = 0
 
                 For Each row As DataGridViewRow In gridGasTable.Rows
-                    ' gasNum is the 1-based position of the row in the sorted grid, and every row
-                    ' is counted. gasCnt is the 0-based index among rows that will be uploaded,
+                    ' gasNum is the row id, which the default, port and favourites entries hold.
+                    ' gasCnt is the 0-based index among rows that will be uploaded,
                     ' which is the index into the LI array.
-                    gasNum += 1
+                    gasNum = CType(row.Tag, stTag).id
 
                     If CheckValues(row, False) And row.Cells(ColNumber.upload18).Value = True Then
                         Dim ch As Char = CStr(row.Cells(ColNumber.GasName2).Value)(0)
@@ -2286,7 +2295,7 @@ Public Class frmPID
                             Next
 
                             ' g_SelectedPID, SelectF(j).rno and the favourites' Tags are compared
-                            ' with gasNum, the row position. If nothing matches, selGasNo stays 0
+                            ' with gasNum, the row id. If nothing matches, selGasNo stays 0
                             ' and the first uploaded gas becomes the default.
                             If gasNum = g_SelectedPID Then
                                 defaultgrp = scode - &H41 + 2
