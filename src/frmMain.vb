@@ -52,7 +52,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private SendBuf() As Byte    '送信バッファ
     Private RecvBuf() As Byte    '受信バッファ
-    Private EPBin() As Byte      '改造設定バイナリファイル内容を取得する。
+    Private EPBin(511) As Byte      '改造設定バイナリファイル内容を取得する。
     ''' <summary>
     ''' Closing this writer also closes the stream beneath it. Whoever opens it must close it on
     ''' every path, including after an error, or the file stays locked.
