@@ -1,0 +1,143 @@
+Imports System.Reflection
+
+' The configuration form (frmConfig) and the rules Write All rests on: frmMain.WriteCheck's
+' refusals, ChControl's range and alarm-order checks, and ReorderPos.
+Public Class ConfigTests
+
+    ' Replies of an instrument as Read All stores them: O2, CO, H2S R-sensors, CH4 (NCF) on ch3,
+    ' a PID on ch4, ch5 unused.
+    Friend Shared ReadOnly Replies() As String = {
+        "GM,R,111110",
+        "GJ,R, O2    OXYGEN    25.0    25.0     0.1     0.1vol%vol%000, CO        CO     500     500       1       1ppm ppm 000,H2S       H2S    30.0    30.0     0.1     0.1ppm ppm 000,CH4   METHANE   100.0     100     0.5       1vol%%LEL101,VOC ISOBUTYLE    6000   100.0       1     0.1ppm ppm 108,---                 0       0       0       0        000",
+        "UG,R,0,1,2,3,4,5", "UZ,R,011111", "US,R,111111", "LQ,R,000000,111111",
+        "A7,R,00,01,L     195,L     180,L       0,L       0",
+        "A7,R,01,00,H      25,H      50,H     200,H      25",
+        "B9,R,00,L0,L250", "B9,R,01,H0,H500",
+        "S4,R,01,0,H0,H500,H0,H500", "SA,R,01,H     100,H     100",
+        "L9,R,3,0000,CH4,METHANE,,,,,0000ABE0,0000ABE0,0000ABE0,01", "LK,R,03,00",
+        "IN,R,SN0001", "HN,R,HOST"}
+
+    ' Closes every message box shown while it runs and keeps their texts.
+    Friend Class Dialogs
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private WithEvents tmr As New Timer With {.Interval = 100, .Enabled = True}
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().Name = "MessageBoxForm" Then
+                    Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Dispose()
+        End Sub
+    End Class
+
+    Friend Shared Function Msg(ByVal key As String) As String
+        Return g_ClsAppMessage.GetMessage(key)
+    End Function
+
+    ' A frmConfig showing the replies above, joined to the globals as frmMain joins it.
+    Private Shared Function LoadedForm() As frmConfig
+        If g_ClsAppMessage Is Nothing Then g_ClsAppMessage = New General.AppMessage()
+        Dim dev As New cls9000()
+        For Each r As String In Replies
+            dev.setResponse(r, 0)
+        Next
+        g_ConfigForm = New frmConfig()
+        g_ConfigForm.dev = dev
+        g_ConfigForm.devMaster = New cls9000()
+        g_ConfigForm.Buff2Disp(True)
+        g_ConfigForm.Show()
+        g_ConfigForm.Buff2Disp(False)
+        Return g_ConfigForm
+    End Function
+
+    <Fact>
+    Public Sub ChannelsStayDisabledUntilLoaded()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            Assert.True(f.ChControl2.Enabled)
+            Assert.Equal("SN0001", f.txtSerialNo.Text)
+            f.Buff2Disp(True)
+            Assert.False(f.ChControl2.Enabled)
+            Assert.Equal("", f.txtSerialNo.Text)
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    ' ChControl's nudPos_Validating passes its new value and the old one in Tag.
+    <Fact>
+    Public Sub ReorderPosKeepsPositionsAPermutation()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            f.ChControl5.nudPos.Value = 2
+            f.ReorderPos(f.ChControl5, 2, f.ChControl5.nudPos.Tag)
+            Dim pos = {f.ChControl1, f.ChControl2, f.ChControl3, f.ChControl4, f.ChControl5, f.ChControl6}.Select(Function(c) CInt(c.nudPos.Value))
+            Assert.Equal({1, 5, 3, 4, 2, 6}, pos)
+            Assert.Equal(5, CInt(f.ChControl2.nudPos.Tag))
+            ' A control never loaded has no old position: nothing moves.
+            f.ReorderPos(f.ChControl1, 3, Nothing)
+            Assert.Equal(3, CInt(f.ChControl3.nudPos.Value))
+        End Using
+    End Sub
+
+    ' CO (0..500 ppm, B9 limits H0..H500), peak pattern: the alarm must not be below the warning.
+    <Fact>
+    Public Sub AlarmOrderFollowsThePattern()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            Dim c As ChControl = f.ChControl2
+            Assert.True(c.rdoH_HH.Checked)
+            c.txtWarning.Text = "60"
+            c.check1st2nd()
+            Assert.False(c.valid1st2nd)
+            c.rdoL_LL.Checked = True
+            c.check1st2nd()
+            Assert.True(c.valid1st2nd)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AlarmOutsideFullScaleIsPutBack()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            Dim c As ChControl = f.ChControl2
+            Dim validate As MethodInfo = GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance)
+            c.txtAlarm.Focus()
+            c.txtAlarm.Text = "600"
+            Dim e As New System.ComponentModel.CancelEventArgs()
+            validate.Invoke(c.txtAlarm, {e})
+            Assert.True(e.Cancel)
+            Assert.Equal("50", c.txtAlarm.Text)
+            c.txtAlarm.Text = "120"
+            e = New System.ComponentModel.CancelEventArgs()
+            validate.Invoke(c.txtAlarm, {e})
+            Assert.False(e.Cancel)
+            Assert.Equal("120", c.txtAlarm.Text)
+        End Using
+    End Sub
+
+    ' WriteCheck refuses Write All, with its message, for a blank serial number, alarms in the
+    ' wrong order and a station entry that cannot be sent (red); otherwise it lets it pass.
+    <Fact>
+    Public Sub WriteCheckRefusals()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            Dim main As New frmMain()
+            GetType(frmMain).GetField("Device", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, f.dev)
+            Dim check As Func(Of Boolean) = Function() CBool(GetType(frmMain).GetMethod("WriteCheck", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing))
+            Assert.True(check())
+            f.txtSerialNo.Text = " "
+            Assert.False(check())
+            f.txtSerialNo.Text = "SN0001"
+            f.ChControl2.txtWarning.Text = "60"
+            f.ChControl2.check1st2nd()
+            Assert.False(check())
+            f.ChControl2.txtWarning.Text = "25"
+            f.ChControl2.check1st2nd()
+            f.dgvStation(1, 5).Value = "longer than sixteen"
+            Assert.Equal(System.Drawing.Color.Red, f.dgvStation(1, 5).Style.BackColor)
+            Assert.False(check())
+            Assert.Equal({Msg("String45"), Msg("String49"), Msg("String34")}, d.Texts)
+            main.Dispose()
+        End Using
+    End Sub
+End Class
