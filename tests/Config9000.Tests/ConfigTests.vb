@@ -17,16 +17,24 @@ Public Class ConfigTests
         "L9,R,3,0000,CH4,METHANE,,,,,0000ABE0,0000ABE0,0000ABE0,01", "LK,R,03,00",
         "IN,R,SN0001", "HN,R,HOST"}
 
-    ' Closes every message box shown while it runs and keeps their texts.
+    ' Answers OK to every message box shown while it runs and keeps their texts; a file dialog
+    ' gets FilePath (set into the FileDialogs) and OK.
     Friend Class Dialogs
         Implements IDisposable
         Public ReadOnly Texts As New List(Of String)
+        Public FilePath As String
+        Public FileDialogs() As FileDialog = {}
         Private WithEvents tmr As New Timer With {.Interval = 100, .Enabled = True}
         Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If f.GetType().Name = "MessageBoxForm" Then
                     Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                    f.Close()
+                    f.DialogResult = DialogResult.OK
+                ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible Then
+                    For Each fd As FileDialog In FileDialogs
+                        fd.FileName = FilePath
+                    Next
+                    f.DialogResult = DialogResult.OK
                 End If
             Next
         End Sub
@@ -138,6 +146,114 @@ Public Class ConfigTests
             Assert.False(check())
             Assert.Equal({Msg("String45"), Msg("String49"), Msg("String34")}, d.Texts)
             main.Dispose()
+        End Using
+    End Sub
+    
+    ' The program as frmMain's Load joins it (without its login and port watch), connected to the
+    ' instrument stand-in as autoConnect does it.
+    Private Class Program
+        Implements IDisposable
+        Public ReadOnly Link As New Instrument()
+        Public ReadOnly Main As frmMain
+        Public ReadOnly Form As frmConfig
+        Public ReadOnly Dialogs As New Dialogs
+        Public ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "cfg" & Guid.NewGuid().ToString("N"))
+
+        Public Sub New()
+            SerialHost.SerialPatch.Apply()
+            IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "log"))
+            g_ApplicationStartupPath = Dir
+            g_ClsAppMessage = New General.AppMessage
+            g_AppLog = New General.AppLog
+            Main = New frmMain
+            g_MainForm = Main
+            g_PIDForm = New frmPID("")
+            Main.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
+            Main.cmbParity.SelectedItem = "Even"
+            Main.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
+            Main.cmbStopBit.SelectedItem = "One"
+            Main.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
+            Main.cmbHandshake.SelectedItem = "None"
+            Main.cmbDelim.SelectedIndex = 1
+            g_BaudRate = 921600
+            g_DataBits = 8
+            Main.CreateControl()
+            Dim dev As New cls9000, master As New cls9000
+            GetType(frmMain).GetField("Device", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, dev)
+            GetType(frmMain).GetField("DeviceMaster", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, master)
+            Form = New frmConfig
+            g_ConfigForm = Form
+            Form.dev = dev
+            Form.devMaster = master
+            Form.Buff2Disp(True)
+            Form.Show()
+            Dialogs.FileDialogs = {Main.sfdFile, Main.ofdFile}
+            Run("autoConnect_", Link.PortName)
+        End Sub
+
+        Public Function Run(ByVal name As String, ByVal ParamArray args() As Object) As Object
+            Return GetType(frmMain).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Main, args)
+        End Function
+
+        Public Sub ReadAll()
+            Main.btnReadAll_Click(Nothing, EventArgs.Empty)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Run("btnDisconnect_Click", New Object, EventArgs.Empty)
+            Dialogs.Dispose()
+            Form.Dispose()
+            Main.Dispose()
+            g_PIDForm.Dispose()
+            g_PIDForm = Nothing
+            Link.Dispose()
+            IO.Directory.Delete(Dir, True)
+        End Sub
+    End Class
+
+    ' Read All fills the form and, with the record box ticked, writes the CSV record under log.
+    <Fact>
+    Public Sub ReadAllFillsTheForm()
+        Using p As New Program
+            p.Main.chkReadRecord.Checked = True
+            p.ReadAll()
+            Assert.Empty(p.Dialogs.Texts)
+            Assert.Equal("SIM9000-0001", p.Form.txtSerialNo.Text)
+            Assert.True(p.Form.ChControl2.Enabled)
+            Assert.Equal("50", p.Form.ChControl2.txtAlarm.Text)
+            Dim csv As String = IO.Directory.GetFiles(IO.Path.Combine(p.Dir, "log"), "*.csv").Single()
+            Assert.Contains("A7,W,01,00,H      25,H      50,", IO.File.ReadAllText(csv))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AlarmChangedIsWrittenAndReadsBack()
+        Using p As New Program
+            p.ReadAll()
+            p.Form.ChControl2.txtAlarm.Text = "80"
+            p.Run("btnWriteAll_Click", Nothing, EventArgs.Empty)
+            Assert.Contains("A7,W,01,00,H      25,H      80,", p.Link.Log)
+            p.Form.Buff2Disp(True)
+            p.ReadAll()
+            Assert.Equal("80", p.Form.ChControl2.txtAlarm.Text)
+        End Using
+    End Sub
+
+    ' Write File All, then Read File All of that file; Compare lists a setting changed since.
+    <Fact>
+    Public Sub FileRoundTripAndCompare()
+        Using p As New Program
+            p.ReadAll()
+            p.Dialogs.FilePath = IO.Path.Combine(p.Dir, "cfg.seq")
+            p.Run("btnWriteFileAll_Click", Nothing, EventArgs.Empty)
+            p.Form.Buff2Disp(True)
+            p.Run("btnReadFileAll_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("50", p.Form.ChControl2.txtAlarm.Text)
+            Assert.True(p.Form.btnCompare.Enabled)
+            p.Form.ChControl2.txtAlarm.Text = "70"
+            p.Dialogs.Texts.Clear()
+            p.Form.btnCompare.PerformClick()
+            Assert.Equal("A7,W,01,00,H      25,H      50,H     200,H      25  ->  A7,W,01,00,H      25,H      70,H     200,H      25", Trim(p.Dialogs.Texts.Single()).Trim(vbCr, vbLf))
         End Using
     End Sub
 End Class
