@@ -256,4 +256,52 @@ Public Class ConfigTests
             Assert.Equal("A7,W,01,00,H      25,H      50,H     200,H      25  ->  A7,W,01,00,H      25,H      70,H     200,H      25", Trim(p.Dialogs.Texts.Single()).Trim(vbCr, vbLf))
         End Using
     End Sub
+
+    Private Shared Sub Click(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Read Station fills the grid and lets Write All send the table.
+    <Fact>
+    Public Sub ReadStationSetsItsFlag()
+        Using p As New Program
+            p.ReadAll()
+            Click(p.Form.btnReadStation)
+            Assert.True(p.Form.readStationFlag)
+            Assert.False(p.Form.readUserFlag)
+            Assert.Contains("XS,R,7F", p.Link.Log)
+            Assert.Empty(p.Dialogs.Texts)
+        End Using
+    End Sub
+
+    ' The action buttons send their commands; each acknowledged one reports completion.
+    <Fact>
+    Public Sub ActionButtonsSendTheirCommands()
+        Using p As New Program
+            p.ReadAll()
+            For Each b As Button In {p.Form.btnSetDate, p.Form.btnAir, p.Form.btnSpan, p.Form.btnBump, p.Form.btnClearLog}
+                Click(b)
+            Next
+            For Each c As String In {"SH,W,", "SZ,W,111110", "S2,W,111110", "D2,W,111110", "XC,W,", "XC,C,"}
+                Assert.Contains(c, p.Link.Log)
+            Next
+            Assert.Equal(Enumerable.Repeat(Msg("String4"), 5), p.Dialogs.Texts)
+            p.Form.txtHF1.Text = "300"
+            Click(p.Form.btnHFW1)
+            p.Form.txtHF1.Text = ""
+            Click(p.Form.btnHFR1)
+            Assert.Equal("300", p.Form.txtHF1.Text)
+        End Using
+    End Sub
+
+    ' A flash dump record (EP,R, 531 bytes) lands in the image file.
+    <Fact>
+    Public Sub FlashRecordsAreWritten()
+        Using p As New Program
+            Dim file As String = IO.Path.Combine(p.Dir, "ep.bin")
+            p.Main.InitializeBinary(file, 2048)
+            Assert.True(p.Main.EPR(file, 0, 1))
+            Assert.Contains("EP,R,0001", p.Link.Log)
+        End Using
+    End Sub
 End Class
