@@ -15,9 +15,12 @@ Public Class LinkTests
         SerialHost.SerialPatch.Apply()
         g_ClsAppMessage = New General.AppMessage
         g_AppLog = New General.AppLog
+        ' As in the program, the form is made before the PID form (its designer's eV buttons ask
+        ' the PID form to switch lists when there is one).
+        g_PIDForm = Nothing
+        f = New frmMain
         g_PIDForm = New frmPID("")
         g_ConfigForm = New frmConfig
-        f = New frmMain
         f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
         f.cmbParity.SelectedItem = "Even"
         f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
@@ -31,11 +34,9 @@ Public Class LinkTests
         f.CreateControl()
     End Sub
 
+    ' Closes the port; the forms are left undisposed, since closing them asks questions in message boxes.
     Public Sub Dispose() Implements IDisposable.Dispose
         Run("btnDisconnect_Click", New Object, EventArgs.Empty)
-        f.Dispose()
-        g_PIDForm.Dispose()
-        g_ConfigForm.Dispose()
     End Sub
 
     <Fact>
