@@ -99,9 +99,12 @@ Public Class Instrument
         If String.IsNullOrEmpty(dir) Then
             dir = Path.Combine(Path.GetTempPath(), "registry" & Guid.NewGuid().ToString("N"))
             Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", dir)
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
-                                                                 If Directory.Exists(dir) Then Directory.Delete(dir, True)
-                                                             End Sub
+            Dim remove As EventHandler = Sub()
+                                             If Directory.Exists(dir) Then Directory.Delete(dir, True)
+                                         End Sub
+            ' The test runner unloads the tests' domain before the process ends.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, remove
+            AddHandler AppDomain.CurrentDomain.ProcessExit, remove
         End If
         Return dir
     End Function
