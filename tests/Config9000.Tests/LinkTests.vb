@@ -34,9 +34,11 @@ Public Class LinkTests
         f.CreateControl()
     End Sub
 
-    ' Closes the port; the forms are left undisposed, since closing them asks questions in message boxes.
+    ' Closes the port. The forms are left undisposed (closing them asks questions in message boxes);
+    ' the PID form is dropped so that a frmMain made later does not call it from its designer.
     Public Sub Dispose() Implements IDisposable.Dispose
         Run("btnDisconnect_Click", New Object, EventArgs.Empty)
+        g_PIDForm = Nothing
     End Sub
 
     <Fact>
