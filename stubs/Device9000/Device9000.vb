@@ -52,6 +52,8 @@ Module Device9000
                         Dim rep As Byte() = Answer(dev, frame)
                         wr.Write(rep, 0, rep.Length)
                         wr.Flush()
+                        ' Power off: the instrument, and with it its USB port, goes away.
+                        If Latin.GetString(frame, 5, 5) = "RO,W," Then Log("powered off") : Unregister() : Environment.Exit(0)
                     Loop
                 Loop
                 Log("pty closed, waiting for it to come back")
