@@ -22,7 +22,7 @@ Public Class DebugTests
         g_PIDForm = Nothing
         f = New frmMain
         g_PIDForm = New frmPID("")
-        g_ConfigForm = New frmConfig
+        g_ConfigForm = New frmConfig With {.dev = New cls9000, .devMaster = New cls9000}
         f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
         f.cmbParity.SelectedItem = "Even"
         f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
@@ -141,11 +141,12 @@ Public Class DebugTests
             End Using
             Using link As New Instrument()
                 WaitUntil(Function() f.StsLbl.Text = "9000Series", 15)
-                Assert.Equal(link.PortName, f.cmbCOMM.Text)
+                Assert.Contains("RC,R,  =>  RC,R,9000Series", link.Log)
             End Using
         Finally
             g_EnableComCheck = False
             watch.Abort()
+            watch.Join(5000)
         End Try
     End Sub
 
