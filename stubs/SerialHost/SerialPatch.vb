@@ -4,7 +4,10 @@
 '   fails; here those exceptions are swallowed (no modem lines, as on a plain cable);
 ' - Mono's SerialPort never raises DataReceived; here each opened port gets a background thread
 '   that, while the port is open and bytes are waiting, calls the port's internal
-'   OnDataReceived(SerialDataReceivedEventArgs), which raises the event as Windows would.
+'   OnDataReceived(SerialDataReceivedEventArgs), which raises the event as Windows would;
+' - a pseudo-terminal that already has the settings Open asks for refuses them again ("Invalid
+'   argument"), so a port closed and opened again would fail; here each Open first sets another
+'   speed, as a newly plugged-in adapter would have.
 Imports System.IO
 Imports System.IO.Ports
 Imports System.Reflection
@@ -32,6 +35,7 @@ Public Class SerialPatch
                 harmony.Patch(stream.GetMethod(name, flags), finalizer:=swallow)
             Next
             harmony.Patch(GetType(SerialPort).GetMethod("Open"), _
+                          prefix:=New HarmonyMethod(GetType(SerialPatch).GetMethod("Opening", BindingFlags.Static Or BindingFlags.NonPublic)), _
                           postfix:=New HarmonyMethod(GetType(SerialPatch).GetMethod("Opened", BindingFlags.Static Or BindingFlags.NonPublic)))
             s_Applied = True
         End SyncLock
@@ -41,6 +45,17 @@ Public Class SerialPatch
         If TypeOf __exception Is IOException Then Return Nothing
         Return __exception
     End Function
+
+    Private Shared Sub Opening(ByVal __instance As SerialPort)
+        Try
+            Dim psi As New ProcessStartInfo("stty", "-F " & __instance.PortName & " 38400") With {.UseShellExecute = False, .RedirectStandardError = True}
+            Using p As Process = Process.Start(psi)
+                p.WaitForExit()
+            End Using
+        Catch ex As Exception
+            ' Not a terminal: Open reports it.
+        End Try
+    End Sub
 
     Private Shared Sub Opened(ByVal __instance As SerialPort)
         Dim reader As New Thread(Sub() Watch(__instance))
