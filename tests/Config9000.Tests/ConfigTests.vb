@@ -129,6 +129,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub WriteCheckRefusals()
         Using d As New Dialogs, f As frmConfig = LoadedForm()
+            g_PIDForm = Nothing
             Dim main As New frmMain()
             GetType(frmMain).GetField("Device", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, f.dev)
             Dim check As Func(Of Boolean) = Function() CBool(GetType(frmMain).GetMethod("WriteCheck", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing))
@@ -165,6 +166,8 @@ Public Class ConfigTests
             g_ApplicationStartupPath = Dir
             g_ClsAppMessage = New General.AppMessage
             g_AppLog = New General.AppLog
+            ' As Load does, the main form is made before the PID form.
+            g_PIDForm = Nothing
             Main = New frmMain
             g_MainForm = Main
             g_PIDForm = New frmPID("")

@@ -39,9 +39,11 @@ Public Class DebugTests
     Public Sub Dispose() Implements IDisposable.Dispose
         g_EnableComCheck = False
         g_log = False
+        g_dev = False
         Run("btnDisconnect_Click", New Object, EventArgs.Empty)
         f.Dispose()
         g_PIDForm.Dispose()
+        g_PIDForm = Nothing
         g_ConfigForm.Dispose()
     End Sub
 
