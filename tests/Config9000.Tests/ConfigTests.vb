@@ -171,15 +171,7 @@ Public Class ConfigTests
             Main = New frmMain
             g_MainForm = Main
             g_PIDForm = New frmPID("")
-            Main.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
-            Main.cmbParity.SelectedItem = "Even"
-            Main.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
-            Main.cmbStopBit.SelectedItem = "One"
-            Main.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
-            Main.cmbHandshake.SelectedItem = "None"
-            Main.cmbDelim.SelectedIndex = 1
-            g_BaudRate = 921600
-            g_DataBits = 8
+            Instrument.PortSettings(Main)
             Main.CreateControl()
             Dim dev As New cls9000, master As New cls9000
             GetType(frmMain).GetField("Device", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, dev)

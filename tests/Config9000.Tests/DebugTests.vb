@@ -23,15 +23,7 @@ Public Class DebugTests
         f = New frmMain
         g_PIDForm = New frmPID("")
         g_ConfigForm = New frmConfig With {.dev = New cls9000, .devMaster = New cls9000}
-        f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
-        f.cmbParity.SelectedItem = "Even"
-        f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
-        f.cmbStopBit.SelectedItem = "One"
-        f.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
-        f.cmbHandshake.SelectedItem = "None"
-        f.cmbDelim.SelectedIndex = 1
-        g_BaudRate = 921600
-        g_DataBits = 8
+        Instrument.PortSettings(f)
         ' Replies and log lines are handed to the form's thread with BeginInvoke, which needs its window.
         Assert.NotEqual(IntPtr.Zero, f.Handle)
     End Sub

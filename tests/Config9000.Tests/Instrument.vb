@@ -32,6 +32,19 @@ Public Class Instrument
         WaitFor(Function() Registered(), "instrument stand-in")
     End Sub
 
+    ''' <summary>The port settings frmMain's Load gives its combo boxes (921600 baud, Even, 8, One, None, EOT).</summary>
+    Public Shared Sub PortSettings(ByVal f As frmMain)
+        f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
+        f.cmbParity.SelectedItem = "Even"
+        f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
+        f.cmbStopBit.SelectedItem = "One"
+        f.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
+        f.cmbHandshake.SelectedItem = "None"
+        f.cmbDelim.SelectedIndex = 1
+        g_BaudRate = 921600
+        g_DataBits = 8
+    End Sub
+
     Public ReadOnly Property Log As String
         Get
             SyncLock m_Log

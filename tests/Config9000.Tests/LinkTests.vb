@@ -21,15 +21,7 @@ Public Class LinkTests
         f = New frmMain
         g_PIDForm = New frmPID("")
         g_ConfigForm = New frmConfig
-        f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
-        f.cmbParity.SelectedItem = "Even"
-        f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
-        f.cmbStopBit.SelectedItem = "One"
-        f.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
-        f.cmbHandshake.SelectedItem = "None"
-        f.cmbDelim.SelectedIndex = 1
-        g_BaudRate = 921600
-        g_DataBits = 8
+        Instrument.PortSettings(f)
         ' Replies are handed to the form's thread with BeginInvoke, which needs its window.
         f.CreateControl()
     End Sub

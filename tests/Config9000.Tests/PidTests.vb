@@ -75,15 +75,7 @@ Public Class PidTests
         GetType(frmMain).GetField("Device", AnyMember).SetValue(f, dev)
         If withInstrument Then
             SerialHost.SerialPatch.Apply()
-            f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
-            f.cmbParity.SelectedItem = "Even"
-            f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
-            f.cmbStopBit.SelectedItem = "One"
-            f.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
-            f.cmbHandshake.SelectedItem = "None"
-            f.cmbDelim.SelectedIndex = 1
-            g_BaudRate = 921600
-            g_DataBits = 8
+            Instrument.PortSettings(f)
             f.CreateControl()
             link = New Instrument()
             Run(f, "autoConnect_", link.PortName)
