@@ -204,14 +204,14 @@ Partial Class frmOXY
         Try
 
             ' The text is padded with spaces to the current field length before encoding, so a
-            ' short entry still fills the whole field. Text longer than the field is not cut, and
-            ' the field is replaced by a longer array. Characters outside ASCII are stored as '?'.
-            m_oxygen.uc_spec_number = System.Text.Encoding.ASCII.GetBytes(txtR1uc_spec_number.Text.PadRight(m_oxygen.uc_spec_number.Length))
+            ' short entry still fills the whole field. Text longer than the field is cut to its
+            ' length. Characters outside ASCII are stored as '?'.
+            m_oxygen.uc_spec_number = System.Text.Encoding.ASCII.GetBytes(Mid(txtR1uc_spec_number.Text, 1, m_oxygen.uc_spec_number.Length).PadRight(m_oxygen.uc_spec_number.Length))
             m_oxygen.st_info.us_gas_comb = CUInt(txtR1us_gas_comb.Text)
             m_oxygen.st_info.uc_unit_type = CByte(txtR1uc_unit_type.Text)
             m_oxygen.st_info.uc_follower_onoff = CByte(txtR1uc_follower_onoff.Text)
-            m_oxygen.st_info.st_name.nc_disp_name = System.Text.Encoding.ASCII.GetBytes(txtR1nc_disp_name.Text.PadRight(m_oxygen.st_info.st_name.nc_disp_name.Length))
-            m_oxygen.st_info.st_name.nc_name = System.Text.Encoding.ASCII.GetBytes(txtR1nc_name.Text.PadRight(m_oxygen.st_info.st_name.nc_name.Length))
+            m_oxygen.st_info.st_name.nc_disp_name = System.Text.Encoding.ASCII.GetBytes(Mid(txtR1nc_disp_name.Text, 1, m_oxygen.st_info.st_name.nc_disp_name.Length).PadRight(m_oxygen.st_info.st_name.nc_disp_name.Length))
+            m_oxygen.st_info.st_name.nc_name = System.Text.Encoding.ASCII.GetBytes(Mid(txtR1nc_name.Text, 1, m_oxygen.st_info.st_name.nc_name.Length).PadRight(m_oxygen.st_info.st_name.nc_name.Length))
             m_oxygen.st_info.uc_o2_flag = CByte(txtR1uc_o2_flag.Text)
 
             ' CULng rejects negative and non-integer text. A fractional entry is rounded, not

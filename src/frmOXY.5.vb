@@ -475,9 +475,9 @@ Partial Public Class frmOXY
                 sum = sum + LABuf(i)
             Next
 
-            ' Long to UShort is converted implicitly under Option Strict Off. The stored value is
-            ' written back into m_oxygen as well as into the buffer.
-            m_oxygen.us_sum = sum
+            ' Only the low 16 bits of the sum are kept. The stored value is written back into
+            ' m_oxygen as well as into the buffer.
+            m_oxygen.us_sum = sum And &HFFFF
             src_Renamed = System.BitConverter.GetBytes(m_oxygen.us_sum)
             Array.Copy(src_Renamed, 0, LABuf, LABuf_p, src_Renamed.Length)
             LABuf_p = LABuf_p + src_Renamed.Length

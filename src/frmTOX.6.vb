@@ -28,7 +28,7 @@ Partial Public Class frmTOX
         ' can end up half updated.
         Try
             ': 1. CONTROLS_TOC
-            m_toxic.uc_spec_number = System.Text.Encoding.ASCII.GetBytes(txtR2uc_spec_number.Text.PadRight(m_toxic.uc_spec_number.Length))
+            m_toxic.uc_spec_number = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2uc_spec_number.Text, 1, m_toxic.uc_spec_number.Length).PadRight(m_toxic.uc_spec_number.Length))
             ' CType from text throws on empty, non-numeric or out-of-range input, which ends the
             ' whole copy.
             m_toxic.st_info.us_gas_comb = CType(txtR2us_gas_comb.Text, UInteger)
@@ -36,8 +36,8 @@ Partial Public Class frmTOX
             ' whatever type the field has.
             m_toxic.st_info.uc_unit_type = txtR2uc_unit_type.Text
             m_toxic.st_info.uc_follower_onoff = txtR2uc_follower_onoff.Text
-            m_toxic.st_info.st_name.nc_disp_name = System.Text.Encoding.ASCII.GetBytes(txtR2nc_disp_name.Text.PadRight(m_toxic.st_info.st_name.nc_disp_name.Length))
-            m_toxic.st_info.st_name.nc_name = System.Text.Encoding.ASCII.GetBytes(txtR2nc_name.Text.PadRight(m_toxic.st_info.st_name.nc_name.Length))
+            m_toxic.st_info.st_name.nc_disp_name = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2nc_disp_name.Text, 1, m_toxic.st_info.st_name.nc_disp_name.Length).PadRight(m_toxic.st_info.st_name.nc_disp_name.Length))
+            m_toxic.st_info.st_name.nc_name = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2nc_name.Text, 1, m_toxic.st_info.st_name.nc_name.Length).PadRight(m_toxic.st_info.st_name.nc_name.Length))
             m_toxic.st_info.uc_o2_flag = txtR2uc_o2_flag.Text
             m_toxic.st_range.ul_fs_denst = CType(txtR2ul_fs_denst.Text, ULong)
             m_toxic.st_range.ul_minus_fs_denst = CType(txtR2ul_minus_fs_denst.Text, ULong)
@@ -134,8 +134,8 @@ Partial Public Class frmTOX
             m_toxic.st_info.bl_cal_flag = txtR2bl_cal_flagCP.Text
             ' Same padding rule as the first-channel names. Each name takes the length of its own
             ' existing array.
-            m_toxic.st_info.st_cp_2nd_name.nc_disp_name = System.Text.Encoding.ASCII.GetBytes(txtR2nc_disp_nameCP.Text.PadRight(m_toxic.st_info.st_cp_2nd_name.nc_disp_name.Length))
-            m_toxic.st_info.st_cp_2nd_name.nc_name = System.Text.Encoding.ASCII.GetBytes(txtR2nc_nameCP.Text.PadRight(m_toxic.st_info.st_cp_2nd_name.nc_name.Length))
+            m_toxic.st_info.st_cp_2nd_name.nc_disp_name = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2nc_disp_nameCP.Text, 1, m_toxic.st_info.st_cp_2nd_name.nc_disp_name.Length).PadRight(m_toxic.st_info.st_cp_2nd_name.nc_disp_name.Length))
+            m_toxic.st_info.st_cp_2nd_name.nc_name = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2nc_nameCP.Text, 1, m_toxic.st_info.st_cp_2nd_name.nc_name.Length).PadRight(m_toxic.st_info.st_cp_2nd_name.nc_name.Length))
 
             ': 7. CP_RANGE
             m_toxic.st_cp_h2_range.uc_dot = txtR2uc_dotCP.Text

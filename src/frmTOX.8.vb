@@ -597,7 +597,7 @@ Partial Public Class frmTOX
 
             ' The sum and size are stored back into m_toxic, so the structure keeps the values
             ' that were actually put in the buffer.
-            m_toxic.us_sum = CUShort(l_byte)
+            m_toxic.us_sum = CUShort(l_byte And &HFFFF)
             ' The checksum is the last field written, so LABuf_p ends at the full length of the
             ' message.
             c_buff = BitConverter.GetBytes(m_toxic.us_sum)
