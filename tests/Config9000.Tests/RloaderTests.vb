@@ -1,6 +1,176 @@
-' The R-sensor loader: frmOXY (R1) and frmTOX (R2, R3) as frmMain joins them, and the byte layout
-' of the records they unpack from and pack into LABuf.
+Imports System.IO
+Imports System.Reflection
+
+' The R-sensor loader: frmOXY (R1) and frmTOX (R2, R3) as frmMain joins them, against the instrument
+' stand-in: choosing a sensor, LA read, an edited field written with LA write and the GM restart,
+' Write file / Read file, and a NAK shown with its message.
 Public Class RloaderTests
+    Implements IDisposable
+
+    Private ReadOnly f As frmMain
+    Private ReadOnly R1 As frmOXY
+    Private ReadOnly R2, R3 As frmTOX
+
+    ' What frmMain's Load sets up for the link and the loader; its login dialog is not run.
+    Public Sub New()
+        SerialHost.SerialPatch.Apply()
+        g_ClsAppMessage = New General.AppMessage
+        g_AppLog = New General.AppLog
+        g_PasswordType = enumPasswordTypes.enumFactory
+        ' frmMain first, as in the program: its designer's eV radio reaches g_PIDForm when one exists.
+        f = New frmMain
+        g_PIDForm = New frmPID("")
+        g_ConfigForm = New frmConfig
+        f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
+        f.cmbParity.SelectedItem = "Even"
+        f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
+        f.cmbStopBit.SelectedItem = "One"
+        f.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
+        f.cmbHandshake.SelectedItem = "None"
+        f.cmbDelim.SelectedIndex = 1
+        g_BaudRate = 921600
+        g_DataBits = 8
+        f.CreateControl()
+        ' The R forms as Load makes them; they stay top-level here (the main form is not shown), so
+        ' showing one runs its Load as in the program.
+        R1 = New frmOXY("R1")
+        R2 = New frmTOX("R2")
+        R3 = New frmTOX("R3")
+        For Each r As Form In New Form() {R1, R2, R3}
+            GetType(frmMain).GetField(r.Text, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, r)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Run("btnDisconnect_Click")
+        f.Dispose()
+        R1.Dispose() : R2.Dispose() : R3.Dispose()
+        g_PIDForm.Dispose() : g_PIDForm = Nothing
+        g_ConfigForm.Dispose()
+    End Sub
+
+    ' Answers every message box with OK and every file dialog with FilePath, keeping the texts shown.
+    Private Class Dialogs
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Public FilePath As String
+        Private WithEvents tmr As New Timer With {.Interval = 100, .Enabled = True}
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                Select Case d.GetType().Name
+                    Case "MessageBoxForm"
+                        Texts.Add(CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)))
+                    Case "DialogForm"
+                        CType(d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d), FileDialog).FileName = FilePath
+                    Case Else
+                        Continue For
+                End Select
+                d.DialogResult = DialogResult.OK
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Dispose()
+        End Sub
+    End Class
+
+    Private Sub Connect(ByVal link As Instrument)
+        Run("autoConnect_", link.PortName)
+        Assert.Equal("9000Series", f.StsLbl.Text)
+    End Sub
+
+    ' Calls one of frmMain's private members (a button handler when no arguments are given).
+    Private Function Run(ByVal name As String, ByVal ParamArray args() As Object) As Object
+        If args.Length = 0 Then args = New Object() {f, EventArgs.Empty}
+        Return GetType(frmMain).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)
+    End Function
+
+    <Fact>
+    Public Sub LaReadShowsTheChosenSensor()
+        Using link As New Instrument(), d As New Dialogs
+            Connect(link)
+            f.rdoR2.Checked = True
+            Run("btnLAR_Click")
+            Assert.True(R2.Visible)
+            Assert.False(R1.Visible OrElse R3.Visible)
+            Assert.Contains("LA,R,1,3", link.Log)
+            Assert.Equal("CO ", R2.txtR2nc_disp_name.Text)
+            Assert.Equal("500", R2.txtR2ul_fs_denst.Text)
+            Assert.Equal("SIM-CO-001", R2.txtR2uc_spec_number.Text)
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    ' Only the edited field and the sum change in the instrument's record; GM switches R1 off and on.
+    <Fact>
+    Public Sub LaWriteStoresTheEditAndRestartsTheSensor()
+        Using link As New Instrument(), d As New Dialogs
+            Connect(link)
+            f.rdoR1.Checked = True
+            Run("btnLAR_Click")
+            Dim before() As Byte = LABuf.Take(1024).ToArray()
+            Assert.Equal("195", R1.txtR1ul_1st_al_num.Text)
+            R1.txtR1ul_1st_al_num.Text = "190"
+            Run("btnLAW_Click")
+            Assert.Equal({FormatMessage(g_ClsAppMessage.GetMessage("String17"), "R1", "", ""), g_ClsAppMessage.GetMessage("String46")}, d.Texts)
+            Assert.Contains("GM,W,011110", link.Log)
+            Assert.Contains("GM,W,111110", link.Log)
+            R1.txtR1ul_1st_al_num.Text = ""
+            Run("btnLAR_Click")
+            Assert.Equal("190", R1.txtR1ul_1st_al_num.Text)
+            Assert.Equal({44, 274}, Enumerable.Range(0, 1024).Where(Function(i) LABuf(i) <> before(i)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WriteFileThenReadFileRestoresTheRecord()
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tox")
+        Using link As New Instrument(), d As New Dialogs With {.FilePath = file}
+            Connect(link)
+            f.rdoR3.Checked = True
+            Run("btnLAR_Click")
+            Dim image() As Byte = LABuf.Take(1024).ToArray()
+            Run("btnWriteFile_Click")
+            Dim saved() As Byte = IO.File.ReadAllBytes(file)
+            Assert.Equal(2048, saved.Length)
+            Assert.Equal(image, saved.Take(1024))
+            R3.txtR2ul_twa_al_num.Text = "12"
+            Run("btnReadFile_Click")
+            Assert.Equal("10", R3.txtR2ul_twa_al_num.Text)
+            Assert.Equal({g_ClsAppMessage.GetMessage("String4")}, d.Texts)
+        End Using
+        IO.File.Delete(file)
+    End Sub
+
+    ' The test plays the instrument here: it refuses the first LA,R block with a NAK.
+    <Fact>
+    Public Sub NakIsShownWithItsMessage()
+        Using link As New Instrument(False), dev As New FileStream(link.DeviceEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1), d As New Dialogs
+            g_PortName = link.PortName
+            Run("btnConnect_Click")
+            Dim answer As New Threading.Thread(
+                Sub()
+                    Dim request As New List(Of Byte)
+                    Do
+                        request.Add(CByte(dev.ReadByte()))
+                    Loop Until request.Last() = 4
+                    Dim frame As New List(Of Byte)(request.Take(5))
+                    frame.AddRange(Text.Encoding.ASCII.GetBytes("LA,R," & Chr(21) & Chr(3)))
+                    Dim sum As Integer = -frame.Sum(Function(b) CInt(b)) And &HFF
+                    frame.AddRange(Text.Encoding.ASCII.GetBytes(sum.ToString("X2") & Chr(4)))
+                    dev.Write(frame.ToArray(), 0, frame.Count)
+                    dev.Flush()
+                End Sub)
+            answer.Start()
+            f.rdoR1.Checked = True
+            Run("btnLAR_Click")
+            answer.Join()
+            Assert.Equal({g_ClsAppMessage.GetMessage("String14")}, d.Texts)
+        End Using
+    End Sub
+End Class
+
+' The byte layout the loader rests on: LARset* unpacks LABuf into the record, LAWset* packs it back.
+Public Class RloaderLayoutTests
 
     ' A record image: varied bytes below spread, then the record size and the 16-bit byte sum of
     ' everything before the sum, little-endian; the rest of the 1024 bytes is 0. Bytes below 61
