@@ -18,6 +18,7 @@ Public Class RloaderTests
         g_AppLog = New General.AppLog
         g_PasswordType = enumPasswordTypes.enumFactory
         ' frmMain first, as in the program: its designer's eV radio reaches g_PIDForm when one exists.
+        g_PIDForm = Nothing
         f = New frmMain
         g_PIDForm = New frmPID("")
         g_ConfigForm = New frmConfig
@@ -41,12 +42,12 @@ Public Class RloaderTests
         Next
     End Sub
 
+    ' Closes the port and hides the R forms; as in LinkTests the forms are not disposed (closing
+    ' them asks questions) and the PID form is dropped.
     Public Sub Dispose() Implements IDisposable.Dispose
         Run("btnDisconnect_Click")
-        f.Dispose()
-        R1.Dispose() : R2.Dispose() : R3.Dispose()
-        g_PIDForm.Dispose() : g_PIDForm = Nothing
-        g_ConfigForm.Dispose()
+        R1.Hide() : R2.Hide() : R3.Hide()
+        g_PIDForm = Nothing
     End Sub
 
     ' Answers every message box with OK and every file dialog with FilePath, keeping the texts shown.
@@ -160,10 +161,11 @@ Public Class RloaderTests
                     dev.Write(frame.ToArray(), 0, frame.Count)
                     dev.Flush()
                 End Sub)
+            answer.IsBackground = True
             answer.Start()
             f.rdoR1.Checked = True
             Run("btnLAR_Click")
-            answer.Join()
+            Assert.True(answer.Join(5000))
             Assert.Equal({g_ClsAppMessage.GetMessage("String14")}, d.Texts)
         End Using
     End Sub
