@@ -142,30 +142,13 @@ Public Class RloaderTests
         IO.File.Delete(file)
     End Sub
 
-    ' The test plays the instrument here: it refuses the first LA,R block with a NAK.
+    ' The instrument has R1 to R3 only: it refuses LA,R for a fourth sensor with a NAK.
     <Fact>
     Public Sub NakIsShownWithItsMessage()
-        Using link As New Instrument(False), dev As New FileStream(link.DeviceEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1), d As New Dialogs
-            g_PortName = link.PortName
-            Run("btnConnect_Click")
-            Dim answer As New Threading.Thread(
-                Sub()
-                    Dim request As New List(Of Byte)
-                    Do
-                        request.Add(CByte(dev.ReadByte()))
-                    Loop Until request.Last() = 4
-                    Dim frame As New List(Of Byte)(request.Take(5))
-                    frame.AddRange(Text.Encoding.ASCII.GetBytes("LA,R," & Chr(21) & Chr(3)))
-                    Dim sum As Integer = -frame.Sum(Function(b) CInt(b)) And &HFF
-                    frame.AddRange(Text.Encoding.ASCII.GetBytes(sum.ToString("X2") & Chr(4)))
-                    dev.Write(frame.ToArray(), 0, frame.Count)
-                    dev.Flush()
-                End Sub)
-            answer.IsBackground = True
-            answer.Start()
-            f.rdoR1.Checked = True
-            Run("btnLAR_Click")
-            Assert.True(answer.Join(5000))
+        Using link As New Instrument(), d As New Dialogs
+            Connect(link)
+            Assert.False(f.LAR(f, EventArgs.Empty, 3))
+            Assert.Contains("LA,R,3,0  =>  LA,R,<NAK>", link.Log)
             Assert.Equal({g_ClsAppMessage.GetMessage("String14")}, d.Texts)
         End Using
     End Sub
