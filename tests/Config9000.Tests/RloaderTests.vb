@@ -22,15 +22,7 @@ Public Class RloaderTests
         f = New frmMain
         g_PIDForm = New frmPID("")
         g_ConfigForm = New frmConfig
-        f.cmbParity.Items.AddRange(New Object() {"None", "Odd", "Even", "Mark", "Space"})
-        f.cmbParity.SelectedItem = "Even"
-        f.cmbStopBit.Items.AddRange(New Object() {"None", "One", "Two", "OnePointFive"})
-        f.cmbStopBit.SelectedItem = "One"
-        f.cmbHandshake.Items.AddRange(New Object() {"None", "Xon/Xoff", "RTS", "RTS Xon/Xoff"})
-        f.cmbHandshake.SelectedItem = "None"
-        f.cmbDelim.SelectedIndex = 1
-        g_BaudRate = 921600
-        g_DataBits = 8
+        Instrument.PortSettings(f)
         f.CreateControl()
         ' The R forms as Load makes them; they stay top-level here (the main form is not shown), so
         ' showing one runs its Load as in the program.
