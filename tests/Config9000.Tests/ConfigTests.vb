@@ -173,6 +173,12 @@ Public Class ConfigTests
             g_PIDForm = New frmPID("")
             Instrument.PortSettings(Main)
             Main.CreateControl()
+            ' Load sizes the dump lines (ReDim Dumps.Adrs(16), Dumps.HexStr(16)).
+            Dim fd As FieldInfo = GetType(frmMain).GetField("Dumps", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim dumps As ValueType = CType(fd.GetValue(Main), ValueType)
+            dumps.GetType().GetField("Adrs").SetValue(dumps, New Long(16) {})
+            dumps.GetType().GetField("HexStr").SetValue(dumps, New String(16) {})
+            fd.SetValue(Main, dumps)
             Dim dev As New cls9000, master As New cls9000
             GetType(frmMain).GetField("Device", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, dev)
             GetType(frmMain).GetField("DeviceMaster", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, master)
@@ -286,6 +292,21 @@ Public Class ConfigTests
             p.Form.txtHF1.Text = ""
             Click(p.Form.btnHFR1)
             Assert.Equal("300", p.Form.txtHF1.Text)
+        End Using
+    End Sub
+
+    ' Sensor activate sends SN and reads the sensors again; the FRAM dump (EF,R) writes its file.
+    <Fact>
+    Public Sub SensorActivateAndFramDump()
+        Using p As New Program
+            p.ReadAll()
+            Click(p.Form.btnSensorActivate)
+            Assert.Contains("SN,W,111110", p.Link.Log)
+            Click(p.Form.btnFRAM)
+            Assert.Contains("EF,R,01FF", p.Link.Log)
+            Dim dump As String = IO.Directory.GetFiles(IO.Path.Combine(p.Dir, "log"), "*_EFDump.dat").Single()
+            ' The stand-in's flash starts with its identification; the dump lists it as text.
+            Assert.Contains("9000Series SIM90", IO.File.ReadAllText(dump))
         End Using
     End Sub
 
