@@ -310,6 +310,16 @@ Public Class ConfigTests
         End Using
     End Sub
 
+    ' Power off asks first, then sends RO,W.
+    <Fact>
+    Public Sub PowerOffReachesTheInstrument()
+        Using p As New Program
+            Click(p.Main.btnPoffConfig)
+            Assert.Equal({Msg("String33")}, p.Dialogs.Texts)
+            Assert.Contains("RO,W,", p.Link.Log)
+        End Using
+    End Sub
+
     ' A flash dump record (EP,R, 531 bytes) lands in the image file.
     <Fact>
     Public Sub FlashRecordsAreWritten()
