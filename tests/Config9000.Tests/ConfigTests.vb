@@ -18,24 +18,24 @@ Public Class ConfigTests
         "IN,R,SN0001", "HN,R,HOST"}
 
     ' Answers OK to every message box shown while it runs and keeps their texts; a file dialog
-    ' gets FilePath (set into the FileDialogs) and OK.
+    ' gets FilePath and OK. The R-loader tests use it too.
     Friend Class Dialogs
         Implements IDisposable
         Public ReadOnly Texts As New List(Of String)
         Public FilePath As String
-        Public FileDialogs() As FileDialog = {}
         Private WithEvents tmr As New Timer With {.Interval = 100, .Enabled = True}
         Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.GetType().Name = "MessageBoxForm" Then
-                    Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                    f.DialogResult = DialogResult.OK
-                ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible Then
-                    For Each fd As FileDialog In FileDialogs
-                        fd.FileName = FilePath
-                    Next
-                    f.DialogResult = DialogResult.OK
-                End If
+            For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                Select Case d.GetType().Name
+                    Case "MessageBoxForm"
+                        Texts.Add(CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)))
+                    Case "DialogForm"
+                        If Not d.Visible Then Continue For
+                        CType(d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d), FileDialog).FileName = FilePath
+                    Case Else
+                        Continue For
+                End Select
+                d.DialogResult = DialogResult.OK
             Next
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -188,7 +188,6 @@ Public Class ConfigTests
             Form.devMaster = master
             Form.Buff2Disp(True)
             Form.Show()
-            Dialogs.FileDialogs = {Main.sfdFile, Main.ofdFile}
             Run("autoConnect_", Link.PortName)
         End Sub
 

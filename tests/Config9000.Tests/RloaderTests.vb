@@ -42,30 +42,6 @@ Public Class RloaderTests
         g_PIDForm = Nothing
     End Sub
 
-    ' Answers every message box with OK and every file dialog with FilePath, keeping the texts shown.
-    Private Class Dialogs
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Public FilePath As String
-        Private WithEvents tmr As New Timer With {.Interval = 100, .Enabled = True}
-        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
-            For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
-                Select Case d.GetType().Name
-                    Case "MessageBoxForm"
-                        Texts.Add(CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)))
-                    Case "DialogForm"
-                        CType(d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d), FileDialog).FileName = FilePath
-                    Case Else
-                        Continue For
-                End Select
-                d.DialogResult = DialogResult.OK
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmr.Dispose()
-        End Sub
-    End Class
-
     Private Sub Connect(ByVal link As Instrument)
         Run("autoConnect_", link.PortName)
         Assert.Equal("9000Series", f.StsLbl.Text)
@@ -79,7 +55,7 @@ Public Class RloaderTests
 
     <Fact>
     Public Sub LaReadShowsTheChosenSensor()
-        Using link As New Instrument(), d As New Dialogs
+        Using link As New Instrument(), d As New ConfigTests.Dialogs
             Connect(link)
             f.rdoR2.Checked = True
             Run("btnLAR_Click")
@@ -96,7 +72,7 @@ Public Class RloaderTests
     ' Only the edited field and the sum change in the instrument's record; GM switches R1 off and on.
     <Fact>
     Public Sub LaWriteStoresTheEditAndRestartsTheSensor()
-        Using link As New Instrument(), d As New Dialogs
+        Using link As New Instrument(), d As New ConfigTests.Dialogs
             Connect(link)
             f.rdoR1.Checked = True
             Run("btnLAR_Click")
@@ -117,7 +93,7 @@ Public Class RloaderTests
     <Fact>
     Public Sub WriteFileThenReadFileRestoresTheRecord()
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tox")
-        Using link As New Instrument(), d As New Dialogs With {.FilePath = file}
+        Using link As New Instrument(), d As New ConfigTests.Dialogs With {.FilePath = file}
             Connect(link)
             f.rdoR3.Checked = True
             Run("btnLAR_Click")
@@ -137,7 +113,7 @@ Public Class RloaderTests
     ' The instrument has R1 to R3 only: it refuses LA,R for a fourth sensor with a NAK.
     <Fact>
     Public Sub NakIsShownWithItsMessage()
-        Using link As New Instrument(), d As New Dialogs
+        Using link As New Instrument(), d As New ConfigTests.Dialogs
             Connect(link)
             Assert.False(f.LAR(f, EventArgs.Empty, 3))
             Assert.Contains("LA,R,3,0  =>  LA,R,<NAK>", link.Log)
