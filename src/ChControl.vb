@@ -700,8 +700,9 @@ Public Class ChControl
     ''' </summary>
     Private Sub txtAlarm_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtAlarm.Validating, txtWarning.Validating, _
          txtTWA.Validating, txtSTEL.Validating
-        ' Boxes set read-only by showMe (values shown as "--------") are not validated.
-        If sender.ReadOnly Then
+        ' Boxes set read-only by showMe (values shown as "--------") are not validated, nor the boxes
+        ' of a channel never shown with data (closing the program validates every box).
+        If sender.ReadOnly Or m_dev Is Nothing Then
             Exit Sub
         End If
         Dim limitHi, limitLo As System.Windows.Forms.RadioButton
@@ -891,7 +892,7 @@ Public Class ChControl
     ''' Empty or non-numeric text is always rejected.
     ''' </summary>
     Private Sub txtHiCalConc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtHiCalConc.Validating
-        If sender.ReadOnly Then
+        If sender.ReadOnly Or m_dev Is Nothing Then
             Exit Sub
         End If
         Dim limitHi, limitLo As System.Windows.Forms.RadioButton
@@ -994,7 +995,7 @@ Public Class ChControl
     ''' Span Lo concentration: the same as the Hi span box, using the S4 Lo limits.
     ''' </summary>
     Private Sub txtLoCalConc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtLoCalConc.Validating
-        If sender.ReadOnly Then
+        If sender.ReadOnly Or m_dev Is Nothing Then
             Exit Sub
         End If
         Dim limitHi, limitLo As System.Windows.Forms.RadioButton

@@ -425,12 +425,11 @@ Partial Public Class frmMain
             Dim exx As frmPassword
             exx = New frmPassword
             exx.PasswordType = enumPasswordTypes.enumUser
-            ' If the dialog is cancelled, Load ends here, the command panels stay hidden and the
-            ' port check thread is never started.
+            ' If the dialog is cancelled, the program ends here.
             Dim dlgR As DialogResult = exx.ShowDialog
             g_PasswordType = exx.PasswordType
             If dlgR = Windows.Forms.DialogResult.Cancel Then
-                Exit Sub
+                End
             End If
             exx.Dispose()
             ' Tecnical maps to Seizo and Factory maps to SuperUser. Every other type maps to

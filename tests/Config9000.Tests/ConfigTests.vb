@@ -18,11 +18,13 @@ Public Class ConfigTests
         "IN,R,SN0001", "HN,R,HOST"}
 
     ' Answers OK to every message box shown while it runs and keeps their texts; a file dialog
-    ' gets FilePath and OK. The R-loader tests use it too.
+    ' gets FilePath and OK; the login gets Password and OK, or Cancel while Password is Nothing.
+    ' The R-loader and password tests use it too.
     Friend Class Dialogs
         Implements IDisposable
         Public ReadOnly Texts As New List(Of String)
         Public FilePath As String
+        Public Password As String
         Private WithEvents tmr As New Timer With {.Interval = 100, .Enabled = True}
         Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
             For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -32,6 +34,11 @@ Public Class ConfigTests
                     Case "DialogForm"
                         If Not d.Visible Then Continue For
                         CType(d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d), FileDialog).FileName = FilePath
+                    Case "frmPassword"
+                        Dim login As frmPassword = CType(d, frmPassword)
+                        login.txtPassword.Text = Password
+                        If Password Is Nothing Then login.IDCANCEL.PerformClick() Else login.IDOK.PerformClick()
+                        Continue For
                     Case Else
                         Continue For
                 End Select

@@ -2,10 +2,38 @@ Imports System.IO
 
 ' frmPassword as frmMain uses it: the login gives the level frmMain maps to nUserLevel, and a
 ' changed password is kept in Config9000.ini. The passwords come from a copy of the shipped ini.
+' The program's start and end: frmMain's Load with the login, and Exit.
 Public Class PasswordTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "pwtest" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly cwd As String = Directory.GetCurrentDirectory()
+
+    ' End (ProjectData.EndApp) would end the test run: here it is only counted.
+    Private Shared s_Ends As Integer
+    Private Shared ReadOnly s_EndPatch As HarmonyLib.Harmony = PatchEnd()
+    Private Shared Function PatchEnd() As HarmonyLib.Harmony
+        Dim h As New HarmonyLib.Harmony("Config9000.Tests.End")
+        h.Patch(GetType(CompilerServices.ProjectData).GetMethod("EndApp"),
+                prefix:=New HarmonyLib.HarmonyMethod(GetType(PasswordTests).GetMethod("Ended", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)))
+        Return h
+    End Function
+    Private Shared Function Ended() As Boolean
+        s_Ends += 1
+        Return False
+    End Function
+
+    ' frmMain as the program starts it: its Load runs in this test's folder and asks for the login,
+    ' which the test's Dialogs answer.
+    Private Function Started() As frmMain
+        SerialHost.SerialPatch.Apply()
+        s_Ends = 0
+        Directory.SetCurrentDirectory(dir)
+        g_PIDForm = Nothing
+        Dim f As New frmMain
+        f.Show()
+        Return f
+    End Function
 
     Public Sub New()
         Directory.CreateDirectory(dir)
@@ -15,6 +43,8 @@ Public Class PasswordTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.SetCurrentDirectory(cwd)
+        g_PIDForm = Nothing
         Directory.Delete(dir, True)
     End Sub
 
@@ -89,6 +119,43 @@ Public Class PasswordTests
             f.txtConfirm.Text = "abd"
             Assert.Equal(2, f.CheckPassword())
             Assert.Equal("user9000", g_Password(enumPasswordTypes.enumUser))
+        End Using
+    End Sub
+
+    ' Log in, wait for the instrument, Exit, OK: closing validates every channel box, none shown
+    ' with data yet, and the Closing handler runs to its End without an exception.
+    <Fact>
+    Public Sub ExitBeforeAnyReadEnds()
+        Dim errors As New List(Of Exception)
+        Dim record As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, record
+        Try
+            Using link As New Instrument(), d As New ConfigTests.Dialogs With {.Password = "user9000"}
+                Dim f As frmMain = Started()
+                Dim limit As Date = Now.AddSeconds(20)
+                While f.StsLbl.Text <> "9000Series" AndAlso Now < limit
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                End While
+                Assert.Equal("9000Series", f.StsLbl.Text)
+                f.btnEndConfig.PerformClick()
+                Assert.Empty(errors)
+                Assert.Contains(ConfigTests.Msg("String2"), d.Texts)
+                Assert.Equal(1, s_Ends)
+            End Using
+        Finally
+            RemoveHandler Application.ThreadException, record
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CancelAtTheLoginEnds()
+        Using d As New ConfigTests.Dialogs
+            Dim f As frmMain = Started()
+            Assert.Equal(1, s_Ends)
+            ' End was only counted, so Load went on and started the port watch.
+            CType(GetType(frmMain).GetField("m_COMCheckThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Threading.Thread).Abort()
+            f.Dispose()
         End Using
     End Sub
 End Class
