@@ -46,8 +46,19 @@ Public Class frmConfig
         Next
         If clear Then
             txtSerialNo.Text = ""
+            For Each t As TextBox In {txtHF0, txtHF1, txtCP0, txtCP1, txtG6_0, txtG6_1, txtG6_2, txtDH, txtHA, txtH2, txtH6, txtHY}
+                t.Text = ""
+            Next
         Else
             txtSerialNo.Text = Trim(dev.cmdIN.R)
+            ' The HF / CP / G6 and Live values tabs show what Read All read, as their Read buttons do.
+            For n As Integer = 0 To 1
+                ShowHF(True, n) : ShowHF(False, n)
+            Next
+            ShowG6()
+            For Each code As String In {"DH", "HA", "H2", "H6", "HY"}
+                ReadLive(code, False)
+            Next
         End If
         For i As Integer = 0 To 127
             If clear Then
@@ -326,7 +337,7 @@ Public Class frmConfig
     ''' <summary> Counts the used (not blank) records of the flash image. </summary>
     Private Sub btnFalshCheck_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFalshCheck.Click
         If Not IO.File.Exists(FlashPath()) Then
-            MessageBox.Show(FlashPath(), "Flash Check", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(FormatMessage(g_ClsAppMessage.GetMessage("STRING_CFG_001"), FlashPath(), "", ""), "Flash Check", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         Dim fno As Integer = FreeFile()
@@ -347,8 +358,13 @@ Public Class frmConfig
         Dim hf As Boolean = sender Is btnHFR0 OrElse sender Is btnHFR1
         BeginCmd()
         Dim ok As Boolean = ReadCmd(IIf(hf, "HF,R,", "CP,R,") & n)
-        If ok Then TextOf(hf, n).Text = IIf(hf, dev.cmdHF(n), dev.cmdCP(n))
+        If ok Then ShowHF(hf, n)
         If Not ok Then EndCmd(ok) Else EndCmd()
+    End Sub
+
+    ''' <summary> Shows HF(n) or CP(n) as dev holds it. </summary>
+    Private Sub ShowHF(ByVal hf As Boolean, ByVal n As Integer)
+        TextOf(hf, n).Text = IIf(hf, dev.cmdHF(n), dev.cmdCP(n))
     End Sub
 
     Private Function TextOf(ByVal hf As Boolean, ByVal n As Integer) As TextBox
@@ -362,7 +378,7 @@ Public Class frmConfig
         Try
             If hf Then dev.cmdHF(n) = CUShort(TextOf(hf, n).Text) Else dev.cmdCP(n) = CUShort(TextOf(hf, n).Text)
         Catch ex As Exception
-            MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(TextOf(hf, n).Text & " " & g_ClsAppMessage.GetMessage("STRING_PID_018"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
         BeginCmd()
@@ -373,16 +389,22 @@ Public Class frmConfig
         BeginCmd()
         Dim ok As Boolean = ReadCmd("G6,R,")
         If ok Then
-            txtG6_0.Text = dev.cmdG6(0) : txtG6_1.Text = dev.cmdG6(1) : txtG6_2.Text = dev.cmdG6(2)
+            ShowG6()
         End If
         If Not ok Then EndCmd(ok) Else EndCmd()
     End Sub
 
+    ''' <summary> Shows G6 as dev holds it. </summary>
+    Private Sub ShowG6()
+        txtG6_0.Text = dev.cmdG6(0) : txtG6_1.Text = dev.cmdG6(1) : txtG6_2.Text = dev.cmdG6(2)
+    End Sub
+
     Private Sub btnG6W_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnG6W.Click
+        Dim t As TextBox = txtG6_0
         Try
-            dev.cmdG6(0) = CByte(txtG6_0.Text) : dev.cmdG6(1) = CByte(txtG6_1.Text) : dev.cmdG6(2) = CByte(txtG6_2.Text)
+            dev.cmdG6(0) = CByte(t.Text) : t = txtG6_1 : dev.cmdG6(1) = CByte(t.Text) : t = txtG6_2 : dev.cmdG6(2) = CByte(t.Text)
         Catch ex As Exception
-            MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(t.Text & " " & g_ClsAppMessage.GetMessage("STRING_PID_018"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
         BeginCmd()
@@ -399,11 +421,11 @@ Public Class frmConfig
         Return s
     End Function
 
-    ''' <summary> Reads one live value (DH, HA, H2, H6 or HY) and shows it. </summary>
-    Private Function ReadLive(ByVal code As String) As Boolean
+    ''' <summary> Reads one live value (DH, HA, H2, H6 or HY) and shows it; read=False only shows what dev holds. </summary>
+    Private Function ReadLive(ByVal code As String, Optional ByVal read As Boolean = True) As Boolean
         Select Case code
             Case "DH"
-                If Not ReadCmd("DH,R,") Then Return False
+                If read AndAlso Not ReadCmd("DH,R,") Then Return False
                 With dev.cmdDH.R
                     Dim s As String = .Status.ToString("X4") & ", " & .Mode & ", " & .Battery
                     For Each c As cls9000.Range_DispData In .Ch
@@ -412,20 +434,20 @@ Public Class frmConfig
                     txtDH.Text = s
                 End With
             Case "HA"
-                If Not ReadCmd("HA,R,") Then Return False
+                If read AndAlso Not ReadCmd("HA,R,") Then Return False
                 txtHA.Text = JoinValues(dev.cmdHA.R.Ary)
             Case "H2"
-                If Not ReadCmd("H2,R,") Then Return False
+                If read AndAlso Not ReadCmd("H2,R,") Then Return False
                 txtH2.Text = JoinValues(dev.cmdH2.R.Ary)
             Case "H6"
                 Dim s As String = ""
                 For n As Integer = 0 To 2
-                    If Not ReadCmd("H6,R," & n) Then Return False
+                    If read AndAlso Not ReadCmd("H6,R," & n) Then Return False
                     s &= n & ": " & JoinValues(dev(n).R.Ext) & " / " & JoinValues(dev(n).R.Int) & vbCrLf
                 Next
                 txtH6.Text = s
             Case "HY"
-                If Not ReadCmd("HY,R,") Then Return False
+                If read AndAlso Not ReadCmd("HY,R,") Then Return False
                 txtHY.Text = dev.cmdHY
         End Select
         Return True

@@ -211,14 +211,19 @@ Public Class ConfigTests
         End Sub
     End Class
 
-    ' Read All fills the form and, with the record box ticked, writes the CSV record under log.
+    ' Read All fills the form, the HF / CP / G6 tab included, and, with the record box ticked,
+    ' writes the CSV record under log.
     <Fact>
     Public Sub ReadAllFillsTheForm()
         Using p As New Program
             p.Main.chkReadRecord.Checked = True
+            p.Main.ConfigSend("HF,W,1,012C")
+            p.Main.ConfigSend("G6,W,1,2,3")
             p.ReadAll()
             Assert.Empty(p.Dialogs.Texts)
             Assert.Equal("SIM9000-0001", p.Form.txtSerialNo.Text)
+            Dim boxes = {p.Form.txtHF0, p.Form.txtHF1, p.Form.txtCP0, p.Form.txtCP1, p.Form.txtG6_0, p.Form.txtG6_1, p.Form.txtG6_2}
+            Assert.Equal({"0", "300", "0", "0", "1", "2", "3"}, boxes.Select(Function(t) t.Text))
             Assert.True(p.Form.ChControl2.Enabled)
             Assert.Equal("50", p.Form.ChControl2.txtAlarm.Text)
             Dim csv As String = IO.Directory.GetFiles(IO.Path.Combine(p.Dir, "log"), "*.csv").Single()
@@ -291,6 +296,15 @@ Public Class ConfigTests
             p.Form.txtHF1.Text = ""
             Click(p.Form.btnHFR1)
             Assert.Equal("300", p.Form.txtHF1.Text)
+            ' A value the box cannot hold is refused and nothing is sent.
+            p.Dialogs.Texts.Clear()
+            p.Form.txtHF0.Text = "70000"
+            Click(p.Form.btnHFW0)
+            p.Form.txtG6_1.Text = "abc"
+            Click(p.Form.btnG6W)
+            Assert.DoesNotContain("HF,W,0", p.Link.Log)
+            Assert.DoesNotContain("G6,W", p.Link.Log)
+            Assert.Equal({"70000 " & Msg("STRING_PID_018"), "abc " & Msg("STRING_PID_018")}, p.Dialogs.Texts)
         End Using
     End Sub
 
