@@ -846,14 +846,15 @@ Public Class frmPID
     ' 全行数と登録不可行数を表示
     Friend Sub DispItemCnt()
         Dim cnt As Integer = 0
+        Dim rowCnt As Integer = gridGasTable.RowCount - IIf(gridGasTable.AllowUserToAddRows, 1, 0) ' the new-row line is no gas
         For Each row As Object In gridGasTable.Rows
             If row.Cells(ColNumber.Upload).Value = True Then
                 cnt += 1
             End If
         Next
-        lblItemCnt.Text = CStr(cnt) & "/" & CStr(gridGasTable.RowCount) & " " & g_ClsAppMessage.GetMessage("STRING_PID_007")
+        lblItemCnt.Text = CStr(cnt) & "/" & CStr(rowCnt) & " " & g_ClsAppMessage.GetMessage("STRING_PID_007")
         m_doNot = True
-        If cnt < gridGasTable.RowCount Then
+        If cnt < rowCnt Then
             chkAll.Checked = False
         Else
             chkAll.Checked = True

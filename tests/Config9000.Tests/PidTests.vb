@@ -305,6 +305,17 @@ Public Class PidTests
         Assert.Equal("V2.0".PadRight(14), SplitCsv(CsvLines(csv)(0))(13))
     End Sub
 
+    ' At Factory the new-row line is no gas: "Upload all" can be unticked and ticked again.
+    <Fact>
+    Public Sub CheckAllCountsTheGasesOnlyAtFactory()
+        Open(UserLevel.SuperUser)
+        p.chkAll.Checked = False
+        Assert.StartsWith("3/10 ", p.lblItemCnt.Text)
+        p.chkAll.Checked = True
+        Assert.True(p.chkAll.Checked)
+        Assert.StartsWith("10/10 ", p.lblItemCnt.Text)
+    End Sub
+
     ' Upload (with its read-back verify), then Download: the same list, usual order and default.
     <Fact>
     Public Sub UploadThenDownloadGivesBackTheSameList()
