@@ -14,7 +14,7 @@ Partial Public Class frmMain
             ' happens before anything is erased or written. Cancel returns False without touching
             ' the instrument.
             For Each gridRow As Object In g_PIDForm.gridGasTable.Rows
-                If gridRow.Cells(ColNumber.Icon).Value Is SystemIcons.Warning Then
+                If gridRow.Cells(ColNumber.Icon).Value Is frmPID.WarningIcon Then
                     gridRow.Cells(ColNumber.Upload).Value = False
                 End If
             Next

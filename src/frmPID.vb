@@ -86,6 +86,7 @@ Public Class frmPID
     Public g_PortSelectedPID(2) As Integer
     Public g_ListVersion As String = ""
     Public g_SerialNo As String = ""
+    Friend Shared ReadOnly WarningIcon As Bitmap = SystemIcons.Warning.ToBitmap() ' Column 0's warning mark, as a Bitmap the image column can draw.
 #End Region
 
 #Region "機器パラメータ"
@@ -831,7 +832,7 @@ Public Class frmPID
         Dim work As stTag = CType(row.Tag, stTag)
         If work.valid = True And retc = False Then
             work.valid = False
-            row.Cells(0).Value = SystemIcons.Warning
+            row.Cells(0).Value = WarningIcon
             errCnt += 1
 
         ElseIf work.valid = False And retc = True Then
@@ -1599,7 +1600,7 @@ Public Class frmPID
                 If nUserLevel >= UserLevel.Mente And row.Index = gridGasTable.RowCount - 1 Then
                 Else
                     Dim work As stTag = CType(row.Tag, stTag)
-                    If row.Cells(0).Value Is SystemIcons.Warning Then
+                    If row.Cells(0).Value Is WarningIcon Then
                         errCnt -= 1
                     End If
                     ' The favourites copy is removed with the row. errCnt drops when the row

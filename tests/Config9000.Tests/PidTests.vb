@@ -316,6 +316,26 @@ Public Class PidTests
         Assert.StartsWith("10/10 ", p.lblItemCnt.Text)
     End Sub
 
+    ' A gas failing the checks shows the warning mark, as a picture the grid can draw; Delete
+    ' takes it off the count and Upload, after asking, leaves such a gas out.
+    <Fact>
+    Public Sub GasWithAWarningIsDrawnDeletedAndLeftOutOfTheUpload()
+        Open(UserLevel.SuperUser, True)
+        Dim csv As String = Path.Combine(dir, "bad.csv")
+        IO.File.WriteAllLines(csv, {CsvHeader(0, "V1"), "Isobutylene,C4H8,1,VOC,5000,10000,-,-,400,1000,-,-,0,56.11",
+            "Bad,C,0,VOC,5000,10000,-,-,400,1000,-,-,0,1", "Worse,C,0,VOC,5000,10000,-,-,400,1000,-,-,0,1"})
+        p.ImportPID(csv, DialogResult.No)
+        Assert.IsAssignableFrom(Of Drawing.Image)(Gas("Bad").Cells(0).FormattedValue)
+        Assert.Equal(2, p.errCnt)
+        SelectOnly(p.gridGasTable, Gas("Bad"))
+        Run(p, "mnuDelete_Click", p.mnuDelete, EventArgs.Empty)
+        Assert.Equal(1, p.errCnt)
+        Run(f, "btnUploadPID_Click", f.btnUploadPID, EventArgs.Empty)
+        Assert.Contains(g_ClsAppMessage.GetMessage("STRING_PID_017"), said)
+        Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_011"), said.Last())
+        Assert.Equal({"Isobutylene"}, Names(p.gridGasTable))
+    End Sub
+
     ' Upload (with its read-back verify), then Download: the same list, usual order and default.
     <Fact>
     Public Sub UploadThenDownloadGivesBackTheSameList()
