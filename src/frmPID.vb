@@ -2095,6 +2095,8 @@ Public Class frmPID
             SelectF(0).rno = -1
             SelectF(1).rno = -1
             SelectF(2).rno = -1
+            ' The instrument's default gas, 0-based in LI order (row ids follow that order below).
+            g_SelectedPID = dev.cmdLN(dev.eV_idx).R.DefaultGasNo + 1
 
             'Clear
             gridGasTable.Rows.Clear()
@@ -2220,6 +2222,7 @@ Public Class frmPID
             End If
 
             txtDataVersion.Text = dev.cmdLN(dev.eV_idx).R.Version
+            g_ListVersion = txtDataVersion.Text
 
         Catch ex As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)

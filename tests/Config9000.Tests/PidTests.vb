@@ -336,6 +336,17 @@ Public Class PidTests
         Assert.Equal({"Isobutylene"}, Names(p.gridGasTable))
     End Sub
 
+    ' Download takes the instrument's default gas (its second) and version, not the shown list's.
+    <Fact>
+    Public Sub DownloadShowsTheInstrumentsDefaultGasAndVersion()
+        Open(UserLevel.Normal, True)
+        SelectOnly(p.gridGasTable, Gas("Toluene"))
+        Run(p, "mnuDefault_Click", p.mnuDefault, EventArgs.Empty)
+        Run(f, "btnDownloadPID_Click", f.btnDownloadPID, EventArgs.Empty)
+        Assert.Equal("ISOBUTYLENE", DefaultGas())
+        Assert.Equal("V1.0 20240115 ", p.g_ListVersion)
+    End Sub
+
     ' Upload (with its read-back verify), then Download: the same list, usual order and default.
     <Fact>
     Public Sub UploadThenDownloadGivesBackTheSameList()
