@@ -325,7 +325,7 @@ Partial Class frmGas
         '
         'IDOK
         '
-        Me.IDOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.IDOK.DialogResult = System.Windows.Forms.DialogResult.None
         resources.ApplyResources(Me.IDOK, "IDOK")
         Me.IDOK.Name = "IDOK"
         Me.IDOK.UseVisualStyleBackColor = True

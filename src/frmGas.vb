@@ -218,9 +218,10 @@ Public Class frmGas
             End If
             g_PIDForm.rowGasValues(17) = True
             g_PIDForm.g_edit_sts = m_edited
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
-            ' IDOK carries DialogResult.OK, so without this the dialog would close after a failed
-            ' check.
+            ' IDOK carries no DialogResult (one set on a modal form closes it at once under Mono),
+            ' so the dialog stays open after a failed check and closes only with OK above.
             Me.DialogResult = Windows.Forms.DialogResult.None
         End If
 

@@ -57,10 +57,11 @@ Public Class PidTests
             ElseIf TypeOf fm Is frmGas AndAlso fm.Visible AndAlso gasDialog IsNot Nothing Then
                 Dim act As Action(Of frmGas) = gasDialog
                 gasDialog = Nothing
-                ' Run after this tick, so that the message boxes it raises are answered too.
+                ' Run after this tick, so that the message boxes it raises are answered too. An
+                ' action that sets the next gasDialog leaves the dialog open for that one.
                 fm.BeginInvoke(New Action(Sub()
                                               act(CType(fm, frmGas))
-                                              If fm.Visible Then fm.Close()
+                                              If fm.Visible AndAlso gasDialog Is Nothing Then fm.Close()
                                           End Sub))
             End If
         Next
@@ -178,6 +179,22 @@ Public Class PidTests
         Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_022"), said(1))
         Assert.Equal("H-HH", CStr(Gas("Benzene").Cells(16).Value))
         Assert.False(p.g_edit_sts)
+    End Sub
+
+    ' At Factory an empty factor is refused and the dialog stays open; the good factor then closes it.
+    <Fact>
+    Public Sub FrmGasStaysOpenAfterAnErrorForTheCorrection()
+        Open(UserLevel.SuperUser)
+        EditGas("Benzene", Sub(g)
+                               g.txtFactor.Text = ""
+                               g.IDOK.PerformClick()
+                               gasDialog = Sub(again)
+                                               again.txtFactor.Text = "0.6"
+                                               again.IDOK.PerformClick()
+                                           End Sub
+                           End Sub)
+        Assert.Equal({" " & g_ClsAppMessage.GetMessage("STRING_PID_018")}, said.ToArray())
+        Assert.Equal("0.6", CStr(Gas("Benzene").Cells(4).Value))
     End Sub
 
     ' Yes keeps the alarms of the gases already in the table; No takes everything from the file.
