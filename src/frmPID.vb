@@ -86,6 +86,7 @@ Public Class frmPID
     Public g_PortSelectedPID(2) As Integer
     Public g_ListVersion As String = ""
     Public g_SerialNo As String = ""
+    Friend Shared ReadOnly WarningIcon As Bitmap = SystemIcons.Warning.ToBitmap() ' Column 0's warning mark, as a Bitmap the image column can draw.
 #End Region
 
 #Region "機器パラメータ"
@@ -831,7 +832,7 @@ Public Class frmPID
         Dim work As stTag = CType(row.Tag, stTag)
         If work.valid = True And retc = False Then
             work.valid = False
-            row.Cells(0).Value = SystemIcons.Warning
+            row.Cells(0).Value = WarningIcon
             errCnt += 1
 
         ElseIf work.valid = False And retc = True Then
@@ -846,14 +847,15 @@ Public Class frmPID
     ' 全行数と登録不可行数を表示
     Friend Sub DispItemCnt()
         Dim cnt As Integer = 0
+        Dim rowCnt As Integer = gridGasTable.RowCount - IIf(gridGasTable.AllowUserToAddRows, 1, 0) ' the new-row line is no gas
         For Each row As Object In gridGasTable.Rows
             If row.Cells(ColNumber.Upload).Value = True Then
                 cnt += 1
             End If
         Next
-        lblItemCnt.Text = CStr(cnt) & "/" & CStr(gridGasTable.RowCount) & " " & g_ClsAppMessage.GetMessage("STRING_PID_007")
+        lblItemCnt.Text = CStr(cnt) & "/" & CStr(rowCnt) & " " & g_ClsAppMessage.GetMessage("STRING_PID_007")
         m_doNot = True
-        If cnt < gridGasTable.RowCount Then
+        If cnt < rowCnt Then
             chkAll.Checked = False
         Else
             chkAll.Checked = True
@@ -1598,7 +1600,7 @@ Public Class frmPID
                 If nUserLevel >= UserLevel.Mente And row.Index = gridGasTable.RowCount - 1 Then
                 Else
                     Dim work As stTag = CType(row.Tag, stTag)
-                    If row.Cells(0).Value Is SystemIcons.Warning Then
+                    If row.Cells(0).Value Is WarningIcon Then
                         errCnt -= 1
                     End If
                     ' The favourites copy is removed with the row. errCnt drops when the row
@@ -2093,6 +2095,8 @@ Public Class frmPID
             SelectF(0).rno = -1
             SelectF(1).rno = -1
             SelectF(2).rno = -1
+            ' The instrument's default gas, 0-based in LI order (row ids follow that order below).
+            g_SelectedPID = dev.cmdLN(dev.eV_idx).R.DefaultGasNo + 1
 
             'Clear
             gridGasTable.Rows.Clear()
@@ -2218,6 +2222,7 @@ Public Class frmPID
             End If
 
             txtDataVersion.Text = dev.cmdLN(dev.eV_idx).R.Version
+            g_ListVersion = txtDataVersion.Text
 
         Catch ex As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)

@@ -57,10 +57,11 @@ Public Class PidTests
             ElseIf TypeOf fm Is frmGas AndAlso fm.Visible AndAlso gasDialog IsNot Nothing Then
                 Dim act As Action(Of frmGas) = gasDialog
                 gasDialog = Nothing
-                ' Run after this tick, so that the message boxes it raises are answered too.
+                ' Run after this tick, so that the message boxes it raises are answered too. An
+                ' action that sets the next gasDialog leaves the dialog open for that one.
                 fm.BeginInvoke(New Action(Sub()
                                               act(CType(fm, frmGas))
-                                              If fm.Visible Then fm.Close()
+                                              If fm.Visible AndAlso gasDialog Is Nothing Then fm.Close()
                                           End Sub))
             End If
         Next
@@ -178,6 +179,22 @@ Public Class PidTests
         Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_022"), said(1))
         Assert.Equal("H-HH", CStr(Gas("Benzene").Cells(16).Value))
         Assert.False(p.g_edit_sts)
+    End Sub
+
+    ' At Factory an empty factor is refused and the dialog stays open; the good factor then closes it.
+    <Fact>
+    Public Sub FrmGasStaysOpenAfterAnErrorForTheCorrection()
+        Open(UserLevel.SuperUser)
+        EditGas("Benzene", Sub(g)
+                               g.txtFactor.Text = ""
+                               g.IDOK.PerformClick()
+                               gasDialog = Sub(again)
+                                               again.txtFactor.Text = "0.6"
+                                               again.IDOK.PerformClick()
+                                           End Sub
+                           End Sub)
+        Assert.Equal({" " & g_ClsAppMessage.GetMessage("STRING_PID_018")}, said.ToArray())
+        Assert.Equal("0.6", CStr(Gas("Benzene").Cells(4).Value))
     End Sub
 
     ' Yes keeps the alarms of the gases already in the table; No takes everything from the file.
@@ -303,6 +320,48 @@ Public Class PidTests
         Dim csv As String = Path.Combine(dir, "v.csv")
         p.SaveCsvFile(csv, p.g_SelectedPID, p.g_ListVersion)
         Assert.Equal("V2.0".PadRight(14), SplitCsv(CsvLines(csv)(0))(13))
+    End Sub
+
+    ' At Factory the new-row line is no gas: "Upload all" can be unticked and ticked again.
+    <Fact>
+    Public Sub CheckAllCountsTheGasesOnlyAtFactory()
+        Open(UserLevel.SuperUser)
+        p.chkAll.Checked = False
+        Assert.StartsWith("3/10 ", p.lblItemCnt.Text)
+        p.chkAll.Checked = True
+        Assert.True(p.chkAll.Checked)
+        Assert.StartsWith("10/10 ", p.lblItemCnt.Text)
+    End Sub
+
+    ' A gas failing the checks shows the warning mark, as a picture the grid can draw; Delete
+    ' takes it off the count and Upload, after asking, leaves such a gas out.
+    <Fact>
+    Public Sub GasWithAWarningIsDrawnDeletedAndLeftOutOfTheUpload()
+        Open(UserLevel.SuperUser, True)
+        Dim csv As String = Path.Combine(dir, "bad.csv")
+        IO.File.WriteAllLines(csv, {CsvHeader(0, "V1"), "Isobutylene,C4H8,1,VOC,5000,10000,-,-,400,1000,-,-,0,56.11",
+            "Bad,C,0,VOC,5000,10000,-,-,400,1000,-,-,0,1", "Worse,C,0,VOC,5000,10000,-,-,400,1000,-,-,0,1"})
+        p.ImportPID(csv, DialogResult.No)
+        Assert.IsAssignableFrom(Of Drawing.Image)(Gas("Bad").Cells(0).FormattedValue)
+        Assert.Equal(2, p.errCnt)
+        SelectOnly(p.gridGasTable, Gas("Bad"))
+        Run(p, "mnuDelete_Click", p.mnuDelete, EventArgs.Empty)
+        Assert.Equal(1, p.errCnt)
+        Run(f, "btnUploadPID_Click", f.btnUploadPID, EventArgs.Empty)
+        Assert.Contains(g_ClsAppMessage.GetMessage("STRING_PID_017"), said)
+        Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_011"), said.Last())
+        Assert.Equal({"Isobutylene"}, Names(p.gridGasTable))
+    End Sub
+
+    ' Download takes the instrument's default gas (its second) and version, not the shown list's.
+    <Fact>
+    Public Sub DownloadShowsTheInstrumentsDefaultGasAndVersion()
+        Open(UserLevel.Normal, True)
+        SelectOnly(p.gridGasTable, Gas("Toluene"))
+        Run(p, "mnuDefault_Click", p.mnuDefault, EventArgs.Empty)
+        Run(f, "btnDownloadPID_Click", f.btnDownloadPID, EventArgs.Empty)
+        Assert.Equal("ISOBUTYLENE", DefaultGas())
+        Assert.Equal("V1.0 20240115 ", p.g_ListVersion)
     End Sub
 
     ' Upload (with its read-back verify), then Download: the same list, usual order and default.
