@@ -158,7 +158,7 @@ Public Class DebugTests
         Loop Until Now > limit
     End Sub
 
-    Private Sub WaitUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 5)
+    Friend Shared Sub WaitUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 5)
         Dim limit As Date = Now.AddSeconds(seconds)
         Do Until done()
             If Now > limit Then Throw New TimeoutException()

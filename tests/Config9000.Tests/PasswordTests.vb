@@ -132,12 +132,7 @@ Public Class PasswordTests
         Try
             Using link As New Instrument(), d As New ConfigTests.Dialogs With {.Password = "user9000"}
                 Dim f As frmMain = Started()
-                Dim limit As Date = Now.AddSeconds(20)
-                While f.StsLbl.Text <> "9000Series" AndAlso Now < limit
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(50)
-                End While
-                Assert.Equal("9000Series", f.StsLbl.Text)
+                DebugTests.WaitUntil(Function() f.StsLbl.Text = "9000Series", 20)
                 f.btnEndConfig.PerformClick()
                 Assert.Empty(errors)
                 Assert.Contains(ConfigTests.Msg("String2"), d.Texts)
