@@ -254,8 +254,8 @@ Partial Public Class frmMain
     ' Fieldbus Read
     Public Function FBR() As Boolean
 
-        ' The result starts True and only becomes False on a reply without ACK or a failed DW
-        ' confirmation.
+        ' The result starts True and becomes False on a missing reply, a reply without ACK, a
+        ' failed DW confirmation or an exception.
         FBR = True
         Application.UseWaitCursor = True
 
@@ -277,6 +277,7 @@ Partial Public Class frmMain
                 End If
             Else
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "FBR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                Return False
             End If
 
             sData = ConfigSend("DW,W,")
@@ -308,6 +309,7 @@ Partial Public Class frmMain
 
             Else
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "FBR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                Return False
             End If
 
             ' 从9000读取数据到缓冲
@@ -316,6 +318,7 @@ Partial Public Class frmMain
         Catch ax As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ax.Message & vbCrLf & ax.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "FBR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            FBR = False
 
         Finally
 
@@ -436,6 +439,7 @@ Partial Public Class frmMain
                 End If
             Else
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "AJR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                Return False
             End If
 
 
@@ -467,6 +471,7 @@ Partial Public Class frmMain
                 System.Threading.Thread.Sleep(1000)
             Else
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "AJR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                Return False
             End If
 
 
@@ -483,7 +488,7 @@ Partial Public Class frmMain
                     sstr = Mid(sData, 6)
                     ' Keeps the text between the first five characters and the last ETX (Chr(3)).
                     ' With no ETX, InStrRev returns 0 and Mid gets a length of -1, which throws.
-                    ' The Catch below then skips the remaining indexes.
+                    ' The Catch below then skips the remaining indexes and the result is False.
                     sstr = Mid(sstr, 1, InStrRev(sstr, Chr(3)) - 1)
 
                     Device.setResponse(sstr, 0)
@@ -497,6 +502,7 @@ Partial Public Class frmMain
         Catch ax As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ax.Message & vbCrLf & ax.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "AJR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            AJR = False
 
         Finally
 

@@ -330,6 +330,18 @@ Public Class ConfigTests
         End Using
     End Sub
 
+    ' Restore factory settings and reset alarms with the instrument gone: the first command gets
+    ' no reply, which is shown once and fails the job.
+    <Fact>
+    Public Sub RestoreWithoutReplyFails()
+        Using p As New Program
+            p.Link.Unplug()
+            Assert.False(p.Main.FBR())
+            Assert.False(p.Main.AJR())
+            Assert.Equal({Msg("String14"), Msg("String14")}, p.Dialogs.Texts)
+        End Using
+    End Sub
+
     ' Power off asks first, then sends RO,W.
     <Fact>
     Public Sub PowerOffReachesTheInstrument()
