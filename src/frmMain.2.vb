@@ -239,6 +239,7 @@ Partial Public Class frmMain
                 Return checkPID
             End If
         Next
+        checkPID = True
     End Function
 #End Region
 

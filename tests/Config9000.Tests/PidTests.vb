@@ -357,6 +357,8 @@ Public Class PidTests
     <Fact>
     Public Sub DownloadShowsTheInstrumentsDefaultGasAndVersion()
         Open(UserLevel.Normal, True)
+        ' The check Load runs reads GM, GJ and G1 of the PID channel, all answered.
+        Assert.True(f.checkPID())
         SelectOnly(p.gridGasTable, Gas("Toluene"))
         Run(p, "mnuDefault_Click", p.mnuDefault, EventArgs.Empty)
         Run(f, "btnDownloadPID_Click", f.btnDownloadPID, EventArgs.Empty)
