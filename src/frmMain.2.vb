@@ -244,13 +244,14 @@ Partial Public Class frmMain
 #End Region
 
     Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        Dim mutex As New Mutex(False, "Config9000")
+        ' Static keeps the mutex, and so the single-instance lock, for as long as the form lives.
+        Static mutex As New Mutex(False, "Config9000")
         Try
             doNot = True
             ' WaitOne(0) returns at once. If another process already owns the "Config9000" mutex,
-            ' all remaining setup is skipped and doNot stays True.
+            ' this second instance ends here.
             If mutex.WaitOne(0, False) = False Then
-                Exit Try
+                End
             End If
 
             curCul = Thread.CurrentThread.CurrentCulture.ToString()
@@ -477,8 +478,7 @@ Partial Public Class frmMain
             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' The mutex is a local, so KeepAlive holds it reachable at least until this point and
-            ' it cannot be collected partway through Load.
+            ' The mutex is a Static local, so the form keeps holding it after Load as well.
             GC.KeepAlive(mutex)
 
         End Try
