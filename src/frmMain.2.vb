@@ -315,11 +315,10 @@ Partial Public Class frmMain
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             Dim cRCode As Integer
             cRCode = ReadIniFile()
-            ' A nonzero result leaves Load early, before any forms are created and with doNot
-            ' still True.
+            ' A nonzero result ends the program, as a missing log folder does above.
             If cRCode <> 0 Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String1"), "ini file", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
+                End
             End If
             ' SelectedItem matches items by Equals, so each value must equal one of the items
             ' added below, in the same type: whole numbers for baud and data bits, strings for the

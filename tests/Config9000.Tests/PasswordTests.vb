@@ -143,6 +143,20 @@ Public Class PasswordTests
         End Try
     End Sub
 
+    ' Without Config9000.ini the program says so and ends (End is only counted, so Load goes on to
+    ' the login, which is cancelled).
+    <Fact>
+    Public Sub MissingIniEnds()
+        File.Delete(Path.Combine(dir, "Config9000.ini"))
+        Using d As New ConfigTests.Dialogs
+            Dim f As frmMain = Started()
+            Assert.Equal(ConfigTests.Msg("String1"), d.Texts.First())
+            Assert.Equal(2, s_Ends)
+            CType(GetType(frmMain).GetField("m_COMCheckThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Threading.Thread).Abort()
+            f.Dispose()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CancelAtTheLoginEnds()
         Using d As New ConfigTests.Dialogs
