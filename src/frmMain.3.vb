@@ -151,12 +151,13 @@ Partial Public Class frmMain
             RecvBuf_p = 0
             RecStr = ""
             ' A maximum of 0 repeats without limit; otherwise RepeatCnt starts at 1 from the send
-            ' button, so a maximum of 3 gives three sends in all.
+            ' button, so a maximum of 3 gives three sends in all. The resend runs on the UI thread,
+            ' which owns the controls and tmrTimer.
             If nudMaxCount.Value = 0 Then
-              reSend2()
+              Me.BeginInvoke(New DelegateNone(AddressOf reSend2))
             ElseIf RepeatCnt < nudMaxCount.Value Then
               RepeatCnt = RepeatCnt + 1
-              reSend2()
+              Me.BeginInvoke(New DelegateNone(AddressOf reSend2))
             End If
           End If
         End If
@@ -196,10 +197,10 @@ Partial Public Class frmMain
               RecvBuf_p = 0
               RecStr = ""
               If nudMaxCount.Value = 0 Then
-                reSend()
+                Me.BeginInvoke(New DelegateNone(AddressOf reSend))
               ElseIf RepeatCnt < nudMaxCount.Value Then
                 RepeatCnt = RepeatCnt + 1
-                reSend()
+                Me.BeginInvoke(New DelegateNone(AddressOf reSend))
               End If
             Else
               Exit While

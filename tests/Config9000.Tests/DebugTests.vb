@@ -74,6 +74,8 @@ Public Class DebugTests
             Run("btnSend_Click", New Object, EventArgs.Empty)
             Pump(1500)
             Assert.Equal(n + 3, sent())
+            ' The resends ran on the form's thread, so the reply timer goes on counting down.
+            WaitUntil(Function() CInt(f.tmrTimer.Tag) = 0)
         End Using
     End Sub
 
