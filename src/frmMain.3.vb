@@ -568,7 +568,7 @@ Partial Public Class frmMain
       Do While resp = False
         Application.DoEvents()
         Dim nw As Date = Now
-        If nw.Subtract(timeout_tm).Seconds > nudTimeout.Value Then Exit Do
+        If nw.Subtract(timeout_tm).TotalSeconds > nudTimeout.Value Then Exit Do
         If m_Serial.IsOpen = False Then
           Exit Sub
         End If

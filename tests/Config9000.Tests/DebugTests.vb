@@ -118,6 +118,23 @@ Public Class DebugTests
         End Using
     End Sub
 
+    ' After a raw send the instrument ignores, the next send waits out the longest timeouts too
+    ' (59 s here) and then goes; a guard closes the port after 70 s.
+    <Fact>
+    Public Sub SendAfterAnUnansweredOneWaitsOutTheTimeout()
+        Using link As New Instrument(), guard As New Timer With {.Interval = 70000}
+            Run("autoConnect_", link.PortName)
+            AddHandler guard.Tick, Sub() Run("btnCOMClose_Click", New Object, EventArgs.Empty)
+            guard.Start()
+            f.nudTimeout.Value = 59
+            f.txtCommand2.Text = "HELLO"
+            Run("btnSend2_Click", New Object, EventArgs.Empty)
+            f.txtCommand.Text = "GM,R,"
+            Run("btnSend_Click", New Object, EventArgs.Empty)
+            WaitUntil(Function() link.Log.Contains("GM,R,  =>"))
+        End Using
+    End Sub
+
     ' The port watch thread of Load: plugged in it connects, unplugged it disconnects and enables
     ' Connect, plugged in again it reconnects.
     <Fact>
