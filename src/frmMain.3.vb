@@ -783,12 +783,16 @@ Partial Public Class frmMain
       If g_ApplicationStartupPath = "" Then Exit Sub
 
       fileName = g_ApplicationStartupPath & "\log\" & logFile
-      ' Retries every 10 ms while pumping messages, with no retry limit, until the file opens.
+      ' Retries every 10 ms while pumping messages until the file opens; after 100 tries (about a
+      ' second) the last error goes to the Catch below, which logs and shows it.
+      Dim tries As Integer = 0
       While True
         Try
           fs = New System.IO.FileStream(fileName, IO.FileMode.Append)
           Exit While
         Catch ex As Exception
+          tries += 1
+          If tries >= 100 Then Throw
         End Try
         Threading.Thread.Sleep(10)
         Application.DoEvents()

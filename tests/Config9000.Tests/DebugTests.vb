@@ -135,6 +135,25 @@ Public Class DebugTests
         End Using
     End Sub
 
+    ' Without its folder the command log reports the failure at once; of old it retried until the
+    ' folder came back (after 5 s here).
+    <Fact>
+    Public Sub CommandLogWithoutItsFolderIsReported()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "nolog" & Guid.NewGuid().ToString("N"))
+        g_ApplicationStartupPath = dir
+        Dim back As New Threading.Thread(Sub()
+                                             Threading.Thread.Sleep(5000)
+                                             Directory.CreateDirectory(Path.Combine(dir, "log"))
+                                         End Sub)
+        back.Start()
+        Using d As New ConfigTests.Dialogs
+            f.SetSerialLog("GM,R,", " > ")
+            Assert.Equal({ConfigTests.Msg("Message000")}, d.Texts)
+        End Using
+        back.Join()
+        Directory.Delete(dir, True)
+    End Sub
+
     ' The port watch thread of Load: plugged in it connects, unplugged it disconnects and enables
     ' Connect, plugged in again it reconnects.
     <Fact>
