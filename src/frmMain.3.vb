@@ -400,9 +400,10 @@ Partial Public Class frmMain
     Dim calStr, chkSUM As String
     ' InStr is 1-based, so taking that many characters keeps ETX in the summed text, as reSend
     ' does. The two characters before the final terminator are the sum. Without an ETX the summed
-    ' text is empty and the expected sum is "00".
+    ' text is empty and the expected sum is "00". A frame shorter than three characters, such as a
+    ' bare terminator, has no sum and fails the check.
     calStr = cmdStr.Substring(0, InStr(cmdStr, ETX))
-    chkSUM = cmdStr.Substring(cmdStr.Length - 3, 2)
+    chkSUM = Strings.Left(Strings.Right(cmdStr, 3), 2)
 
     If CalculateSum(calStr) = chkSUM Then
       Return True

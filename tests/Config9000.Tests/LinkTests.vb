@@ -3,8 +3,8 @@ Imports System.Reflection
 
 ' The serial link as frmMain drives it, with the instrument stand-in plugged in: finding the port
 ' (WMI and registry), opening it and identifying the instrument (RC,R), a framed command with its
-' checked reply, a NAK reply and a reply whose checksum is wrong. SerialHost's patch gives Mono's
-' SerialPort what Windows' driver gives it (DataReceived, no modem-line errors on a pty).
+' checked reply, a NAK reply and replies whose checksum is wrong or missing. SerialHost's patch
+' gives Mono's SerialPort what Windows' driver gives it (DataReceived, no modem-line errors on a pty).
 Public Class LinkTests
     Implements IDisposable
 
@@ -69,9 +69,10 @@ Public Class LinkTests
         End Using
     End Sub
 
-    ' The test plays the instrument here: it answers GM,R with a reply whose sum is one off.
+    ' The test plays the instrument here: it answers GM,R with a reply whose sum is one off, then
+    ' with a bare terminator.
     <Fact>
-    Public Sub WrongSumIsFlagged()
+    Public Sub WrongOrMissingSumIsFlagged()
         Using link As New Instrument(False), dev As New FileStream(link.DeviceEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
             g_PortName = link.PortName
             Run("btnConnect_Click", New Object, EventArgs.Empty)
@@ -87,11 +88,19 @@ Public Class LinkTests
                     frame.AddRange(Text.Encoding.ASCII.GetBytes(sum.ToString("X2") & Chr(4)))
                     dev.Write(frame.ToArray(), 0, frame.Count)
                     dev.Flush()
+                    Do
+                    Loop Until dev.ReadByte() = 4
+                    ' Written through a stream of its own (Mono's stream would send its read buffer too).
+                    Using wr As New FileStream(link.DeviceEnd, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                        wr.WriteByte(4)
+                    End Using
                 End Sub)
             answer.Start()
-            Assert.Equal("", f.ConfigSend("GM,R,"))
-            Assert.True(Field("resp"))
-            Assert.True(Field("resFail"))
+            For i As Integer = 1 To 2
+                Assert.Equal("", f.ConfigSend("GM,R,"))
+                Assert.True(Field("resp"))
+                Assert.True(Field("resFail"))
+            Next
             answer.Join()
         End Using
     End Sub
