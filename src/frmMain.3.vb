@@ -612,6 +612,10 @@ Partial Public Class frmMain
       '----------文字列をシリアルポートに書き込み----------
       m_Serial.Write(sendLine)
     Catch ex As Exception
+      ' Nothing was sent, so the reply still held from the last command must not count.
+      resFail = True
+      g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
+      WriteLogList(ex.Message & vbCrLf & ex.StackTrace)
     End Try
 
   End Sub

@@ -57,6 +57,9 @@ Public Class LinkTests
             Assert.StartsWith(Chr(2) & f.txtAddress.Text & "GM,R,", reply)
             Assert.False(Field("resFail"))
             Assert.Contains("GM,R,", link.Log)
+            ' With the port closed nothing is sent and the last reply does not count again.
+            Run("btnCOMClose_Click", New Object, EventArgs.Empty)
+            Assert.Equal("", f.ConfigSend("GM,R,"))
         End Using
     End Sub
 
