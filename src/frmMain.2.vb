@@ -429,10 +429,10 @@ Partial Public Class frmMain
             ' If the dialog is cancelled, the program ends here.
             Dim dlgR As DialogResult = exx.ShowDialog
             g_PasswordType = exx.PasswordType
+            exx.Dispose()
             If dlgR = Windows.Forms.DialogResult.Cancel Then
                 End
             End If
-            exx.Dispose()
             ' Tecnical maps to Seizo and Factory maps to SuperUser. Every other type maps to
             ' Normal.
             Select Case g_PasswordType

@@ -117,14 +117,11 @@ Partial Public Class frmMain
 
       If chkNoWait.Checked = True Then
         If chkLogHEX.Checked = False Then
-          If chkLogHEX.Checked = False Then
-            SetSerialLog(DispCtrlCode(optDec(RecStr)), " < ")
-            WriteLogList(" < SerialPort_DataReceived" & DispCtrlCode(optDec(RecStr)))
-          Else
-            SetSerialLog(DispCtrlCode(RecvBuf, RecvBuf.Length), " < ")
-            WriteLogList(" < SerialPort_DataReceived" & DispCtrlCode(RecvBuf, RecvBuf.Length))
-          End If
-
+          SetSerialLog(DispCtrlCode(optDec(RecStr)), " < ")
+          WriteLogList(" < SerialPort_DataReceived" & DispCtrlCode(optDec(RecStr)))
+        Else
+          SetSerialLog(DispCtrlCode(RecvBuf, RecvBuf.Length), " < ")
+          WriteLogList(" < SerialPort_DataReceived" & DispCtrlCode(RecvBuf, RecvBuf.Length))
         End If
       End If
 
@@ -133,13 +130,11 @@ Partial Public Class frmMain
         ' Raw mode treats a reply as complete only when the last byte of this read equals Delim.
         If rcvbuf(rcvCnt - 1) = Delim Then
           If chkLogHEX.Checked = False Then
-            If chkLogHEX.Checked = False Then
-              SetSerialLog(DispCtrlCode(optDec(RecStr)), " < ")
-              WriteLogList(" < " & DispCtrlCode(optDec(RecStr)))
-            Else
-              SetSerialLog(DispCtrlCode(RecvBuf, RecvBuf.Length), " < ")
-              WriteLogList(" < " & DispCtrlCode(RecvBuf, RecvBuf.Length))
-            End If
+            SetSerialLog(DispCtrlCode(optDec(RecStr)), " < ")
+            WriteLogList(" < " & DispCtrlCode(optDec(RecStr)))
+          Else
+            SetSerialLog(DispCtrlCode(RecvBuf, RecvBuf.Length), " < ")
+            WriteLogList(" < " & DispCtrlCode(RecvBuf, RecvBuf.Length))
           End If
 
           RecvBuf_r = 0

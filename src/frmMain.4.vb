@@ -412,6 +412,7 @@ Partial Public Class frmMain
             End If
 
             e.Graphics.DrawString(lstLog.Items(e.Index).ToString, e.Font, nrmBrush, e.Bounds, StringFormat.GenericDefault)
+            nrmBrush.Dispose()
         End If
 
     End Sub
