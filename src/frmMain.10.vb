@@ -457,11 +457,11 @@ Partial Public Class frmMain
         Try
 
             g_PIDForm.gridGasTable.Enabled = False
-            ' result starts False, so G1R always runs. Its value is then overwritten by LNR, and
-            ' LIR runs only when LNR returns False. A True result leads to the String25 warning
-            ' below, and False leads to the completion message.
+            ' result starts False, so G1R always runs. Each later step runs only while the earlier
+            ' ones returned False. A True result leads to the String25 warning below, and False
+            ' leads to the completion message.
             If Not result Then result = G1R()
-            result = LNR()
+            If Not result Then result = LNR()
             If Not result Then result = LIR()
 
         Catch ex As Exception

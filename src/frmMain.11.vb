@@ -82,7 +82,7 @@ Partial Public Class frmMain
 
             ' G1R, LNR and LIR return True on failure, so downDone stays False only while every
             ' read has succeeded. Each read runs only if the earlier ones succeeded, and the
-            ' compare below runs only when all three succeeded.
+            ' compare below runs only when all three succeeded; a failed read fails the upload.
             Dim downDone As Boolean
             downDone = False
             If downDone = False Then downDone = G1R()
@@ -142,10 +142,14 @@ Partial Public Class frmMain
                     g_PIDForm.SelectF(y) = g_PIDForm.SelectB(y)
                     g_PIDForm.g_PortSelectedPID(y) = g_PIDForm.SelectB(y).rno
                 Next
+            Else
+                bRet = False
             End If
             If nUserLevel = UserLevel.Seizo Then SetSerialLog("PID Write end", " b ")
 
         Catch ex As Exception
+            g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message + vbCrLf + ex.StackTrace)
+            bRet = False
         Finally
             ' This runs on every exit from the Try, including the early Returns. A failure in
             ' erasePID returns before the wait cursor is set.

@@ -384,6 +384,28 @@ Public Class PidTests
         Assert.Equal(CsvLines(before).Skip(1), CsvLines(after).Skip(1))
     End Sub
 
+    ' The program takes port 0 for a PID too, and the instrument refuses G1 there: Upload, whose
+    ' read-back then fails, reports the failure, and Download stops with its warning.
+    <Fact>
+    Public Sub RefusedG1FailsUploadAndStopsDownload()
+        Open(UserLevel.Normal, True)
+        dev.cmdGJ.R.Ch(3).SensorType = cls9000.SensorType.PIF
+        Run(f, "btnUploadPID_Click", f.btnUploadPID, EventArgs.Empty)
+        Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_012"), said.Last())
+        Run(f, "btnDownloadPID_Click", f.btnDownloadPID, EventArgs.Empty)
+        Assert.Equal(g_ClsAppMessage.GetMessage("String25"), said.Last())
+        Assert.DoesNotContain("LN,R,", link.Log)
+    End Sub
+
+    ' With no gas in the table no list is written after the erase: Upload reports the failure.
+    <Fact>
+    Public Sub UploadOfAnEmptyTableReportsTheFailure()
+        Open(UserLevel.Normal, True)
+        p.gridGasTable.Rows.Clear()
+        Run(f, "btnUploadPID_Click", f.btnUploadPID, EventArgs.Empty)
+        Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_012"), said.Last())
+    End Sub
+
     <Fact>
     Public Sub EraseEmptiesTheInstrumentsList()
         Open(UserLevel.SuperUser, True)
