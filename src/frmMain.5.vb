@@ -484,7 +484,7 @@ Partial Public Class frmMain
     ''' Takes the GM string and, for sensor pt, sets the character at position pt (counted from 0)
     ''' to "0". It writes that string and then writes the original back. Example: GM "111" with pt 1
     ''' writes "101" and then "111". If that character is already "0", nothing is written and the
-    ''' result is False.
+    ''' result is False. If the GM read fails, nothing is written and the result is True.
     ''' </summary>
     Private Function GMRW(ByVal pt As Integer) As Boolean
 
@@ -500,6 +500,7 @@ Partial Public Class frmMain
             GM = Mid(GM, 1, InStrRev(GM, Chr(3)) - 1)
         Else
             err = True
+            Return err
         End If
 
         If Mid(GM, pt + 1, 1) = "0" Then Exit Function
@@ -509,7 +510,6 @@ Partial Public Class frmMain
 
         sendStr = ConfigSend("GM,W," & tmpS)
         sendStr = ConfigSend("GM,W," & GM)
-        ' The result is True only when the GM read came back empty.
         GMRW = err
 
     End Function

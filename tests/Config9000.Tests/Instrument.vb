@@ -7,7 +7,8 @@ Imports Microsoft.Win32
 ' port in the registry of this process (a private MONO_REGISTRY_PATH shared with it). Log is what
 ' the stand-in has printed (one line per request). Dispose unplugs: it stops the stand-in (SIGTERM,
 ' so it removes its registry entries) and socat.
-' With New Instrument(False) no stand-in is started: the test plays the instrument on DeviceEnd.
+' With New Instrument(False) no stand-in is started: the test plays the instrument on DeviceEnd
+' (Play answers there, also after Unplug).
 Public Class Instrument
     Implements IDisposable
 
@@ -18,6 +19,7 @@ Public Class Instrument
     Private ReadOnly m_Socat As Process
     Private ReadOnly m_Device As Process
     Private ReadOnly m_Log As New StringBuilder
+    Private m_Played As FileStream
 
     Public Sub New(Optional ByVal withDevice As Boolean = True)
         Directory.CreateDirectory(m_Dir)
@@ -64,8 +66,46 @@ Public Class Instrument
         Unplug()
         If Not m_Socat.HasExited Then m_Socat.Kill()
         m_Socat.WaitForExit()
+        If m_Played IsNot Nothing Then m_Played.Dispose()
         Directory.Delete(m_Dir, True)
     End Sub
+
+    ' Plays the instrument on DeviceEnd: each request's text (from the command to before ETX) is
+    ' added to the list returned and answered with reply(text), framed with ETX and its sum; a
+    ' reply that ends in EOT goes out as it is, after STX and the address.
+    Public Function Play(ByVal reply As Func(Of String, String)) As List(Of String)
+        Dim requests As New List(Of String)
+        Dim port As New FileStream(DeviceEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        m_Played = port
+        Dim answer As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Dim request As New List(Of Byte)
+                        Do
+                            Dim b As Integer = port.ReadByte()
+                            If b < 0 Then Exit Sub
+                            request.Add(CByte(b))
+                        Loop Until request.Last() = 4
+                        Dim text As String = Encoding.ASCII.GetString(request.ToArray(), 5, request.IndexOf(3) - 5)
+                        SyncLock requests
+                            requests.Add(text)
+                        End SyncLock
+                        Dim frame As String = Encoding.ASCII.GetString(request.ToArray(), 0, 5) & reply(text)
+                        If Not frame.EndsWith(Chr(4)) Then
+                            frame &= Chr(3)
+                            frame &= ((-frame.Sum(Function(c) AscW(c))) And &HFF).ToString("X2") & Chr(4)
+                        End If
+                        port.Write(Encoding.ASCII.GetBytes(frame), 0, frame.Length)
+                        port.Flush()
+                    Loop
+                Catch ex As Exception
+                    ' The link is gone (Dispose).
+                End Try
+            End Sub) With {.IsBackground = True}
+        answer.Start()
+        Return requests
+    End Function
 
     Private Function Start(ByVal exe As String, ByVal args As String) As Process
         Dim psi As New ProcessStartInfo(exe, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}

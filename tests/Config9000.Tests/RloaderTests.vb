@@ -90,6 +90,18 @@ Public Class RloaderTests
         End Using
     End Sub
 
+    ' GM not read (the instrument answers NAK): the restart writes no GM at all.
+    <Fact>
+    Public Sub GmRestartWritesNothingWithoutTheGmRead()
+        Using link As New Instrument(), d As New ConfigTests.Dialogs
+            Connect(link)
+            link.Unplug()
+            Dim requests As List(Of String) = link.Play(Function(t) Left(t, 5) & Chr(21))
+            Assert.True(CBool(Run("GMRW", 0)))
+            Assert.Equal({"GM,R,"}, requests)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub WriteFileThenReadFileRestoresTheRecord()
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tox")
