@@ -303,11 +303,11 @@ Partial Public Class frmMain
         tspbCancel(1)
         nudTimeout.Value = 3
         x = sb
-        ' FileMode.Open does not create the file, so FilePath must already exist. Writes overwrite
-        ' in place, and bytes outside the records written here are kept.
-        EPFileStream = New System.IO.FileStream(FilePath, System.IO.FileMode.Open)
-        EPBinaryWriter = New System.IO.BinaryWriter(EPFileStream, System.Text.Encoding.ASCII)
         Try
+            ' FileMode.Open does not create the file, so FilePath must already exist. Writes
+            ' overwrite in place, and bytes outside the records written here are kept.
+            EPFileStream = New System.IO.FileStream(FilePath, System.IO.FileMode.Open)
+            EPBinaryWriter = New System.IO.BinaryWriter(EPFileStream, System.Text.Encoding.ASCII)
 
             SetSerialLog("EP start", " | ")
 
@@ -372,7 +372,7 @@ Partial Public Class frmMain
                        MessageBoxIcon.Error)
         Finally
             ' Closing the BinaryWriter also closes EPFileStream.
-            EPBinaryWriter.Close()
+            If EPBinaryWriter IsNot Nothing Then EPBinaryWriter.Close()
             chkUnnecessary.Checked = False ' change back to standard view after reading
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
@@ -434,6 +434,12 @@ Partial Public Class frmMain
             readConfig(False)
 
         Catch ex As Exception
+            g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & _
+            ex.StackTrace)
+            MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), FUNCTION_NAME, MessageBoxButtons.OK, _
+            MessageBoxIcon.Error)
+            g_ReadAll = False
+            Return
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default

@@ -257,6 +257,9 @@ Partial Public Class frmMain
             End If
 CANCEL:
         Catch ex As Exception
+            g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message + vbCrLf + ex.StackTrace)
+            MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default

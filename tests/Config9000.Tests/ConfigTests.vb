@@ -348,6 +348,27 @@ Public Class ConfigTests
             p.Main.InitializeBinary(file, 2048)
             Assert.True(p.Main.EPR(file, 0, 1))
             Assert.Contains("EP,R,0001", p.Link.Log)
+            ' An image file that is not there is reported, and the wait cursor goes.
+            Assert.False(p.Main.EPR(IO.Path.Combine(p.Dir, "none.bin"), 0, 1))
+            Assert.Equal(Msg("Message000"), p.Dialogs.Texts.Last())
+            Assert.False(Application.UseWaitCursor)
+        End Using
+    End Sub
+
+    ' A reply that lacks ETX (its sum "00" then checks) ends Write All and Read All with the error
+    ' message: no completion is reported, and Read All leaves Write All off.
+    <Fact>
+    Public Sub ReplyWithoutEtxEndsWriteAllAndReadAllWithTheError()
+        Using p As New Program
+            p.ReadAll()
+            p.Link.Unplug()
+            p.Link.Play(Function(t) If(t.StartsWith("D5,R,"), "D5,R,0", Left(t, 5) & Chr(6) & "00" & Chr(4)))
+            p.Run("btnWriteAll_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(Msg("Message000"), p.Dialogs.Texts.Last())
+            p.Dialogs.Texts.Clear()
+            p.ReadAll()
+            Assert.Equal({Msg("Message000")}, p.Dialogs.Texts)
+            Assert.False(g_ReadAll)
         End Using
     End Sub
 End Class
