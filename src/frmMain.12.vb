@@ -443,7 +443,9 @@ Partial Public Class frmMain
       readConfig(True)
 
     Catch ex As Exception
-
+      g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbNewLine & ex.StackTrace)
+      MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "ReReadSensors", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Exit Function
     Finally
       Application.UseWaitCursor = False
       Cursor.Current = Cursors.Default

@@ -612,6 +612,7 @@ Partial Public Class frmMain
                 End If
                 btnWriteFile.Enabled = True
             Catch ex As Exception
+                FileClose()
                 g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
                 MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "ReadFile", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try

@@ -458,10 +458,10 @@ Partial Public Class frmMain
         'キャンセル
         If sfdFile.FileName = "" Then Exit Sub
 
+        Dim wR As System.IO.StreamWriter = Nothing
         Try
 
             Dim writeFile As String
-            Dim wR As System.IO.StreamWriter
             Dim ret As String
             Dim sens As cls9000.ResponseL9
 
@@ -607,6 +607,7 @@ Partial Public Class frmMain
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "WriteFileAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
+            If wR IsNot Nothing Then wR.Close()
             'カーソルを元に戻す
             Application.UseWaitCursor = False
             ' This restores the arrow at once instead of waiting for the next mouse move.

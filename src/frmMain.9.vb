@@ -378,6 +378,7 @@ CANCEL:
         ofdFile.ShowDialog()
         If ofdFile.FileName <> "" Then
             Application.UseWaitCursor = True
+            Dim reader As IO.StreamReader = Nothing
             Try
                 g_FailsCmd = ""
 
@@ -385,7 +386,7 @@ CANCEL:
                 Device.init()
                 Dim sSourceFile As String = ofdFile.FileName
                 Dim sLine As String = ""
-                Dim reader As IO.StreamReader = IO.File.OpenText(sSourceFile)
+                reader = IO.File.OpenText(sSourceFile)
                 Do While reader.EndOfStream = False
                     sLine = reader.ReadLine()
                     ' The last character of each line is dropped before parsing. An empty line
@@ -427,6 +428,7 @@ CANCEL:
                 g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message + vbCrLf + ex.StackTrace)
                 MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "ReadFileAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
+                If reader IsNot Nothing Then reader.Close()
                 Application.UseWaitCursor = False
                 Cursor.Current = Cursors.Default
                 g_import = False
