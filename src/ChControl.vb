@@ -838,8 +838,10 @@ Public Class ChControl
                 e.Cancel = True
             End If
         End If
-        ' Re-checks the warning/alarm order after either threshold changes.
-        If sender Is txtWarning Or sender Is txtAlarm Then
+        ' Re-checks the warning/alarm order after either threshold changes, when both are numbers;
+        ' check1st2nd would throw otherwise.
+        If (sender Is txtWarning Or sender Is txtAlarm) AndAlso _
+            IsNumeric(txtAlarm.Text) AndAlso IsNumeric(txtWarning.Text) Then
             check1st2nd()
         End If
 

@@ -131,6 +131,20 @@ Public Class ConfigTests
         End Using
     End Sub
 
+    ' A warning entered beside a non-numeric alarm ("********") is taken; the order check waits.
+    <Fact>
+    Public Sub WarningBesideAPlaceholderAlarmIsTaken()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            Dim c As ChControl = f.ChControl2
+            c.txtAlarm.Text = "********"
+            c.txtWarning.Text = "30"
+            Dim e As New System.ComponentModel.CancelEventArgs()
+            GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.txtWarning, {e})
+            Assert.False(e.Cancel)
+            Assert.Equal("30", c.txtWarning.Text)
+        End Using
+    End Sub
+
     ' WriteCheck refuses Write All, with its message, for a blank serial number, alarms in the
     ' wrong order and a station entry that cannot be sent (red); otherwise it lets it pass.
     <Fact>
