@@ -519,8 +519,8 @@ Public Class ChControl
                         .chkAltGas.Checked = False
                     End If
                 End If
-                .grpCh.Visible = IIf(dev.cmdGM.R.Ch(Idx) = 0, False, True)
-                .grpCh.Visible = IIf(dev.cmdGJ.R.Ch(Idx).GasName3 = "---", False, True)
+                ' A loaded channel that GM switches off is hidden, as is one without a gas ("---").
+                .grpCh.Visible = IIf((Not clear AndAlso dev.cmdGM.R.Ch(Idx) = 0) OrElse dev.cmdGJ.R.Ch(Idx).GasName3 = "---", False, True)
 
             End With
         Catch ex As Exception

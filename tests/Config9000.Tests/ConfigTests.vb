@@ -145,6 +145,17 @@ Public Class ConfigTests
         End Using
     End Sub
 
+    ' A channel that GM switches off is hidden even with a gas of its own.
+    <Fact>
+    Public Sub ChannelOffInGmIsHidden()
+        Using d As New Dialogs, f As frmConfig = LoadedForm()
+            f.dev.setResponse("GM,R,111100", 0)
+            f.Buff2Disp(False)
+            Assert.True(f.ChControl4.grpCh.Visible)
+            Assert.False(f.ChControl5.grpCh.Visible)
+        End Using
+    End Sub
+
     ' WriteCheck refuses Write All, with its message, for a blank serial number, alarms in the
     ' wrong order and a station entry that cannot be sent (red); otherwise it lets it pass.
     <Fact>
