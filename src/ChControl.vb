@@ -1372,6 +1372,8 @@ Public Class ChControl
                 cmbLK.SelectedIndex = cmbLK.Tag
             End If
         Catch ex As Exception
+            g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbNewLine & ex.StackTrace)
+            MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "cmbLK", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             doNot = False
             g_MainForm.enableButton(True)
