@@ -397,7 +397,7 @@ Public Class ChControl
                         End If
                     End If
                     '87 TWA
-                    sText = dev.cmdA7(Idx).R.Twa.Data
+                    sText = Trim(dev.cmdA7(Idx).R.Twa.Data)
                     If IsNumeric(sText) Then
                         If dev.cmdA7(Idx).R.Twa.RangeStr = "H" Then
                             .txtTWA.Text = GasValue(Str2Single(sText, dev.cmdGJ.R.Ch(Idx).Hi.Point), dev.cmdGJ.R.Ch(Idx).Hi.Point)
