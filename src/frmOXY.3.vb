@@ -190,10 +190,10 @@ Partial Class frmOXY
 
     ''' <summary>
     ''' Copies the on-screen fields back into m_oxygen in the order written. Each conversion throws
-    ''' on blank, non-numeric or out-of-range text, and the empty Catch then ends the copy there.
-    ''' Fields already assigned keep their new values and the rest keep their old ones. Right after
-    ''' Buff2DispR1(True), only uc_spec_number is rewritten, to all spaces, before the blank gas
-    ''' combination text throws.
+    ''' on blank, non-numeric or out-of-range text, and the Catch then ends the copy there, logs the
+    ''' error and shows it. Fields already assigned keep their new values and the rest keep their
+    ''' old ones. Right after Buff2DispR1(True), only uc_spec_number is rewritten, to all spaces,
+    ''' before the blank gas combination text throws.
     ''' </summary>
     Friend Sub disp2BufR1()
 
@@ -305,7 +305,8 @@ Partial Class frmOXY
 
 
         Catch ex As Exception
-
+            g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
+            MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "OXY", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

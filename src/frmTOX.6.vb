@@ -23,9 +23,9 @@ Partial Public Class frmTOX
         ' loop.
         Dim idx As Integer = 1
 
-        ' A failed conversion jumps to the empty Catch with no message. Values above the failing
-        ' field already hold the new input and values below keep their old contents, so the record
-        ' can end up half updated.
+        ' A failed conversion jumps to the Catch, which logs and shows the error. Values above the
+        ' failing field already hold the new input and values below keep their old contents, so the
+        ' record can end up half updated.
         Try
             ': 1. CONTROLS_TOC
             m_toxic.uc_spec_number = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2uc_spec_number.Text, 1, m_toxic.uc_spec_number.Length).PadRight(m_toxic.uc_spec_number.Length))
@@ -223,6 +223,8 @@ Partial Public Class frmTOX
                 m_toxic.st_cp_curve(1).ss_curve_denst_data(idx14) = dgvR2CalCurveCPWE2.Item(2, idx14).Value
             Next
         Catch ex As Exception
+            g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
+            MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "TOX", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region

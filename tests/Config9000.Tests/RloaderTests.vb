@@ -189,6 +189,21 @@ Public Class RloaderLayoutTests
         End Using
     End Sub
 
+    ' A field that cannot be converted (blank here) ends the copy with the error shown.
+    <Fact>
+    Public Sub BlankFieldIsReported()
+        If g_ClsAppMessage Is Nothing Then g_ClsAppMessage = New General.AppMessage
+        g_AppLog = New General.AppLog
+        Using d As New ConfigTests.Dialogs, ox As New frmOXY("R1"), tox As New frmTOX("R2")
+            ox.initRedimOX(ox.m_oxygen)
+            tox.initRedimTOX(tox.m_toxic)
+            ox.disp2BufR1()
+            tox.disp2BufR2()
+            Dim failed As String = g_ClsAppMessage.GetMessage("Message000")
+            Assert.Equal({failed, failed}, d.Texts)
+        End Using
+    End Sub
+
     ' A name longer than its 10-byte field is cut to the field, so every later field keeps its place.
     <Fact>
     Public Sub TextLongerThanItsFieldIsCut()
