@@ -467,12 +467,13 @@ Public Class frmGas
                 End If
             ElseIf g_PIDForm.g_eV = "10.0 eV" Then
                 ' Up to 10 keeps two decimals, so 3.456 becomes "3.46". Above that it keeps one
-                ' decimal capped at 100, with "100.0" the longest.
+                ' decimal capped at 100, with "100.0" the longest; the cap comes first, so that a
+                ' long number fits CInt.
                 If CDbl(val) <= 10 Then
                     sng = CInt(CDbl(val) * 100) / 100
                     val = Trim(Strings.Right(Format(sng, "0.00"), 5))
                 Else
-                    sng = CInt(CDbl(val) * 10) / 10
+                    sng = CInt(Math.Min(CDbl(val), 100) * 10) / 10
                     If sng > 100 Then sng = 100
                     val = Trim(Strings.Right(Format(sng, "0.0"), 5))
                 End If

@@ -775,7 +775,7 @@ Public Class frmPID
                             value = Trim(Strings.Right(Format(changeValue, "0.00"), 5))
 
                         Else
-                            changeValue = CInt(value * 10) / 10
+                            changeValue = CInt(Math.Min(CDbl(value), PpmFs10) * 10) / 10
                             If changeValue > PpmFs10 Then changeValue = PpmFs10
                             value = Trim(Strings.Right(Format(changeValue, "0.0"), 5))
                         End If

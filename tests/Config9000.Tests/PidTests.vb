@@ -256,6 +256,28 @@ Public Class PidTests
         Assert.Empty(said)
     End Sub
 
+    ' At the 10.0 eV lamp a ten-digit ppm alarm is cut to 100, when its box is left and when OK
+    ' takes it as typed.
+    <Fact>
+    Public Sub TenDigitAlarmAtTheLowLampIsCutTo100()
+        Open(UserLevel.Normal)
+        f.rdo100eV.Checked = True
+        p.editRowIndex = Gas("Benzene").Index
+        For i As Integer = 0 To 17
+            p.rowGasValues(i) = Gas("Benzene").Cells(i).Value
+        Next
+        Using g As New frmGas
+            g.Show()
+            g.txtPis002_2ndAlm.Text = "9999999999"
+            Run(g, "txtPis002_Validating", g.txtPis002_2ndAlm, New ComponentModel.CancelEventArgs)
+            Assert.Equal("100.0", g.txtPis002_2ndAlm.Text)
+            g.txtPis002_1stAlm.Text = "9999999999"
+            g.IDOK.PerformClick()
+            Assert.Equal("100.0", CStr(p.rowGasValues(12)))
+        End Using
+        Assert.Empty(said)
+    End Sub
+
     <Fact>
     Public Sub ContextMenuFollowsTheLevelAndTheRow()
         Open(UserLevel.Normal)
