@@ -2182,7 +2182,7 @@ Public Class frmPID
                             SetDefSel(row)
                         End If
                     Else
-                        If strData(0) = ISOBUTYLENE Then
+                        If strData(3) = ISOBUTYLENE Then
                             SetDefSel(row)
                         End If
                     End If

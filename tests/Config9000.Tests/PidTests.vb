@@ -278,6 +278,18 @@ Public Class PidTests
         Assert.Empty(said)
     End Sub
 
+    ' A list read from the instrument without a default gas (DefaultGasNo -1) takes Isobutylene.
+    <Fact>
+    Public Sub InstrumentListWithoutADefaultTakesIsobutylene()
+        Open(UserLevel.Normal)
+        p.Disp2Buf()
+        Dim ln As cls9000.ResponseLN = dev.cmdLN(dev.eV_idx)
+        ln.R.DefaultGasNo = -1
+        dev.cmdLN(dev.eV_idx) = ln
+        p.Buff2Disp()
+        Assert.Equal("Isobutylene", DefaultGas())
+    End Sub
+
     <Fact>
     Public Sub ContextMenuFollowsTheLevelAndTheRow()
         Open(UserLevel.Normal)
