@@ -621,6 +621,8 @@ Public Class frmPID
         Catch ex As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
     End Sub
 
@@ -907,6 +909,7 @@ Public Class frmPID
             Finally
                 'これだけ無条件で実行
                 'TMP.TMP削除
+                If sr IsNot Nothing Then sr.Close()
                 FileIO.FileSystem.DeleteFile("tmp.tmp")
             End Try
         Else
