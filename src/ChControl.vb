@@ -397,7 +397,7 @@ Public Class ChControl
                         End If
                     End If
                     '87 TWA
-                    sText = dev.cmdA7(Idx).R.Twa.Data
+                    sText = Trim(dev.cmdA7(Idx).R.Twa.Data)
                     If IsNumeric(sText) Then
                         If dev.cmdA7(Idx).R.Twa.RangeStr = "H" Then
                             .txtTWA.Text = GasValue(Str2Single(sText, dev.cmdGJ.R.Ch(Idx).Hi.Point), dev.cmdGJ.R.Ch(Idx).Hi.Point)
@@ -519,8 +519,8 @@ Public Class ChControl
                         .chkAltGas.Checked = False
                     End If
                 End If
-                .grpCh.Visible = IIf(dev.cmdGM.R.Ch(Idx) = 0, False, True)
-                .grpCh.Visible = IIf(dev.cmdGJ.R.Ch(Idx).GasName3 = "---", False, True)
+                ' A loaded channel that GM switches off is hidden, as is one without a gas ("---").
+                .grpCh.Visible = IIf((Not clear AndAlso dev.cmdGM.R.Ch(Idx) = 0) OrElse dev.cmdGJ.R.Ch(Idx).GasName3 = "---", False, True)
 
             End With
         Catch ex As Exception
@@ -838,8 +838,10 @@ Public Class ChControl
                 e.Cancel = True
             End If
         End If
-        ' Re-checks the warning/alarm order after either threshold changes.
-        If sender Is txtWarning Or sender Is txtAlarm Then
+        ' Re-checks the warning/alarm order after either threshold changes, when both are numbers;
+        ' check1st2nd would throw otherwise.
+        If (sender Is txtWarning Or sender Is txtAlarm) AndAlso _
+            IsNumeric(txtAlarm.Text) AndAlso IsNumeric(txtWarning.Text) Then
             check1st2nd()
         End If
 
@@ -1370,6 +1372,8 @@ Public Class ChControl
                 cmbLK.SelectedIndex = cmbLK.Tag
             End If
         Catch ex As Exception
+            g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbNewLine & ex.StackTrace)
+            MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "cmbLK", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             doNot = False
             g_MainForm.enableButton(True)

@@ -621,6 +621,8 @@ Public Class frmPID
         Catch ex As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
     End Sub
 
@@ -775,7 +777,7 @@ Public Class frmPID
                             value = Trim(Strings.Right(Format(changeValue, "0.00"), 5))
 
                         Else
-                            changeValue = CInt(value * 10) / 10
+                            changeValue = CInt(Math.Min(CDbl(value), PpmFs10) * 10) / 10
                             If changeValue > PpmFs10 Then changeValue = PpmFs10
                             value = Trim(Strings.Right(Format(changeValue, "0.0"), 5))
                         End If
@@ -907,6 +909,7 @@ Public Class frmPID
             Finally
                 'これだけ無条件で実行
                 'TMP.TMP削除
+                If sr IsNot Nothing Then sr.Close()
                 FileIO.FileSystem.DeleteFile("tmp.tmp")
             End Try
         Else
@@ -2182,7 +2185,7 @@ Public Class frmPID
                             SetDefSel(row)
                         End If
                     Else
-                        If strData(0) = ISOBUTYLENE Then
+                        If strData(3) = ISOBUTYLENE Then
                             SetDefSel(row)
                         End If
                     End If
