@@ -461,19 +461,23 @@ Partial Public Class frmMain
 
         enableButton(False)
 
+        ' A record that could not be copied from the screen is not written.
         If rdoR1.Checked Then
-            R1.disp2BufR1()
-            LAW(sender, e, 0)
-            ' GMRW runs whether or not LAW succeeded.
-            GMRW(0)
+            If R1.disp2BufR1() Then
+                LAW(sender, e, 0)
+                ' GMRW runs whether or not LAW succeeded.
+                GMRW(0)
+            End If
         ElseIf rdoR2.Checked Then
-            R2.disp2BufR2()
-            LAW(sender, e, 1)
-            GMRW(1)
+            If R2.disp2BufR2() Then
+                LAW(sender, e, 1)
+                GMRW(1)
+            End If
         ElseIf rdoR3.Checked Then
-            R3.disp2BufR2()
-            LAW(sender, e, 2)
-            GMRW(2)
+            If R3.disp2BufR2() Then
+                LAW(sender, e, 2)
+                GMRW(2)
+            End If
         End If
 
         enableButton(True)
@@ -539,14 +543,15 @@ Partial Public Class frmMain
                 Dim RloaderFile As String, Offset As Integer, fno As Integer
                 RloaderFile = CStr(sfdFile.FileName)
                 Offset = &H1
+                ' A record that could not be copied from the screen is not saved.
                 If rdoR1.Checked Then
-                    R1.disp2BufR1()
+                    If Not R1.disp2BufR1() Then Exit Sub
                     R1.LAWsetOxy()
                 ElseIf rdoR2.Checked Then
-                    R2.disp2BufR2()
+                    If Not R2.disp2BufR2() Then Exit Sub
                     R2.LAWsetTox()
                 Else
-                    R3.disp2BufR2()
+                    If Not R3.disp2BufR2() Then Exit Sub
                     R3.LAWsetTox()
                 End If
 

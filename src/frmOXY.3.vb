@@ -193,9 +193,10 @@ Partial Class frmOXY
     ''' on blank, non-numeric or out-of-range text, and the Catch then ends the copy there, logs the
     ''' error and shows it. Fields already assigned keep their new values and the rest keep their
     ''' old ones. Right after Buff2DispR1(True), only uc_spec_number is rewritten, to all spaces,
-    ''' before the blank gas combination text throws.
+    ''' before the blank gas combination text throws. The result is True only when every field was
+    ''' copied.
     ''' </summary>
-    Friend Sub disp2BufR1()
+    Friend Function disp2BufR1() As Boolean
 
         Dim ccnt = 1
         Dim i, j, k As Integer
@@ -302,13 +303,13 @@ Partial Class frmOXY
                 m_oxygen.st_curve.us_curve_voltage_data(k) = CUShort(dgvR1CalCurve.Item(1, k).Value)
                 m_oxygen.st_curve.us_curve_denst_data(k) = CUShort(dgvR1CalCurve.Item(2, k).Value)
             Next
-
+            disp2BufR1 = True
 
         Catch ex As Exception
             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "OXY", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-    End Sub
+    End Function
 
 End Class

@@ -17,15 +17,15 @@ Partial Public Class frmTOX
     ''' </summary>
     ''' <remarks></remarks>
     ''>======================================================================
-    Friend Sub disp2BufR2()
+    Friend Function disp2BufR2() As Boolean
         ' Copies every field and table on this screen into m_toxic in a fixed order. idx is the
         ' 1-based character position that the date loops share, so it is set back to 1 before each
         ' loop.
         Dim idx As Integer = 1
 
-        ' A failed conversion jumps to the Catch, which logs and shows the error. Values above the
-        ' failing field already hold the new input and values below keep their old contents, so the
-        ' record can end up half updated.
+        ' A failed conversion jumps to the Catch, which logs and shows the error, and the result stays
+        ' False. Values above the failing field already hold the new input and values below keep
+        ' their old contents, so the record can end up half updated.
         Try
             ': 1. CONTROLS_TOC
             m_toxic.uc_spec_number = System.Text.Encoding.ASCII.GetBytes(Mid(txtR2uc_spec_number.Text, 1, m_toxic.uc_spec_number.Length).PadRight(m_toxic.uc_spec_number.Length))
@@ -222,11 +222,12 @@ Partial Public Class frmTOX
                 m_toxic.st_cp_curve(1).ss_curve_voltage_data(idx14) = dgvR2CalCurveCPWE2.Item(1, idx14).Value
                 m_toxic.st_cp_curve(1).ss_curve_denst_data(idx14) = dgvR2CalCurveCPWE2.Item(2, idx14).Value
             Next
+            disp2BufR2 = True
         Catch ex As Exception
             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "TOX", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-    End Sub
+    End Function
 #End Region
 
 End Class

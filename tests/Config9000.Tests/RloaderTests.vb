@@ -102,6 +102,29 @@ Public Class RloaderTests
         End Using
     End Sub
 
+    ' A field that cannot be copied from the screen (blank here) is reported, and neither LA write
+    ' (R1) nor Write file (R2) goes on with the half-copied record.
+    <Fact>
+    Public Sub BlankFieldStopsLaWriteAndWriteFile()
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tox")
+        Using link As New Instrument(), d As New ConfigTests.Dialogs With {.FilePath = file}
+            Connect(link)
+            f.rdoR1.Checked = True
+            Run("btnLAR_Click")
+            R1.txtR1ul_1st_al_num.Text = ""
+            Run("btnLAW_Click")
+            f.rdoR2.Checked = True
+            Run("btnLAR_Click")
+            R2.txtR2ul_twa_al_num.Text = ""
+            Run("btnWriteFile_Click")
+            Dim failed As String = g_ClsAppMessage.GetMessage("Message000")
+            Assert.Equal({FormatMessage(g_ClsAppMessage.GetMessage("String17"), "R1", "", ""), failed, failed}, d.Texts)
+            Assert.DoesNotContain("LA,W", link.Log)
+            Assert.DoesNotContain("GM,W", link.Log)
+            Assert.False(IO.File.Exists(file))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub WriteFileThenReadFileRestoresTheRecord()
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tox")
@@ -198,21 +221,6 @@ Public Class RloaderLayoutTests
             f.txtR1uc_adj_dateSpan.Text = "991231235959"
             f.disp2BufR1()
             Assert.Equal(New Byte() {99, 12, 31, 23, 59, 59}, f.m_oxygen.st_span.st_span_date.uc_adj_date)
-        End Using
-    End Sub
-
-    ' A field that cannot be converted (blank here) ends the copy with the error shown.
-    <Fact>
-    Public Sub BlankFieldIsReported()
-        If g_ClsAppMessage Is Nothing Then g_ClsAppMessage = New General.AppMessage
-        g_AppLog = New General.AppLog
-        Using d As New ConfigTests.Dialogs, ox As New frmOXY("R1"), tox As New frmTOX("R2")
-            ox.initRedimOX(ox.m_oxygen)
-            tox.initRedimTOX(tox.m_toxic)
-            ox.disp2BufR1()
-            tox.disp2BufR2()
-            Dim failed As String = g_ClsAppMessage.GetMessage("Message000")
-            Assert.Equal({failed, failed}, d.Texts)
         End Using
     End Sub
 
