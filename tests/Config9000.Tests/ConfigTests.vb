@@ -160,39 +160,16 @@ Public Class ConfigTests
     ' without ETX, the test playing the instrument) is reported.
     <Fact>
     Public Sub GasSelectionReplyWithoutEtxIsReported()
-        Using d As New Dialogs, f As frmConfig = LoadedForm(), link As New Instrument(False),
-              port As New IO.FileStream(link.DeviceEnd, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite, 1)
-            SerialHost.SerialPatch.Apply()
-            g_AppLog = New General.AppLog
-            ' As frmMain's Load makes them: the main form first, then the PID form.
-            g_PIDForm = Nothing
-            Dim main As New frmMain()
-            g_MainForm = main
-            g_PIDForm = New frmPID("")
-            Instrument.PortSettings(main)
-            main.CreateControl()
-            g_PortName = link.PortName
-            Dim run As Action(Of String) = Sub(name) GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {New Object, EventArgs.Empty})
-            run("btnConnect_Click")
-            Dim answer As New Threading.Thread(
-                Sub()
-                    Dim request As New List(Of Byte)
-                    Do
-                        request.Add(CByte(port.ReadByte()))
-                    Loop Until request.Last() = 4
-                    Dim reply() As Byte = request.Take(5).Concat(Text.Encoding.ASCII.GetBytes("LK,W," & Chr(6) & "00" & Chr(4))).ToArray()
-                    port.Write(reply, 0, reply.Length)
-                End Sub)
-            answer.Start()
-            f.dev.setResponse("L9,R,3,0001,C3H8,PROPANE,,,,,0000ABE0,0000ABE0,0000ABE0,00", 0)
-            f.Buff2Disp(False)
-            f.ChControl4.cmbLK.SelectedIndex = 1
-            answer.Join()
-            Assert.Equal({Msg("String28"), Msg("Message000")}, d.Texts)
-            run("btnDisconnect_Click")
-            main.Dispose()
-            g_PIDForm.Dispose()
-            g_PIDForm = Nothing
+        Using p As New Program
+            p.Link.Unplug()
+            p.Link.Play(Function(t) Left(t, 5) & Chr(6) & "00" & Chr(4))
+            For Each r As String In Replies
+                p.Form.dev.setResponse(r, 0)
+            Next
+            p.Form.dev.setResponse("L9,R,3,0001,C3H8,PROPANE,,,,,0000ABE0,0000ABE0,0000ABE0,00", 0)
+            p.Form.Buff2Disp(False)
+            p.Form.ChControl4.cmbLK.SelectedIndex = 1
+            Assert.Equal({Msg("String28"), Msg("Message000")}, p.Dialogs.Texts)
         End Using
     End Sub
 
