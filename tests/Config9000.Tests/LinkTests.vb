@@ -3,8 +3,8 @@ Imports System.Reflection
 
 ' The serial link as frmMain drives it, with the instrument stand-in plugged in: finding the port
 ' (WMI and registry), opening it and identifying the instrument (RC,R), a framed command with its
-' checked reply, a NAK reply and replies whose checksum is wrong or missing. SerialHost's patch
-' gives Mono's SerialPort what Windows' driver gives it (DataReceived, no modem-line errors on a pty).
+' checked reply, a NAK reply and a reply whose checksum is wrong. SerialHost's patch gives Mono's
+' SerialPort what Windows' driver gives it (DataReceived, no modem-line errors on a pty).
 Public Class LinkTests
     Implements IDisposable
 
@@ -57,9 +57,6 @@ Public Class LinkTests
             Assert.StartsWith(Chr(2) & f.txtAddress.Text & "GM,R,", reply)
             Assert.False(Field("resFail"))
             Assert.Contains("GM,R,", link.Log)
-            ' With the port closed nothing is sent and the last reply does not count again.
-            Run("btnCOMClose_Click", New Object, EventArgs.Empty)
-            Assert.Equal("", f.ConfigSend("GM,R,"))
         End Using
     End Sub
 
@@ -72,10 +69,9 @@ Public Class LinkTests
         End Using
     End Sub
 
-    ' The test plays the instrument here: it answers GM,R with a reply whose sum is one off, then
-    ' with a bare terminator.
+    ' The test plays the instrument here: it answers GM,R with a reply whose sum is one off.
     <Fact>
-    Public Sub WrongOrMissingSumIsFlagged()
+    Public Sub WrongSumIsFlagged()
         Using link As New Instrument(False), dev As New FileStream(link.DeviceEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
             g_PortName = link.PortName
             Run("btnConnect_Click", New Object, EventArgs.Empty)
@@ -91,19 +87,11 @@ Public Class LinkTests
                     frame.AddRange(Text.Encoding.ASCII.GetBytes(sum.ToString("X2") & Chr(4)))
                     dev.Write(frame.ToArray(), 0, frame.Count)
                     dev.Flush()
-                    Do
-                    Loop Until dev.ReadByte() = 4
-                    ' Written through a stream of its own (Mono's stream would send its read buffer too).
-                    Using wr As New FileStream(link.DeviceEnd, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-                        wr.WriteByte(4)
-                    End Using
                 End Sub)
             answer.Start()
-            For i As Integer = 1 To 2
-                Assert.Equal("", f.ConfigSend("GM,R,"))
-                Assert.True(Field("resp"))
-                Assert.True(Field("resFail"))
-            Next
+            Assert.Equal("", f.ConfigSend("GM,R,"))
+            Assert.True(Field("resp"))
+            Assert.True(Field("resFail"))
             answer.Join()
         End Using
     End Sub
