@@ -2303,9 +2303,10 @@ Public Class frmPID
                             Next
 
                             ' g_SelectedPID, SelectF(j).rno and the favourites' Tags are compared
-                            ' with gasNum, the row id. If nothing matches, selGasNo stays 0
-                            ' and the first uploaded gas becomes the default.
-                            If gasNum = g_SelectedPID Then
+                            ' with gasNum, the row id. Until g_SelectedPID matches, the first
+                            ' uploaded gas (gasCnt 0) is the default, for LN and for the LS step
+                            ' of a port whose gas is not uploaded.
+                            If gasNum = g_SelectedPID OrElse (gasCnt = 0 AndAlso defaultgrpIdx = 0) Then
                                 defaultgrp = scode - &H41 + 2
                                 defaultgrpIdx = grpCnt(grpNum)
                                 selGasNo = gasCnt

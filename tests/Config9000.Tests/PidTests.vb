@@ -433,6 +433,18 @@ Public Class PidTests
         Assert.DoesNotContain("LN,R,", link.Log)
     End Sub
 
+    ' The default gas, which is also the port's gas, left out of the upload (and of the usual-gas
+    ' list): the first uploaded gas (1,3-Butadiene, under Z) stands in for it, for the port too.
+    <Fact>
+    Public Sub UploadWithoutTheDefaultGasTakesTheFirstUploadedOne()
+        Open(UserLevel.Normal, True)
+        Gas("Isobutylene").Cells(ColNumber.upload18).Value = False
+        p.gridUsual.Rows.RemoveAt(0)
+        Run(f, "btnUploadPID_Click", f.btnUploadPID, EventArgs.Empty)
+        Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_011"), said.Last())
+        Assert.Contains("LS,W,01,1B,0000", link.Log)
+    End Sub
+
     ' With no gas in the table no list is written after the erase: Upload reports the failure.
     <Fact>
     Public Sub UploadOfAnEmptyTableReportsTheFailure()
