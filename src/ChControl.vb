@@ -298,7 +298,7 @@ Public Class ChControl
                         ' User and maintenance logins never see the gas combo. It is still filled
                         ' so that toBuff can write back the stored selection.
                         If g_PasswordType = enumPasswordTypes.enumUser OrElse _
-                            g_PasswordType = enumPasswordTypes.enumMainte Then
+                            g_PasswordType = enumPasswordTypes.enumMaintenance Then
                         Else
                             .cmbLK.Visible = True
                             m_cmbLK_Visible = True

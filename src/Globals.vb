@@ -8,8 +8,6 @@ Public Enum UserLevel
     Normal = 1
     Seizo = 2
     SuperUser = 3
-    Manager = Seizo
-    Mente = SuperUser
 End Enum
 Friend Enum ColNumber As Integer
     Icon = 0
@@ -34,21 +32,4 @@ Friend Enum ColNumber As Integer
     ''' Not a column; values run on from Icon = 0, so Count is the column total, 18.
     ''' </summary>
     Count
-    Status1 = Icon
-    GasName2 = GasName
-    Formula3 = Formula
-    Factor6 = Factor
-    Molecular5 = MolecularWeight
-    ShortName8 = ShortName
-    ppbAlarm1_9 = ppb1stAlarm
-    ppbAlarm2_10 = ppb2ndAlarm
-    ppbStel_11 = ppbStel
-    ppbTwa_12 = ppbTwa
-    ppbAlarmtype_13 = ppbAlarmType
-    ppmAlarm1_14 = ppm1stAlarm
-    ppmAlarm2_15 = ppm2ndAlarm
-    ppmStel_16 = ppmStel
-    ppmTwa_17 = ppmTwa
-    ppmAlarmtype_18 = ppmAlarmType
-    upload18 = Upload
 End Enum

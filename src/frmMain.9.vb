@@ -274,7 +274,7 @@ CANCEL:
         g_Fails = ""
         g_ConfigForm.Buff2Disp(False)
         ' The CSV is written only for the factory and Seizo password types.
-        If g_PasswordType = enumPasswordTypes.enumFactory OrElse g_PasswordType = enumPasswordTypes.enumSeizo Then
+        If g_PasswordType = enumPasswordTypes.enumFactory OrElse g_PasswordType = enumPasswordTypes.enumTecnical Then
             g_ConfigForm.WriteCSV("Write")
         End If
         If g_FailsCmd <> "" Then

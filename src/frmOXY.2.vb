@@ -31,9 +31,9 @@ Partial Public Class frmOXY
         ' Only the KSSP and ADJUST_GAS_CONC levels enable the gas-combination field. Any other
         ' level, including one added to the enum later, leaves it disabled.
         Select Case g_PasswordType
-            Case enumPasswordTypes.KSSP
+            Case enumPasswordTypes.enumTecnical
                 Me.txtR1us_gas_comb.Enabled = True
-            Case enumPasswordTypes.ADJUST_GAS_CONC
+            Case enumPasswordTypes.enumFactory
                 Me.txtR1us_gas_comb.Enabled = True
             Case Else
                 Me.txtR1us_gas_comb.Enabled = False

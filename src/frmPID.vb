@@ -186,9 +186,9 @@ Public Class frmPID
         Dim row As DataGridViewRow = gridGasTable.Rows(index)
 
         ' Default Value
-        row.Cells(ColNumber.Factor6).Value = 1
-        row.Cells(ColNumber.ShortName8).Value = "VOC"
-        row.Cells(ColNumber.upload18).Value = True
+        row.Cells(ColNumber.Factor).Value = 1
+        row.Cells(ColNumber.ShortName).Value = "VOC"
+        row.Cells(ColNumber.Upload).Value = True
 
         Select Case g_eV
             Case "10.6 eV"
@@ -286,7 +286,7 @@ Public Class frmPID
         Else
             cancel = False
             If result = Windows.Forms.DialogResult.Yes Then
-                If nUserLevel >= UserLevel.Mente Then
+                If nUserLevel >= UserLevel.SuperUser Then
                     Select Case g_eV
                         Case "10.6 eV"
                             ' Save PIDlist.csv
@@ -331,11 +331,11 @@ Public Class frmPID
 
             ' Manager is read-only: favourites buttons, select-all, version and the context menu
             ' are all disabled.
-            If nUserLevel >= UserLevel.Mente Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 cntnRight.Panel1.Enabled = True
                 gridGasTable.AllowUserToAddRows = True
                 gridGasTable.AllowUserToDeleteRows = True
-            ElseIf nUserLevel >= UserLevel.Manager Then
+            ElseIf nUserLevel >= UserLevel.Seizo Then
                 cntnRight.Panel1.Enabled = False
                 gridGasTable.AllowUserToAddRows = False
                 gridGasTable.AllowUserToDeleteRows = False
@@ -372,7 +372,7 @@ Public Class frmPID
             ' Mente and above prefer the editable PIDlist.csv and fall back to the bundled
             ' default. Seizo always uses the bundled default. Other levels use their own
             ' PIDlist.pgl, which is copied from the default on first use.
-            If nUserLevel >= UserLevel.Mente Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 fname = g_ApplicationStartupPath & "\PIDlist.csv"
                 If Not (File.Exists(fname)) Then
                     fname = Application.StartupPath & "\PIDlistDef.pgl"
@@ -498,7 +498,7 @@ Public Class frmPID
             Dim swHTMLWrite As New StreamWriter(FS, System.Text.Encoding.Default)
             ' The header holds the default gas as its data line number in this file.
             For Each row As DataGridViewRow In gridGasTable.Rows
-                If Not IsEmptyRow(row) AndAlso (AllSave OrElse row.Cells(ColNumber.upload18).Value = True) Then
+                If Not IsEmptyRow(row) AndAlso (AllSave OrElse row.Cells(ColNumber.Upload).Value = True) Then
                     cnt += 1
                     If CType(row.Tag, stTag).id = defSelId Then SelectedPID = cnt
                 End If
@@ -509,24 +509,24 @@ Public Class frmPID
             For Each row As DataGridViewRow In gridGasTable.Rows
                 cnt += 1
                 If Not IsEmptyRow(row) Then
-                    If AllSave = True OrElse row.Cells(ColNumber.upload18).Value = True Then
-                        strData(0) = escComma(row.Cells(ColNumber.GasName2).Value)
-                        strData(1) = escComma(row.Cells(ColNumber.Formula3).Value)
-                        strData(2) = escComma(row.Cells(ColNumber.Factor6).Value)
-                        strData(3) = escComma(row.Cells(ColNumber.ShortName8).Value)
-                        strData(4) = escComma(row.Cells(ColNumber.ppbAlarm1_9).Value)
-                        strData(5) = escComma(row.Cells(ColNumber.ppbAlarm2_10).Value)
-                        strData(6) = escComma(row.Cells(ColNumber.ppbStel_11).Value)
-                        strData(7) = escComma(row.Cells(ColNumber.ppbTwa_12).Value)
-                        strData(8) = escComma(row.Cells(ColNumber.ppmAlarm1_14).Value)
-                        strData(9) = escComma(row.Cells(ColNumber.ppmAlarm2_15).Value)
-                        strData(10) = escComma(row.Cells(ColNumber.ppmStel_16).Value)
-                        strData(11) = escComma(row.Cells(ColNumber.ppmTwa_17).Value)
+                    If AllSave = True OrElse row.Cells(ColNumber.Upload).Value = True Then
+                        strData(0) = escComma(row.Cells(ColNumber.GasName).Value)
+                        strData(1) = escComma(row.Cells(ColNumber.Formula).Value)
+                        strData(2) = escComma(row.Cells(ColNumber.Factor).Value)
+                        strData(3) = escComma(row.Cells(ColNumber.ShortName).Value)
+                        strData(4) = escComma(row.Cells(ColNumber.ppb1stAlarm).Value)
+                        strData(5) = escComma(row.Cells(ColNumber.ppb2ndAlarm).Value)
+                        strData(6) = escComma(row.Cells(ColNumber.ppbStel).Value)
+                        strData(7) = escComma(row.Cells(ColNumber.ppbTwa).Value)
+                        strData(8) = escComma(row.Cells(ColNumber.ppm1stAlarm).Value)
+                        strData(9) = escComma(row.Cells(ColNumber.ppm2ndAlarm).Value)
+                        strData(10) = escComma(row.Cells(ColNumber.ppmStel).Value)
+                        strData(11) = escComma(row.Cells(ColNumber.ppmTwa).Value)
                         ' FindUsualItem is given the row id. Adding 1 turns its -1 into 0.
                         strData(12) = FindUsualItem(CType(row.Tag, stTag).id) + 1
-                        strData(13) = escComma(row.Cells(ColNumber.Molecular5).Value)
-                        strData(14) = escComma(row.Cells(ColNumber.ppbAlarmtype_13).Value)
-                        strData(15) = escComma(row.Cells(ColNumber.ppmAlarmtype_18).Value)
+                        strData(13) = escComma(row.Cells(ColNumber.MolecularWeight).Value)
+                        strData(14) = escComma(row.Cells(ColNumber.ppbAlarmType).Value)
+                        strData(15) = escComma(row.Cells(ColNumber.ppmAlarmType).Value)
                         swHTMLWrite.WriteLine(String.Join(",", strData))
                     End If
                 End If
@@ -598,7 +598,7 @@ Public Class frmPID
                 '
             ElseIf (InStr(cLine, CsvHeader2, CompareMethod.Binary) = 1) Then
                 ' Plain CSV files load only for Mente and above. Other levels get STRING_PID_005.
-                If nUserLevel >= UserLevel.Mente Then
+                If nUserLevel >= UserLevel.SuperUser Then
                     strData = mdlMain.SplitCsv(cLine)
                     '暗号化対象外
                     'VERSION 6.3.16
@@ -610,7 +610,7 @@ Public Class frmPID
                     MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_005"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             ElseIf cLine = CsvHeader Then
-                If nUserLevel >= UserLevel.Mente Then
+                If nUserLevel >= UserLevel.SuperUser Then
                     OpenFreeCsvFile(sr, cntLine)
                 Else
                     MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_005"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -636,7 +636,7 @@ Public Class frmPID
     Private Function IsEmptyRow(ByRef row As DataGridViewRow) As Boolean
         Try
             For Each c As DataGridViewCell In row.Cells
-                If c.ColumnIndex <> ColNumber.Status1 AndAlso c.ColumnIndex <> ColNumber.upload18 Then
+                If c.ColumnIndex <> ColNumber.Icon AndAlso c.ColumnIndex <> ColNumber.Upload Then
                     If CStr(c.Value) <> "" Then Return False
                 End If
             Next
@@ -657,7 +657,7 @@ Public Class frmPID
 
         ' 仮
         Select Case columnIndex
-            Case ColNumber.GasName2
+            Case ColNumber.GasName
                 ' ガス名
                 ' 必須
                 If value = "" Then
@@ -675,7 +675,7 @@ Public Class frmPID
                     End If
                 End If
 
-            Case ColNumber.Formula3
+            Case ColNumber.Formula
                 ' 化学式
                 If value = "" Then
                 ElseIf InNonAsciiChar(value) >= 0 Then
@@ -684,7 +684,7 @@ Public Class frmPID
                     retc = False
                 End If
 
-            Case ColNumber.Factor6
+            Case ColNumber.Factor
                 ' 補正係数
                 If Not IsNumeric(value) Then
                     retc = False
@@ -694,7 +694,7 @@ Public Class frmPID
                     retc = False
                 End If
 
-            Case ColNumber.ShortName8
+            Case ColNumber.ShortName
                 ' 略称
                 If Trim(CStr(value)) = "" Then
                     value = "VOC"
@@ -704,17 +704,17 @@ Public Class frmPID
                 End If
 
 
-            Case ColNumber.ppbStel_11, ColNumber.ppbTwa_12, ColNumber.ppbAlarm1_9, ColNumber.ppbAlarm2_10
+            Case ColNumber.ppbStel, ColNumber.ppbTwa, ColNumber.ppb1stAlarm, ColNumber.ppb2ndAlarm
                 ' ppb
                 If g_eV = "10.6 eV" Then
                     If CStr(value) = DisableVal Then
-                        If columnIndex = ColNumber.ppbAlarm1_9 _
-                        Or columnIndex = ColNumber.ppbAlarm2_10 Then
+                        If columnIndex = ColNumber.ppb1stAlarm _
+                        Or columnIndex = ColNumber.ppb2ndAlarm Then
                             retc = False
                         End If
                     ElseIf CStr(value) = "" Then
-                        If columnIndex = ColNumber.ppbAlarm1_9 _
-                        Or columnIndex = ColNumber.ppbAlarm2_10 Then
+                        If columnIndex = ColNumber.ppb1stAlarm _
+                        Or columnIndex = ColNumber.ppb2ndAlarm Then
                             retc = False
                         Else
                             value = DisableVal
@@ -739,16 +739,16 @@ Public Class frmPID
                 End If
 
 
-            Case ColNumber.ppmStel_16, ColNumber.ppmTwa_17, ColNumber.ppmAlarm1_14, ColNumber.ppmAlarm2_15
+            Case ColNumber.ppmStel, ColNumber.ppmTwa, ColNumber.ppm1stAlarm, ColNumber.ppm2ndAlarm
                 ' ppm
                 If CStr(value) = DisableVal Then
-                    If columnIndex = ColNumber.ppmAlarm1_14 _
-                    Or columnIndex = ColNumber.ppmAlarm2_15 Then
+                    If columnIndex = ColNumber.ppm1stAlarm _
+                    Or columnIndex = ColNumber.ppm2ndAlarm Then
                         retc = False
                     End If
                 ElseIf CStr(value) = "" Then
-                    If columnIndex = ColNumber.ppmAlarm1_14 _
-                    Or columnIndex = ColNumber.ppmAlarm2_15 Then
+                    If columnIndex = ColNumber.ppm1stAlarm _
+                    Or columnIndex = ColNumber.ppm2ndAlarm Then
                         retc = False
                     Else
                         value = DisableVal
@@ -797,7 +797,7 @@ Public Class frmPID
                     retc = False
                 End If
 
-            Case ColNumber.Molecular5
+            Case ColNumber.MolecularWeight
                 ' 分子量
 
         End Select
@@ -960,25 +960,25 @@ Public Class frmPID
                         'ADD 2007.9.25 管理
                         row = AddGridRow()
 
-                        row.Cells(ColNumber.GasName2).Value = Trim(strData(0))
-                        row.Cells(ColNumber.Formula3).Value = Trim(strData(1))
-                        row.Cells(ColNumber.Factor6).Value = Format(CSngComma(strData(2)), "0.00")
-                        row.Cells(ColNumber.ShortName8).Value = strData(3)
-                        row.Cells(ColNumber.ppbAlarm1_9).Value = strData(4)
-                        row.Cells(ColNumber.ppbAlarm2_10).Value = strData(5)
-                        row.Cells(ColNumber.ppbStel_11).Value = strData(6)
-                        row.Cells(ColNumber.ppbTwa_12).Value = strData(7)
-                        row.Cells(ColNumber.ppmAlarm1_14).Value = ppmFormat(strData(8))
-                        row.Cells(ColNumber.ppmAlarm2_15).Value = ppmFormat(strData(9))
-                        row.Cells(ColNumber.ppmStel_16).Value = ppmFormat(strData(10))
-                        row.Cells(ColNumber.ppmTwa_17).Value = ppmFormat(strData(11))
+                        row.Cells(ColNumber.GasName).Value = Trim(strData(0))
+                        row.Cells(ColNumber.Formula).Value = Trim(strData(1))
+                        row.Cells(ColNumber.Factor).Value = Format(CSngComma(strData(2)), "0.00")
+                        row.Cells(ColNumber.ShortName).Value = strData(3)
+                        row.Cells(ColNumber.ppb1stAlarm).Value = strData(4)
+                        row.Cells(ColNumber.ppb2ndAlarm).Value = strData(5)
+                        row.Cells(ColNumber.ppbStel).Value = strData(6)
+                        row.Cells(ColNumber.ppbTwa).Value = strData(7)
+                        row.Cells(ColNumber.ppm1stAlarm).Value = ppmFormat(strData(8))
+                        row.Cells(ColNumber.ppm2ndAlarm).Value = ppmFormat(strData(9))
+                        row.Cells(ColNumber.ppmStel).Value = ppmFormat(strData(10))
+                        row.Cells(ColNumber.ppmTwa).Value = ppmFormat(strData(11))
                         ' Field 12 is the favourites position, and the row id is stored in
                         ' that slot. A position above 30 throws and ends the load.
                         If CDbl(strData(12)) > 0 Then
                             UsualDown(CInt(CDbl(strData(12)) - 1)) = CType(row.Tag, stTag).id
                         End If
                         If strData.Length >= 14 AndAlso IsNumeric(strData(13)) Then
-                            row.Cells(ColNumber.Molecular5).Value = CSngComma(strData(13))
+                            row.Cells(ColNumber.MolecularWeight).Value = CSngComma(strData(13))
                         End If
 
                         If strData.Length = 14 Then
@@ -986,8 +986,8 @@ Public Class frmPID
                             InitAlarmType(row)
 
                         Else
-                            row.Cells(ColNumber.ppbAlarmtype_13).Value = strData(14)
-                            row.Cells(ColNumber.ppmAlarmtype_18).Value = strData(15)
+                            row.Cells(ColNumber.ppbAlarmType).Value = strData(14)
+                            row.Cells(ColNumber.ppmAlarmType).Value = strData(15)
                         End If
 
 
@@ -1018,7 +1018,7 @@ Public Class frmPID
             DispErrCnt() '999追加時のエラー処理
             ' Sorting happens only after UsualDown and g_SelectedPID have been taken from file
             ' order.
-            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName2), System.ComponentModel.ListSortDirection.Ascending)
+            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName), System.ComponentModel.ListSortDirection.Ascending)
         End Try
 
     End Sub
@@ -1060,44 +1060,44 @@ Public Class frmPID
 #Region "Set Alarm Values"
 
     Private Sub InitAlarmType(ByRef row As DataGridViewRow)
-        row.Cells(ColNumber.ppbAlarmtype_13).Value = "H-HH"
-        row.Cells(ColNumber.ppmAlarmtype_18).Value = "H-HH"
+        row.Cells(ColNumber.ppbAlarmType).Value = "H-HH"
+        row.Cells(ColNumber.ppmAlarmType).Value = "H-HH"
     End Sub
 
     Private Sub InitAlarmValue(ByRef row As DataGridViewRow)
 
-        row.Cells(ColNumber.ppbAlarm1_9).Value = 5000
-        row.Cells(ColNumber.ppbAlarm2_10).Value = 10000
-        row.Cells(ColNumber.ppbStel_11).Value = DisableVal
-        row.Cells(ColNumber.ppbTwa_12).Value = DisableVal
-        row.Cells(ColNumber.ppmAlarm1_14).Value = 400.0
-        row.Cells(ColNumber.ppmAlarm2_15).Value = 1000
-        row.Cells(ColNumber.ppmStel_16).Value = DisableVal
-        row.Cells(ColNumber.ppmTwa_17).Value = DisableVal
+        row.Cells(ColNumber.ppb1stAlarm).Value = 5000
+        row.Cells(ColNumber.ppb2ndAlarm).Value = 10000
+        row.Cells(ColNumber.ppbStel).Value = DisableVal
+        row.Cells(ColNumber.ppbTwa).Value = DisableVal
+        row.Cells(ColNumber.ppm1stAlarm).Value = 400.0
+        row.Cells(ColNumber.ppm2ndAlarm).Value = 1000
+        row.Cells(ColNumber.ppmStel).Value = DisableVal
+        row.Cells(ColNumber.ppmTwa).Value = DisableVal
 
     End Sub
     Private Sub InitAlarmValue_10eV(ByRef row As DataGridViewRow)
 
-        row.Cells(ColNumber.ppbAlarm1_9).Value = DisableVal
-        row.Cells(ColNumber.ppbAlarm2_10).Value = DisableVal
-        row.Cells(ColNumber.ppbStel_11).Value = DisableVal
-        row.Cells(ColNumber.ppbTwa_12).Value = DisableVal
-        row.Cells(ColNumber.ppmAlarm1_14).Value = 5.0
-        row.Cells(ColNumber.ppmAlarm2_15).Value = 10.0
-        row.Cells(ColNumber.ppmStel_16).Value = DisableVal
-        row.Cells(ColNumber.ppmTwa_17).Value = DisableVal
+        row.Cells(ColNumber.ppb1stAlarm).Value = DisableVal
+        row.Cells(ColNumber.ppb2ndAlarm).Value = DisableVal
+        row.Cells(ColNumber.ppbStel).Value = DisableVal
+        row.Cells(ColNumber.ppbTwa).Value = DisableVal
+        row.Cells(ColNumber.ppm1stAlarm).Value = 5.0
+        row.Cells(ColNumber.ppm2ndAlarm).Value = 10.0
+        row.Cells(ColNumber.ppmStel).Value = DisableVal
+        row.Cells(ColNumber.ppmTwa).Value = DisableVal
 
     End Sub
     Private Sub InitAlarmValue_11eV(ByRef row As DataGridViewRow)
 
-        row.Cells(ColNumber.ppbAlarm1_9).Value = DisableVal
-        row.Cells(ColNumber.ppbAlarm2_10).Value = DisableVal
-        row.Cells(ColNumber.ppbStel_11).Value = DisableVal
-        row.Cells(ColNumber.ppbTwa_12).Value = DisableVal
-        row.Cells(ColNumber.ppmAlarm1_14).Value = 400
-        row.Cells(ColNumber.ppmAlarm2_15).Value = 1000
-        row.Cells(ColNumber.ppmStel_16).Value = DisableVal
-        row.Cells(ColNumber.ppmTwa_17).Value = DisableVal
+        row.Cells(ColNumber.ppb1stAlarm).Value = DisableVal
+        row.Cells(ColNumber.ppb2ndAlarm).Value = DisableVal
+        row.Cells(ColNumber.ppbStel).Value = DisableVal
+        row.Cells(ColNumber.ppbTwa).Value = DisableVal
+        row.Cells(ColNumber.ppm1stAlarm).Value = 400
+        row.Cells(ColNumber.ppm2ndAlarm).Value = 1000
+        row.Cells(ColNumber.ppmStel).Value = DisableVal
+        row.Cells(ColNumber.ppmTwa).Value = DisableVal
 
     End Sub
 #End Region
@@ -1115,7 +1115,7 @@ Public Class frmPID
             gridRowFormatting(gridGasTable.Rows(index))
         End If
         gridRowFormatting(row)
-        row.Cells(ColNumber.upload18).Value = True
+        row.Cells(ColNumber.Upload).Value = True
         g_SelectedPID = CInt(defSelId)
     End Sub
 
@@ -1131,7 +1131,7 @@ Public Class frmPID
             gridRowFormatting(gridGasTable.Rows(index))
         End If
         gridRowFormatting(row)
-        row.Cells(ColNumber.upload18).Value = True
+        row.Cells(ColNumber.Upload).Value = True
     End Sub
 
     ''' <summary>
@@ -1168,9 +1168,9 @@ Public Class frmPID
                     strData = mdlMain.SplitCsv(cLine)
                     If strData.Length = 4 And strData(0) <> "" Then
                         row = AddGridRow()
-                        row.Cells(ColNumber.GasName2).Value = strData(0)
-                        row.Cells(ColNumber.Formula3).Value = strData(1)
-                        row.Cells(ColNumber.Factor6).Value = strData(3)
+                        row.Cells(ColNumber.GasName).Value = strData(0)
+                        row.Cells(ColNumber.Formula).Value = strData(1)
+                        row.Cells(ColNumber.Factor).Value = strData(3)
                         work = CType(row.Tag, stTag)
                         work.valid = CheckValues(row)
                         row.Tag = work
@@ -1185,14 +1185,14 @@ Public Class frmPID
             End While
             If Not isDefIsobutylene Then
                 row = AddGridRow()
-                row.Cells(ColNumber.GasName2).Value = ISOBUTYLENE
-                row.Cells(ColNumber.Formula3).Value = "C4H8"
+                row.Cells(ColNumber.GasName).Value = ISOBUTYLENE
+                row.Cells(ColNumber.Formula).Value = "C4H8"
                 SetDefSel(row)
             End If
             StreamReader.Close()
             DispItemCnt()
             DispErrCnt() '999追加時のエラー処理
-            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName2), System.ComponentModel.ListSortDirection.Ascending)
+            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName), System.ComponentModel.ListSortDirection.Ascending)
         Catch ex As Exception
             g_AppLog.WriteLine(AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1222,7 +1222,7 @@ Public Class frmPID
 #Region "gridGasTable"
 
     Private Sub gridGasTable_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles gridGasTable.RowsAdded
-        gridGasTable(ColNumber.Status1, e.RowIndex).Value = My.Resources.Empty '行の追加
+        gridGasTable(ColNumber.Icon, e.RowIndex).Value = My.Resources.Empty '行の追加
         EnableControls()
     End Sub
 
@@ -1233,12 +1233,12 @@ Public Class frmPID
     Private Function gridCellFormatting(ByRef cell As DataGridViewCell) As Boolean
         Dim rgb As Color
         Select Case cell.ColumnIndex
-            Case ColNumber.ppbAlarm1_9, ColNumber.ppbAlarm2_10, ColNumber.ppbStel_11, ColNumber.ppbTwa_12, ColNumber.ppbAlarmtype_13
+            Case ColNumber.ppb1stAlarm, ColNumber.ppb2ndAlarm, ColNumber.ppbStel, ColNumber.ppbTwa, ColNumber.ppbAlarmType
                 rgb = Color.FromArgb(208, 255, 255)
                 cell.Style.BackColor = rgb
                 Return True
 
-            Case ColNumber.ppmAlarm1_14, ColNumber.ppmAlarm2_15, ColNumber.ppmStel_16, ColNumber.ppmTwa_17, ColNumber.ppmAlarmtype_18
+            Case ColNumber.ppm1stAlarm, ColNumber.ppm2ndAlarm, ColNumber.ppmStel, ColNumber.ppmTwa, ColNumber.ppmAlarmType
                 rgb = Color.FromArgb(255, 255, 208)
                 cell.Style.BackColor = rgb
                 Return True
@@ -1329,7 +1329,7 @@ Public Class frmPID
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
 
         For Each row As DataGridViewRow In Me.gridGasTable.SelectedRows
-            If Trim(row.Cells(ColNumber.GasName2).Value) = "" Then
+            If Trim(row.Cells(ColNumber.GasName).Value) = "" Then
             Else
 
                 Dim work As stTag = CType(row.Tag, stTag)
@@ -1343,7 +1343,7 @@ Public Class frmPID
                     urow.Tag = work.id
                     row.Cells(17).Value = True
                 Else
-                    MessageBox.Show(row.Cells(ColNumber.GasName2).Value & " " & g_ClsAppMessage.GetMessage("STRING_PID_016"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show(row.Cells(ColNumber.GasName).Value & " " & g_ClsAppMessage.GetMessage("STRING_PID_016"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             End If
         Next
@@ -1478,7 +1478,7 @@ Public Class frmPID
                 ' kept and the edit mark is inserted.
                 Me.Text = TitleStr & " - " & IIf(g_edit_sts = True, g_ClsAppMessage.GetMessage("STRING_PID_024"), "") & " " & Mid(Me.Text, InStr(Me.Text, " - ") + 4)
             End If
-            Dim cby As String = CStr(gridGasTable.Rows(editRowIndex).Cells(ColNumber.GasName2).Value)
+            Dim cby As String = CStr(gridGasTable.Rows(editRowIndex).Cells(ColNumber.GasName).Value)
             Dim new_row As DataGridViewRow
             ' A row with an empty name is the add row, so the edited values go into a newly
             ' appended row. A named row is overwritten, and its favourites copy is updated as
@@ -1494,7 +1494,7 @@ Public Class frmPID
                 Dim row As DataGridViewRow = gridGasTable.Rows(editRowIndex)
                 row.SetValues(rowGasValues)
                 CheckValues(row)
-                rowGasValues(0) = row.Cells(ColNumber.Status1).Value
+                rowGasValues(0) = row.Cells(ColNumber.Icon).Value
                 Dim work As stTag = CType(row.Tag, stTag)
                 Dim index As Integer = FindUsualItem(work.id)
                 If index >= 0 Then
@@ -1519,7 +1519,7 @@ Public Class frmPID
 
         Dim i As Integer
 
-        If nUserLevel < UserLevel.Mente Then
+        If nUserLevel < UserLevel.SuperUser Then
             ContextMenuStrip1.Items("mnuDelete").Enabled = False
         End If
 
@@ -1539,7 +1539,7 @@ Public Class frmPID
                 ContextMenuStrip1.Items("mnuSelectF2").Enabled = False
                 ContextMenuStrip1.Items("mnuSelectF3").Enabled = False
             Else
-                ContextMenuStrip1.Items("mnuDelete").Enabled = nUserLevel >= UserLevel.Mente
+                ContextMenuStrip1.Items("mnuDelete").Enabled = nUserLevel >= UserLevel.SuperUser
                 ContextMenuStrip1.Items("mnuDefault").Enabled = True
                 Dim work As stTag = CType(gridGasTable.SelectedRows(0).Tag, stTag)
                 If g_SelectedPID = work.id Then
@@ -1594,13 +1594,13 @@ Public Class frmPID
 
         ' With Mente and above AllowUserToAddRows is on, so the last row is the grid's new-row
         ' placeholder and is never deleted.
-        If nUserLevel >= UserLevel.Mente And gridGasTable.CurrentRow.Index = gridGasTable.RowCount - 1 Then
+        If nUserLevel >= UserLevel.SuperUser And gridGasTable.CurrentRow.Index = gridGasTable.RowCount - 1 Then
             Exit Sub
         End If
 
         If MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_004"), "PID", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
             For Each row As DataGridViewRow In gridGasTable.SelectedRows
-                If nUserLevel >= UserLevel.Mente And row.Index = gridGasTable.RowCount - 1 Then
+                If nUserLevel >= UserLevel.SuperUser And row.Index = gridGasTable.RowCount - 1 Then
                 Else
                     Dim work As stTag = CType(row.Tag, stTag)
                     If row.Cells(0).Value Is WarningIcon Then
@@ -1731,7 +1731,7 @@ Public Class frmPID
         Dim work As stTag
         Dim findx As Integer
         If e.RowIndex >= 0 Then
-            If e.ColumnIndex = ColNumber.upload18 Then
+            If e.ColumnIndex = ColNumber.Upload Then
                 If nUserLevel = UserLevel.Seizo Then
                     Exit Sub
                 End If
@@ -1745,7 +1745,7 @@ Public Class frmPID
                     work = CType(gridGasTable.Rows(e.RowIndex).Tag, stTag)
                     If g_SelectedPID <> work.id Then
 
-                        If gridGasTable(ColNumber.GasName2, e.RowIndex).Value <> ISOBUTYLENE Then
+                        If gridGasTable(ColNumber.GasName, e.RowIndex).Value <> ISOBUTYLENE Then
                             findx = FindUsualItem(work.id)
                             If findx >= 0 Then
                                 MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_026"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -1785,7 +1785,7 @@ Public Class frmPID
             Dim work As stTag = CType(row.Tag, stTag)
             Dim findx As Integer = FindUsualItem(work.id)
             If findx < 0 Then
-                If row.Cells(ColNumber.GasName2).Value <> ISOBUTYLENE Then
+                If row.Cells(ColNumber.GasName).Value <> ISOBUTYLENE Then
                     If g_SelectedPID <> work.id Then
                         If Not (work.id = SelectF(0).rno OrElse work.id = SelectF(1).rno OrElse work.id = SelectF(2).rno) Then
                             skip = True
@@ -1796,7 +1796,7 @@ Public Class frmPID
             ' Checking ticks every row. Unchecking clears only rows that are not favourites,
             ' Isobutylene, the default gas or a port selection.
             If stat OrElse skip Then
-                row.Cells(ColNumber.upload18).Value = stat
+                row.Cells(ColNumber.Upload).Value = stat
             End If
         Next
         If stat = False Then
@@ -1843,7 +1843,7 @@ Public Class frmPID
 
         If g_eV = "10.0 eV" Then
             dev.eV_idx = 1
-            If nUserLevel >= UserLevel.Mente Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 fname = g_ApplicationStartupPath & "\PIDlistX.csv"
                 If Not File.Exists(fname) Then
                     fname = Application.StartupPath & "\PIDlistDef.pxl"
@@ -1858,7 +1858,7 @@ Public Class frmPID
             End If
         ElseIf g_eV = "10.6 eV" Then
             dev.eV_idx = 0
-            If nUserLevel >= UserLevel.Mente Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 fname = g_ApplicationStartupPath & "\PIDlist.csv"
                 If Not File.Exists(fname) Then
                     fname = Application.StartupPath & "\PIDlistDef.pgl"
@@ -1873,7 +1873,7 @@ Public Class frmPID
             End If
         Else
             dev.eV_idx = 2
-            If nUserLevel >= UserLevel.Mente Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 fname = g_ApplicationStartupPath & "\PIDlistU.csv"
                 If Not File.Exists(fname) Then
                     fname = Application.StartupPath & "\PIDlistDef.pul"
@@ -2233,7 +2233,7 @@ Public Class frmPID
         Finally
             DispItemCnt()
             DispErrCnt() '999追加時のエラー処理
-            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName2), System.ComponentModel.ListSortDirection.Ascending)
+            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName), System.ComponentModel.ListSortDirection.Ascending)
         End Try
 
     End Sub
@@ -2267,7 +2267,7 @@ Public Class frmPID
 
             ' The list is sent in sorted name order. gasNum and gasCnt below count positions in
             ' this order, and the LI array at the end is built in the same order.
-            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName2), System.ComponentModel.ListSortDirection.Ascending)
+            gridGasTable.Sort(gridGasTable.Columns(ColNumber.GasName), System.ComponentModel.ListSortDirection.Ascending)
             For i = 0 To maxGrpCnt - 1 ' 26
                 grpCode(i) = " "c
             Next
@@ -2288,8 +2288,8 @@ Public Class frmPID
                     ' which is the index into the LI array.
                     gasNum = CType(row.Tag, stTag).id
 
-                    If CheckValues(row, False) And row.Cells(ColNumber.upload18).Value = True Then
-                        Dim ch As Char = CStr(row.Cells(ColNumber.GasName2).Value)(0)
+                    If CheckValues(row, False) And row.Cells(ColNumber.Upload).Value = True Then
+                        Dim ch As Char = CStr(row.Cells(ColNumber.GasName).Value)(0)
                         If ch = grpCode(grpNum) Or ((scode = &H5A) And (Not IsAlphabet(ch))) Then
                             grpCnt(grpNum) += 1
                             For j = 0 To 2
@@ -2397,22 +2397,22 @@ Public Class frmPID
             Next
 
             For Each row As DataGridViewRow In gridGasTable.Rows
-                If CheckValues(row, False) And row.Cells(ColNumber.upload18).Value = True Then
+                If CheckValues(row, False) And row.Cells(ColNumber.Upload).Value = True Then
 
                     ReDim Preserve grps.R.Ary(ungrpCnt)
 
                     ' The factor is sent as 4 hex digits of factor × 100, rounded: 1.25 → 125 →
                     ' "007D". CheckCellValue keeps factor × 100 at or below 65530, so it fits.
-                    Dim factorCnt As Integer = Convert.ToInt32(Decimal.Round(CDec(CDbl(row.Cells(ColNumber.Factor6).Value) * 100)))
+                    Dim factorCnt As Integer = Convert.ToInt32(Decimal.Round(CDec(CDbl(row.Cells(ColNumber.Factor).Value) * 100)))
                     str = factorCnt.ToString("X4") & ","
 
                     ' 書き込み
-                    str &= Mid(CStr(row.Cells(ColNumber.Formula3).Value).PadRight(10), 1, 10) & ","
-                    str &= Mid(CStr(row.Cells(ColNumber.ShortName8).Value).PadRight(3), 1, 3) & ","
-                    str &= Mid(CStr(row.Cells(ColNumber.GasName2).Value).PadRight(48), 1, 48) & ","
+                    str &= Mid(CStr(row.Cells(ColNumber.Formula).Value).PadRight(10), 1, 10) & ","
+                    str &= Mid(CStr(row.Cells(ColNumber.ShortName).Value).PadRight(3), 1, 3) & ","
+                    str &= Mid(CStr(row.Cells(ColNumber.GasName).Value).PadRight(48), 1, 48) & ","
                     ' Molecular weight is multiplied by 1000 and sent as a 4-byte float in
                     ' big-endian hex: 1.0 → 1000.0 → "447A0000".
-                    Dim f As Single = mdlMain.ValidFloat(row.Cells(ColNumber.Molecular5).Value * 1000.0)
+                    Dim f As Single = mdlMain.ValidFloat(row.Cells(ColNumber.MolecularWeight).Value * 1000.0)
                     Dim dt() As Byte = BitConverter.GetBytes(f)
                     Array.Reverse(dt) 'リトルエンディアンからビッグエンディアンへ
                     str &= BitConverter.ToString(dt).Replace("-", "") & ","
@@ -2420,15 +2420,15 @@ Public Class frmPID
                     'ここから流し込む
                     ' ppb
                     'ppb=PPB Alarm1
-                    str &= valuePIDppb(row.Cells(ColNumber.ppbAlarm1_9).Value) & ","
+                    str &= valuePIDppb(row.Cells(ColNumber.ppb1stAlarm).Value) & ","
                     'ppb=PPB Alarm2
-                    str &= valuePIDppb(row.Cells(ColNumber.ppbAlarm2_10).Value) & ","
+                    str &= valuePIDppb(row.Cells(ColNumber.ppb2ndAlarm).Value) & ","
                     'ppb=PPB Stel
-                    str &= valuePIDppb(row.Cells(ColNumber.ppbStel_11).Value) & ","
+                    str &= valuePIDppb(row.Cells(ColNumber.ppbStel).Value) & ","
                     'ppb=PPB Twa
-                    str &= valuePIDppb(row.Cells(ColNumber.ppbTwa_12).Value) & ","
+                    str &= valuePIDppb(row.Cells(ColNumber.ppbTwa).Value) & ","
 
-                    Dim w As Object = row.Cells(ColNumber.ppbAlarmtype_13).Value
+                    Dim w As Object = row.Cells(ColNumber.ppbAlarmType).Value
 
                     ' The alarm type codes are H-HH → 0, L-LL → 1, L-H → 2, and Buff2Disp maps
                     ' them back. Only these three texts produce a code.
@@ -2441,13 +2441,13 @@ Public Class frmPID
                     End If
 
                     ' PPM
-                    str &= valuePID(row.Cells(ColNumber.ppmAlarm1_14).Value) & ","
+                    str &= valuePID(row.Cells(ColNumber.ppm1stAlarm).Value) & ","
 
-                    str &= valuePID(row.Cells(ColNumber.ppmAlarm2_15).Value) & ","
-                    str &= valuePID(row.Cells(ColNumber.ppmStel_16).Value) & ","
-                    str &= valuePID(row.Cells(ColNumber.ppmTwa_17).Value) & ","
+                    str &= valuePID(row.Cells(ColNumber.ppm2ndAlarm).Value) & ","
+                    str &= valuePID(row.Cells(ColNumber.ppmStel).Value) & ","
+                    str &= valuePID(row.Cells(ColNumber.ppmTwa).Value) & ","
 
-                    Dim w2 As Object = row.Cells(ColNumber.ppmAlarmtype_18).Value
+                    Dim w2 As Object = row.Cells(ColNumber.ppmAlarmType).Value
                     If w2 = "H-HH" Then
                         str &= "0"
                     ElseIf w2 = "L-LL" Then

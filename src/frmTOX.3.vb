@@ -42,9 +42,9 @@ Partial Public Class frmTOX
 
 
         Select Case g_PasswordType
-            Case enumPasswordTypes.PasswordTsm
+            Case enumPasswordTypes.enumTecnical
                 txtR2us_gas_comb.Enabled = True
-            Case enumPasswordTypes.PasswordTeamViewer
+            Case enumPasswordTypes.enumFactory
                 txtR2us_gas_comb.Enabled = True
             ' Any password type not listed above, including enum members added later, falls here
             ' and disables the field. A new type must be added as its own Case to get edit access.

@@ -361,12 +361,6 @@ Public Enum enumPasswordTypes
     enumGasSelect = 2
     enumTecnical = 3
     enumFactory = 4
-    enumMainte = enumMaintenance
-    enumSeizo = enumTecnical
-    KSSP = enumTecnical
-    PasswordTsm = enumTecnical
-    ADJUST_GAS_CONC = enumFactory
-    PasswordTeamViewer = enumFactory
 End Enum
 
 ''' <summary>

@@ -84,7 +84,7 @@ Public Class PidTests
             ' GM as the instrument reports it when no PID port is on (checkPID reads it at Load).
             dev.setResponse("GM,R,111000", 0)
         End If
-        If level >= UserLevel.Mente Then
+        If level >= UserLevel.SuperUser Then
             ' Factory's working list (PIDlist.csv), as a Caution save leaves it: the default list.
             Using d As New frmPID("")
                 d.DecryptFile(Path.Combine(dir, "PIDlist.pgl"), Path.Combine(dir, "PIDlist.csv"), cryptPassword)
@@ -438,7 +438,7 @@ Public Class PidTests
     <Fact>
     Public Sub UploadWithoutTheDefaultGasTakesTheFirstUploadedOne()
         Open(UserLevel.Normal, True)
-        Gas("Isobutylene").Cells(ColNumber.upload18).Value = False
+        Gas("Isobutylene").Cells(ColNumber.Upload).Value = False
         p.gridUsual.Rows.RemoveAt(0)
         Run(f, "btnUploadPID_Click", f.btnUploadPID, EventArgs.Empty)
         Assert.Equal(g_ClsAppMessage.GetMessage("STRING_PID_011"), said.Last())
