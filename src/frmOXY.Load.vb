@@ -16,7 +16,7 @@ Partial Public Class frmOXY
         Text = R
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmOXY_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             ' The arrays are sized before the password check, and the check runs even if sizing
             ' failed.
@@ -81,7 +81,7 @@ Partial Public Class frmOXY
             ReDim oxy.uc_dummy(1)
 
         Catch ex As Exception
-            ' A failure here is logged and shown, then control returns to Form1_Load, so
+            ' A failure here is logged and shown, then control returns to frmOXY_Load, so
             ' PasswordCaseSettings still runs.
             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, ex.Message & vbCrLf & ex.StackTrace)
             MessageBox.Show(g_ClsAppMessage.GetMessage("Message000"), "OXY", MessageBoxButtons.OK, MessageBoxIcon.Error)

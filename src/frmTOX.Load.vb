@@ -13,7 +13,7 @@ Partial Public Class frmTOX
     End Sub
 
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmTOX_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Any exception in these steps is caught and dropped, and the form still opens. Steps
         ' after the failing one do not run, so if initRedimTOX throws, neither the password rule
         ' nor the tab removal is applied.
