@@ -72,7 +72,7 @@ Partial Public Class frmTOX
             ' Each byte takes the next two characters. For example, "240315" into a 3-byte array
             ' gives 24, 3, 15. The text must hold at least twice as many digits as the array has
             ' bytes. Past the end, Mid returns "", and converting that to Byte throws.
-            For idx1 As Integer = 0 To CType(m_toxic.st_air.st_air_date.uc_adj_date.Length - 1, Integer)
+            For idx1 As Integer = 0 To m_toxic.st_air.st_air_date.uc_adj_date.Length - 1
                 m_toxic.st_air.st_air_date.uc_adj_date(idx1) = CType(Mid(txtR2uc_adj_dateAir.Text, idx, 2), Byte)
                 idx = idx + 2
             Next
@@ -93,7 +93,7 @@ Partial Public Class frmTOX
             m_toxic.st_span.uc_span_rev = txtR2uc_span_rev.Text
             ' Reset so the span date starts at the first character of its own text box.
             idx = 1
-            For idx2 As Integer = 0 To CType(m_toxic.st_span.st_span_date.uc_adj_date.Length - 1, Integer)
+            For idx2 As Integer = 0 To m_toxic.st_span.st_span_date.uc_adj_date.Length - 1
                 m_toxic.st_span.st_span_date.uc_adj_date(idx2) = CType(Mid(txtR2uc_adj_dateSpan.Text, idx, 2), Byte)
                 idx = idx + 2
             Next
@@ -102,7 +102,7 @@ Partial Public Class frmTOX
 
             ': 3. CONTROLS_BUMP
             idx = 1
-            For idx3 As Integer = 0 To CType(m_toxic.st_bump.st_bump_date.uc_adj_date.Length - 1, Integer)
+            For idx3 As Integer = 0 To m_toxic.st_bump.st_bump_date.uc_adj_date.Length - 1
                 m_toxic.st_bump.st_bump_date.uc_adj_date(idx3) = CType(Mid(txtR2uc_adj_dateBump.Text, idx, 2), Byte)
                 idx = idx + 2
             Next
@@ -157,7 +157,7 @@ Partial Public Class frmTOX
             ' Reset because the span and bump loops above have moved idx.
             idx = 1
             ' st_air_dateをコピー
-            For idx7 As Integer = 0 To CType(m_toxic.st_cp_h2_air.st_air_date.uc_adj_date.Length - 1, Integer)
+            For idx7 As Integer = 0 To m_toxic.st_cp_h2_air.st_air_date.uc_adj_date.Length - 1
                 m_toxic.st_cp_h2_air.st_air_date.uc_adj_date(idx7) = CType(Mid(txtR2uc_adj_dateAirCP.Text, idx, 2), Byte)
                 idx = idx + 2
             Next
@@ -177,7 +177,7 @@ Partial Public Class frmTOX
             ' Reset so the CP span date starts at the first character of its own text box.
             idx = 1
             ' st_span_dateをコピー
-            For idx8 As Integer = 0 To CType(m_toxic.st_cp_h2_span.st_span_date.uc_adj_date.Length - 1, Integer)
+            For idx8 As Integer = 0 To m_toxic.st_cp_h2_span.st_span_date.uc_adj_date.Length - 1
                 m_toxic.st_cp_h2_span.st_span_date.uc_adj_date(idx8) = CType(Mid(txtR2uc_adj_dateSpanCP.Text, idx, 2), Byte)
                 idx = idx + 2
             Next
