@@ -80,7 +80,7 @@ Partial Class frmOXY
 
                 ' The temperature compensation grid is fixed at five rows. fl_temp_span_data must
                 ' hold at least five entries.
-                dgvR1TempComp.RowCount = 5
+                dgvR1TempComp.RowCount = CONTROLESROXYGEN_SPAN_TEMP_TABLE_NUM
                 For i = 0 To 4
                     ' Column 0 shows a row number counted from 1, so the row at index 0 shows 1.
                     ' Only column 1 carries data.
@@ -169,7 +169,7 @@ Partial Class frmOXY
                 txtR1ul_adj_beforeBump.Text = CStr(m_oxygen.st_bump.st_bump_date.ul_adj_before)
                 txtR1ul_adj_afterBump.Text = CStr(m_oxygen.st_bump.st_bump_date.ul_adj_after)
 
-                dgvR1TempComp.RowCount = 5
+                dgvR1TempComp.RowCount = CONTROLESROXYGEN_SPAN_TEMP_TABLE_NUM
                 For k = 0 To 4
                     dgvR1TempComp.Item(0, k).Value = k + 1
                     dgvR1TempComp.Item(1, k).Value = m_oxygen.st_temp.fl_temp_span_data(k)

@@ -111,7 +111,7 @@ Partial Public Class frmTOX
 
         '------Zero Temp-----
         '  setting row count
-        dgvR2TempCompZero.RowCount = 5
+        dgvR2TempCompZero.RowCount = CONTROLESRTOXIC_ZERO_TEMP_TABLE_NUM
 
         For ss = 0 To 4
           ' The row label is one-based, so row index 0 shows 1.
@@ -120,7 +120,7 @@ Partial Public Class frmTOX
         Next
 
         '------Span Temp-----
-        dgvR2TempCompSpan.RowCount = 5
+        dgvR2TempCompSpan.RowCount = CONTROLESRTOXIC_SPAN_TEMP_TABLE_NUM
         For ss = 0 To 4
           dgvR2TempCompSpan.Item(0, ss).Value = ss + 1
           dgvR2TempCompSpan.Item(1, ss).Value = ""
@@ -207,7 +207,7 @@ Partial Public Class frmTOX
         Next
 
         '------Span Temp-----
-        dgvR2TempCompCPSpan.RowCount = 5
+        dgvR2TempCompCPSpan.RowCount = CONTROLESRTOXIC_CP_SPAN_TEMP_TABLE_NUM
         dgvR2TempCompCPSpan.ColumnCount = 5
 
         ' Column 0 gets the same row number again on each pass of m, while columns 1 to 4 are
@@ -320,7 +320,7 @@ Partial Public Class frmTOX
 
         '------Zero Temp-----
         '  setting row count
-        dgvR2TempCompZero.RowCount = 5
+        dgvR2TempCompZero.RowCount = CONTROLESRTOXIC_ZERO_TEMP_TABLE_NUM
 
         ' fl_temp_zero_data must hold at least 5 entries. Otherwise the Catch ends the fill here
         ' and every later control keeps its old value.
@@ -330,7 +330,7 @@ Partial Public Class frmTOX
         Next
 
         '------Span Temp-----
-        dgvR2TempCompSpan.RowCount = 5
+        dgvR2TempCompSpan.RowCount = CONTROLESRTOXIC_SPAN_TEMP_TABLE_NUM
         For ss = 0 To 4
           dgvR2TempCompSpan.Item(0, ss).Value = ss + 1
           dgvR2TempCompSpan.Item(1, ss).Value = m_toxic.st_temp.fl_temp_span_data(ss)
@@ -417,7 +417,7 @@ Partial Public Class frmTOX
         Next
 
         '------Span Temp-----
-        dgvR2TempCompCPSpan.RowCount = 5
+        dgvR2TempCompCPSpan.RowCount = CONTROLESRTOXIC_CP_SPAN_TEMP_TABLE_NUM
         dgvR2TempCompCPSpan.ColumnCount = 5
 
         For m = 1 To 4
