@@ -94,7 +94,7 @@ Partial Class frmTOX
             ReDim toxic.st_cp_temp.ss_temp_we2_zero_data(1)
             ' Runs for i = 0 and 1, matching the two rows created by the ReDims above with upper
             ' bound 1.
-            For i As Integer = 0 To (1 * 1)
+            For i As Integer = 0 To 1
                 ' A Dim with bounds inside the loop allocates a fresh array on each pass: 15
                 ' Shorts, indices 0 to 14.
                 Dim temp_Renamed(CONTROLESRTOXIC_CP_ZERO_TEMP_TABLE_NUM - 1) As Short
@@ -122,7 +122,7 @@ Partial Class frmTOX
             '// x zH2v
             ReDim toxic.st_cp_curve(1)
             ' Two curves, i = 0 and 1, matching ReDim st_cp_curve(1); each gets 22 points.
-            For i As Integer = 0 To 2 - 1
+            For i As Integer = 0 To CONTROLESRTOXIC_CP_WE_NUM - 1
                 ReDim toxic.st_cp_curve(i).ss_curve_voltage_data(CONTROLESRTOXIC_CURVE_CP_TABLE_NUM - 1)
                 '// x zH2v
                 ReDim toxic.st_cp_curve(i).ss_curve_denst_data(CONTROLESRTOXIC_CURVE_CP_TABLE_NUM - 1)
