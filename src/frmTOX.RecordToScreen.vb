@@ -1,5 +1,4 @@
 Imports System.Text
-Imports Config9000.def_Toxic
 Imports Config9000.General
 
 
