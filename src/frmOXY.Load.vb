@@ -28,7 +28,7 @@ Partial Public Class frmOXY
     End Sub
 
     Private Sub PasswordCaseSettings()
-        ' Only the KSSP and ADJUST_GAS_CONC levels enable the gas-combination field. Any other
+        ' Only the enumTecnical and enumFactory levels enable the gas-combination field. Any other
         ' level, including one added to the enum later, leaves it disabled.
         Select Case g_PasswordType
             Case enumPasswordTypes.enumTecnical
