@@ -301,7 +301,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Runs on every value change.
     ''' </summary>
-    Private Sub nudRepeat_msec_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles nudRepeat_msec.ValueChanged
+    Private Sub nudRepeat_msec_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles nudRepeat_msec.ValueChanged
         tmpRepeat.Interval = nudRepeat_msec.Value
     End Sub
 

@@ -243,7 +243,7 @@ Partial Public Class frmMain
     End Function
 #End Region
 
-    Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Static keeps the mutex, and so the single-instance lock, for as long as the form lives.
         Static mutex As New Mutex(False, "Config9000")
         Try
