@@ -4,8 +4,8 @@ Partial Public Class frmMain
 
     Public Function uploadPID() As Boolean
         Dim bRet As Boolean = False
-        Dim Response As New Object
-        Dim Response2 As New EventArgs
+        Dim sender As New Object
+        Dim e As New EventArgs
         If g_PIDForm.errCnt > 0 Then
             If MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_017"), "PID", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.OK Then
                 Return bRet
@@ -28,7 +28,7 @@ Partial Public Class frmMain
         Application.UseWaitCursor = True
         Try
             g_PIDForm.Disp2Buf()
-            bRet = LIW(Response, Response2)
+            bRet = LIW(sender, e)
             If bRet = False Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "uploadPID", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return bRet
@@ -36,7 +36,7 @@ Partial Public Class frmMain
             ' LIW returns True when it stops on cancel or suspend, so the flags are checked here.
             ' Exit Try skips the remaining steps, and the function returns bRet as it stands.
             If g_Cancel Or g_Suspend Then Exit Try
-            bRet = LNW(Response, Response2)
+            bRet = LNW(sender, e)
             If bRet = False Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "uploadPID", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return bRet
@@ -46,7 +46,7 @@ Partial Public Class frmMain
             If bRet = False Then
                 Return bRet
             End If
-            bRet = LSW(Response, Response2)
+            bRet = LSW(sender, e)
             If bRet = False Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "uploadPID", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return bRet
@@ -80,21 +80,21 @@ Partial Public Class frmMain
             uploadPath = g_ApplicationStartupPath & "\log\upl.csv"
             g_PIDForm.SaveCsvFile(uploadPath, g_PIDForm.g_SelectedPID, g_PIDForm.g_ListVersion, False)
 
-            ' G1R, LNR and LIR return True on failure, so downDone stays False only while every
+            ' G1R, LNR and LIR return True on failure, so downFailed stays False only while every
             ' read has succeeded. Each read runs only if the earlier ones succeeded, and the
             ' compare below runs only when all three succeeded; a failed read fails the upload.
-            Dim downDone As Boolean
-            downDone = False
-            If downDone = False Then downDone = G1R()
+            Dim downFailed As Boolean
+            downFailed = False
+            If downFailed = False Then downFailed = G1R()
             If g_Cancel Or g_Suspend Then Exit Try
-            If downDone = False Then downDone = LNR()
+            If downFailed = False Then downFailed = LNR()
             If g_Cancel Or g_Suspend Then Exit Try
             ' LIR loops over cmdLN(eV_idx).R.ListCnt entries, using the header count as it stands
             ' after LNR.
-            If downDone = False Then downDone = LIR()
+            If downFailed = False Then downFailed = LIR()
             If g_Cancel Or g_Suspend Then Exit Try
 
-            If downDone = False Then
+            If downFailed = False Then
                 doNot = True
                 g_PIDForm.Buff2Disp()
                 doNot = False
@@ -411,9 +411,9 @@ Partial Public Class frmMain
                     ' When a one-entry list gives no reply, the header is replaced with an empty
                     ' one (ListCnt 0) before failing.
                     If Device.cmdLN(Device.eV_idx).R.ListCnt = 1 Then
-                        Dim tist As New cls9000.ResponseLN
-                        tist.R.ListCnt = 0
-                        Device.cmdLN(Device.eV_idx) = tist
+                        Dim emptyHeader As New cls9000.ResponseLN
+                        emptyHeader.R.ListCnt = 0
+                        Device.cmdLN(Device.eV_idx) = emptyHeader
                     End If
                     bRet = True
                     Exit For

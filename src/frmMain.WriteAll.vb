@@ -19,7 +19,7 @@ Partial Public Class frmMain
         Dim cmdSend As String
         Dim strResp As String = ""
         Dim Cancelled As Boolean = False
-        Dim seqComplete As Boolean
+        Dim seqFailed As Boolean
 
         If Not WriteCheck() Then
             Return
@@ -49,7 +49,7 @@ Partial Public Class frmMain
                 If CurSubCmd = "" Then Continue For
                 tspbMain.Value = i
                 If g_Cancel OrElse g_Suspend = True Then Exit For
-                seqComplete = False
+                seqFailed = False
 
                 ' Parameter selects which indexes are passed to setSendData. An empty value or
                 ' "NOFILE" sends once.
@@ -72,7 +72,7 @@ Partial Public Class frmMain
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -87,7 +87,7 @@ Partial Public Class frmMain
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -102,7 +102,7 @@ Partial Public Class frmMain
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -121,7 +121,7 @@ Partial Public Class frmMain
 
                                             If cmdConfirm(tmp, code1) = False Then
                                                 g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + tmp)
-                                                seqComplete = True
+                                                seqFailed = True
                                             Else
                                                 tmp = tmp.Replace(",C,", ",R,")
                                                 strResp = ConfigSend(tmp)
@@ -136,7 +136,7 @@ Partial Public Class frmMain
                                         End If
                                     Else
                                         ' An empty reply stops the remaining indexes of this entry
-                                        ' without setting seqComplete, so the entry is not added
+                                        ' without setting seqFailed, so the entry is not added
                                         ' to the fail list.
                                         Exit For
                                     End If
@@ -154,7 +154,7 @@ Partial Public Class frmMain
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -168,7 +168,7 @@ Partial Public Class frmMain
                                     Device.setResponse(tmpstr1, 0)
                                 Else
                                     g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                    seqComplete = True
+                                    seqFailed = True
                                 End If
                             End If
                         Case Else
@@ -186,14 +186,14 @@ Partial Public Class frmMain
                             Device.setResponse(tmpstr1, 0)
                         Else
                             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                            seqComplete = True
+                            seqFailed = True
                         End If
                     End If
                 End If
 
-                ' seqComplete set to True marks a failed send, and the entry's command is recorded
+                ' seqFailed set to True marks a failed send, and the entry's command is recorded
                 ' through FailCmdStr.
-                If seqComplete Then FailCmdStr(Device.WriteCmd(i).CmdSubCmd)
+                If seqFailed Then FailCmdStr(Device.WriteCmd(i).CmdSubCmd)
             Next
 
             ' The cancel flags are checked between stages. GoTo CANCEL skips the rest of the Try
@@ -211,7 +211,7 @@ Partial Public Class frmMain
             If g_Cancel OrElse g_Suspend = True Then GoTo CANCEL
 
             ' DW,W 
-            seqComplete = False
+            seqFailed = False
 
             strResp = ConfigSend("DW,W,")
             If strResp <> "" Then
@@ -232,19 +232,19 @@ Partial Public Class frmMain
                         ElseIf code1 = -3 Then
                             MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
-                        seqComplete = True
+                        seqFailed = True
                     Else
                         System.Threading.Thread.Sleep(1000)
                     End If
                 Else
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    seqComplete = True
+                    seqFailed = True
                 End If
             Else
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                seqComplete = True
+                seqFailed = True
             End If
-            If seqComplete Then FailCmdStr("DW,W")
+            If seqFailed Then FailCmdStr("DW,W")
             If g_Cancel OrElse g_Suspend = True Then GoTo CANCEL
 
             If g_FactorySave Then
