@@ -310,7 +310,7 @@ Partial Public Class frmMain
     Friend Sub WriteStationUser(ByVal cmdSubcmd As String)
 
         Dim SendData As String
-        Dim command As String
+        Dim reply As String
         Dim errorFlag As Boolean = False
 
         tspbMain.Maximum = 127
@@ -324,10 +324,10 @@ Partial Public Class frmMain
             SendData = Device.setSendData(cmdSubcmd, sCount)
             ' An entry with no send data is skipped and is not counted as a failure.
             If SendData <> "" Then
-                command = ConfigSend(SendData)
-                If command <> "" Then
+                reply = ConfigSend(SendData)
+                If reply <> "" Then
                     Dim rDat As String
-                    rDat = Mid(command, 6)
+                    rDat = Mid(reply, 6)
                     rDat = Mid(rDat, 1, InStrRev(rDat, Convert.ToChar(&H3)) - 1)
                     Device.setResponse(rDat, 0)
                 Else
@@ -391,8 +391,8 @@ Partial Public Class frmMain
         Dim rRet As Boolean = False
 
         chCnt = 0
-        Dim GM As cls9000.ResponseString = Device.cmdHN
-        If Trim(GM.R) = "" Then
+        Dim HN As cls9000.ResponseString = Device.cmdHN
+        If Trim(HN.R) = "" Then
             MessageBox.Show(g_ClsAppMessage.GetMessage("String56"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         ElseIf Trim(g_ConfigForm.txtSerialNo.Text) = "" Then

@@ -288,15 +288,15 @@ Partial Public Class frmMain
 
     Public Function LAR(ByVal sender As Object, ByVal e As EventArgs, ByVal pt As Integer) As Boolean
 
-        Dim Retry As Integer, i As Integer, index As Integer
+        Dim block As Integer, i As Integer, index As Integer
 
         LAR = True
         nudTimeout.Value = 3
 
         LABuf_p = 0
-        For Retry = 0 To 3
+        For block = 0 To 3
 
-            txtCommand.Text = "LA,R," & pt & "," & Retry
+            txtCommand.Text = "LA,R," & pt & "," & block
             RecvBuf_r = 0 : RecvBuf_p = 0
             btnSend_Click(sender, e)
 
@@ -338,7 +338,7 @@ Partial Public Class frmMain
         ' Only blocks 0 to 3 come from the device. Blocks 4 to 7 are filled with zeros from the
         ' placeholder string, which brings LABuf to 2048 bytes, the size btnReadFile_Click reads
         ' back.
-        For Retry = 4 To 7
+        For block = 4 To 7
             RecStr = "12345678901234".PadRight(526, "0")
             index = 15
             For i = 1 To 256
@@ -386,8 +386,8 @@ Partial Public Class frmMain
 
     Public Function LAW(ByVal sender As Object, ByVal e As System.EventArgs, ByVal pt As Integer) As Boolean
 
-        Dim index As Integer, Retry As Integer, i As Integer
-        Dim RECV As String
+        Dim index As Integer, block As Integer, i As Integer
+        Dim hexData As String
 
         LAW = True
         nudTimeout.Value = 3
@@ -402,17 +402,17 @@ Partial Public Class frmMain
             R1.LAWsetOxy()
         End If
 
-        For Retry = 0 To 3
+        For block = 0 To 3
 
-            RECV = "" : i = 0
+            hexData = "" : i = 0
             Do Until i = 256
                 ' Each byte becomes two upper-case hex digits. 10 gives "A", which is padded to
                 ' "0A", so each block is exactly 512 characters.
-                RECV = RECV & Hex(LABuf(Retry * 256 + i)).PadLeft(2, "0")
+                hexData = hexData & Hex(LABuf(block * 256 + i)).PadLeft(2, "0")
                 i = i + 1
             Loop
 
-            txtCommand.Text = "LA,W," & pt & "," & Retry & "," & RECV
+            txtCommand.Text = "LA,W," & pt & "," & block & "," & hexData
             RecvBuf_r = 0 : RecvBuf_p = 0
             btnSend_Click(sender, e)
 

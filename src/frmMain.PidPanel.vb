@@ -328,11 +328,11 @@ Partial Public Class frmMain
                     Return Ret
                 End If
 
-                Dim grsize As Integer = 0
+                Dim confirmCode As Integer = 0
 
-                ' On failure, grsize tells the cases apart: -1 and -2 show nothing here, and -3
-                ' shows the String55 error. Suspend and cancel are checked before grsize.
-                If Not cmdConfirm(c + ",C,", grsize) Then
+                ' On failure, confirmCode tells the cases apart: -1 and -2 show nothing here, and -3
+                ' shows the String55 error. Suspend and cancel are checked before confirmCode.
+                If Not cmdConfirm(c + ",C,", confirmCode) Then
                     If g_Suspend Then
                         MessageBox.Show(g_ClsAppMessage.GetMessage("String50"), _
                       "erasePID", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -344,8 +344,8 @@ Partial Public Class frmMain
                                    MessageBoxIcon.Information)
                         'キャンセルしました。
                     Else
-                        If grsize = -1 Or grsize = -2 Then
-                        ElseIf grsize = -3 Then
+                        If confirmCode = -1 Or confirmCode = -2 Then
+                        ElseIf confirmCode = -3 Then
                             MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), _
                                                          "erasePID", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             'Measurement MC値エラーです。
@@ -451,7 +451,7 @@ Partial Public Class frmMain
         nudTimeout.Value = 3
         Dim response As String = ""
         Dim result As Boolean = False
-        Dim btnCancel As Boolean = False
+        Dim cancelled As Boolean = False
         System.Windows.Forms.Application.UseWaitCursor = True
         g_FailsCmd = ""
         Try
@@ -473,10 +473,10 @@ Partial Public Class frmMain
             g_PIDForm.gridGasTable.Enabled = True
             System.Windows.Forms.Application.UseWaitCursor = False
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            btnCancel = tspbCancel(False)
+            cancelled = tspbCancel(False)
             enableButton(True)
         End Try
-        If btnCancel Then Exit Sub
+        If cancelled Then Exit Sub
         ''ダウンロードおよびupload中はDisp2Buff　Butterを呼び出さないようにする
         doNot = True
         g_PIDForm.Buff2Disp()
@@ -526,7 +526,7 @@ Partial Public Class frmMain
 
     Private Sub btnUploadPID_Click(sender As System.Object, e As System.EventArgs) Handles btnUploadPID.Click
         Dim res As DialogResult = DialogResult.OK
-        Dim btnCancel As Boolean = False
+        Dim cancelled As Boolean = False
         Dim str As String
         str = g_ClsAppMessage.GetMessage("STRING_PID_034")
 
@@ -588,12 +588,12 @@ Partial Public Class frmMain
             g_PIDForm.gridGasTable.Enabled = True
             System.Windows.Forms.Application.UseWaitCursor = False
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            btnCancel = tspbCancel(False)
+            cancelled = tspbCancel(False)
             enableButton(True)
         End Try
         ' After a cancel or suspend, tspbCancel has already shown its message, so the result
         ' message is skipped.
-        If btnCancel Then Exit Sub
+        If cancelled Then Exit Sub
 
         Select Case res
             Case DialogResult.OK

@@ -329,18 +329,18 @@ Partial Public Class frmMain
   Private Function CalculateSum(ByVal calStr As String) As String
     Dim x As Long
     Dim calLen As Long
-    Dim calIdx As Long
+    Dim calSum As Long
     Dim tmpStr As String
     calLen = Len(calStr)
-    calIdx = 0
+    calSum = 0
     ' The sum is the negated character total, keeping only the low byte. Example: STX, "A", ETX
     ' add to 70 (&H46); -70 ends in BA, and &H46 + &HBA = &H100, so frame plus sum is zero modulo
     ' 256.
     For x = 1 To calLen
-      calIdx = calIdx + Asc(Mid(calStr, x, 1))
+      calSum = calSum + Asc(Mid(calStr, x, 1))
     Next
     '計算結果を文字列にする（足りない文字数分を"0"で補う）
-    tmpStr = Strings.Right(Hex(-calIdx), 2)
+    tmpStr = Strings.Right(Hex(-calSum), 2)
     ' Hex of a negative Long gives all 16 two's-complement digits, so only a zero total yields one
     ' digit here.
     If Len(tmpStr) = 1 Then tmpStr = "0" & tmpStr
@@ -356,7 +356,7 @@ Partial Public Class frmMain
   Private Function CompSum(ByVal res As Byte()) As Boolean
     Dim x As Long
     Dim calLen As Long
-    Dim calIdx As Long
+    Dim calSum As Long
     Dim tmpStr As String
     Dim ckSUM As Byte() = New Byte(1) {}
 
@@ -364,13 +364,13 @@ Partial Public Class frmMain
 
     '----------送信時に見たSUM値を計算----------
     calLen = res.Length - 3 ' ETX以降
-    calIdx = 0
+    calSum = 0
 
     For x = 1 To calLen 'ETX以降
-      calIdx = calIdx + res(x - 1)
+      calSum = calSum + res(x - 1)
     Next
     '----------計算結果を文字列にする(足りない文字数分を"0"で補う)----------
-    tmpStr = Strings.Right(Hex(-calIdx), 2)
+    tmpStr = Strings.Right(Hex(-calSum), 2)
 
     If Len(tmpStr) = 1 Then
       tmpStr = "0" & tmpStr

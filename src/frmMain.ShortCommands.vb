@@ -415,12 +415,12 @@ Partial Public Class frmMain
   '*******************************************************************************
   Private Sub txtSuffix_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSuffix.Validating
     '入力チェック
-    Dim LowUnit As String = "\/:|<>*?"""
+    Dim forbiddenChars As String = "\/:|<>*?"""
     ' Rejects the characters Windows does not allow in file names. Setting e.Cancel keeps the
     ' focus in the box.
     Dim i As Integer
-    For i = 1 To Len(LowUnit)
-      If InStr(sender.text, Mid(LowUnit, i, 1)) <> 0 Then
+    For i = 1 To Len(forbiddenChars)
+      If InStr(sender.text, Mid(forbiddenChars, i, 1)) <> 0 Then
         MessageBox.Show(g_ClsAppMessage.GetMessage("String43"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
         e.Cancel = True
         Exit For

@@ -215,7 +215,7 @@ Partial Public Class frmMain
         Else
             Return checkPID
         End If
-        Dim zzz As String
+        Dim payload As String
         ' Only device channels 3 to 5 are checked. A channel is queried only if it is nonzero in
         ' the GM reply and its GJ sensor type is PIF.
         For i As Integer = 0 To 2
@@ -229,11 +229,11 @@ Partial Public Class frmMain
             ' and sends "G1,R,01".
             ts = ConfigSend("G1,R," & i.ToString("X2"))
             If ts <> "" Then
-                zzz = Mid(ts, 6)
-                zzz = Mid(zzz, 1, InStrRev(zzz, Chr(3)) - 1)
+                payload = Mid(ts, 6)
+                payload = Mid(payload, 1, InStrRev(payload, Chr(3)) - 1)
                 ' flag is True only while this G1 reply is applied.
                 Device.flag = True
-                Device.setResponse(zzz, 0)
+                Device.setResponse(payload, 0)
                 Device.flag = False
             Else
                 Return checkPID
@@ -423,13 +423,13 @@ Partial Public Class frmMain
             pnlConfigCmd.Visible = False
 
             'パスワード画面(frmPassword)から帰ってくる時
-            Dim exx As frmPassword
-            exx = New frmPassword
-            exx.PasswordType = enumPasswordTypes.enumUser
+            Dim passwordForm As frmPassword
+            passwordForm = New frmPassword
+            passwordForm.PasswordType = enumPasswordTypes.enumUser
             ' If the dialog is cancelled, the program ends here.
-            Dim dlgR As DialogResult = exx.ShowDialog
-            g_PasswordType = exx.PasswordType
-            exx.Dispose()
+            Dim dlgR As DialogResult = passwordForm.ShowDialog
+            g_PasswordType = passwordForm.PasswordType
+            passwordForm.Dispose()
             If dlgR = Windows.Forms.DialogResult.Cancel Then
                 End
             End If
