@@ -92,7 +92,7 @@ Partial Public Class frmMain
             ' At level 3 or above, CSV is also offered and selected by default with FilterIndex 2.
             ' Lower levels get only the gas list format of the current energy. If g_eV matches
             ' none of the three cases, the filter stays empty.
-            If nUserLevel >= 3 Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 '開くファイルの種類を設定する
                 Select Case g_PIDForm.g_eV
                     Case "10.6 eV"
@@ -165,7 +165,7 @@ Partial Public Class frmMain
     Private Sub btnExportPID_Click(sender As System.Object, e As System.EventArgs) Handles btnExportPID.Click
         Try
             Dim objDialog As New SaveFileDialog
-            If nUserLevel >= 3 Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 '開くファイルの種類を設定する
                 Select Case g_PIDForm.g_eV
                     Case "10.6 eV"
