@@ -32,8 +32,8 @@ Partial Public Class frmMain
         Dim Phase As Integer
 
         Application.UseWaitCursor = True
-        enableButton(0)
-        PauseAuto(1)
+        enableButton(False)
+        PauseAuto(True)
         nudTimeout.Value = 3
         Phase = 0
 
@@ -103,8 +103,8 @@ Partial Public Class frmMain
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
+            enableButton(True)
+            PauseAuto(False)
         End Try
     End Function
 #End Region
@@ -119,8 +119,8 @@ Partial Public Class frmMain
         Dim Phase As Integer
 
         Application.UseWaitCursor = True
-        enableButton(0)
-        PauseAuto(1)
+        enableButton(False)
+        PauseAuto(True)
         nudTimeout.Value = 3
         Phase = 0
 
@@ -179,8 +179,8 @@ Partial Public Class frmMain
 
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
+            enableButton(True)
+            PauseAuto(False)
         End Try
     End Function
 #End Region
@@ -200,9 +200,9 @@ Partial Public Class frmMain
         '************End of Declarations*****************
 
         Application.UseWaitCursor = True
-        enableButton(0)
-        PauseAuto(1)
-        tspbCancel(1)
+        enableButton(False)
+        PauseAuto(True)
+        tspbCancel(True)
         nudTimeout.Value = 5
         x = 0
         '********\\Flash ROM\\***********
@@ -258,7 +258,7 @@ Partial Public Class frmMain
 
             ''''''''''check mcancel'''''''''''''
             If Not g_Cancel And Not g_Suspend Then
-                bCancel = tspbCancel(0)
+                bCancel = tspbCancel(False)
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String4"), "Configuration", MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
             End If
@@ -272,9 +272,9 @@ Partial Public Class frmMain
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
-            bCancel = tspbCancel(0)
+            enableButton(True)
+            PauseAuto(False)
+            bCancel = tspbCancel(False)
         End Try
         Return bRet
     End Function
@@ -298,9 +298,9 @@ Partial Public Class frmMain
 
         Application.UseWaitCursor = True
         chkUnnecessary.Checked = True
-        enableButton(0)
-        PauseAuto(1)
-        tspbCancel(1)
+        enableButton(False)
+        PauseAuto(True)
+        tspbCancel(True)
         nudTimeout.Value = 3
         x = sb
         Try
@@ -359,7 +359,7 @@ Partial Public Class frmMain
 
             ''''''''''check mcancel'''''''''''''
             If Not g_Cancel And Not g_Suspend Then
-                bCancel = tspbCancel(0)
+                bCancel = tspbCancel(False)
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String4"), "Configuration", MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
             End If
@@ -376,9 +376,9 @@ Partial Public Class frmMain
             chkUnnecessary.Checked = False ' change back to standard view after reading
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
-            bCancel = tspbCancel(0)
+            enableButton(True)
+            PauseAuto(False)
+            bCancel = tspbCancel(False)
         End Try
         Return bRet
     End Function
@@ -392,9 +392,9 @@ Partial Public Class frmMain
         Dim bCancel As Boolean = False
 
         Application.UseWaitCursor = True
-        tspbCancel(1)
-        enableButton(0)
-        PauseAuto(1)
+        tspbCancel(True)
+        enableButton(False)
+        PauseAuto(True)
         Try
             Try
                 Do
@@ -443,12 +443,12 @@ Partial Public Class frmMain
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            bCancel = tspbCancel(0)
-            enableButton(1)
-            PauseAuto(0)
+            bCancel = tspbCancel(False)
+            enableButton(True)
+            PauseAuto(False)
         End Try
 
-        ' tspbCancel(0) is called in Finally, and its result decides whether the results are shown
+        ' tspbCancel(False) is called in Finally, and its result decides whether the results are shown
         ' at all.
         If bCancel Then Return
 
