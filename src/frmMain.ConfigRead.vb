@@ -69,7 +69,7 @@ Partial Public Class frmMain
 
                                     If txDat <> "" Then
                                         resDat = Mid(txDat, 6)
-                                        resDatS = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                        resDatS = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                         Device.setResponse(resDatS, 0)
                                     Else
                                         errorFlag = True
@@ -84,7 +84,7 @@ Partial Public Class frmMain
 
                                     If txDat <> "" Then
                                         resDat = Mid(txDat, 6)
-                                        resDatM = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                        resDatM = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                         Device.setResponse(resDatM, 0)
                                     Else
                                         errorFlag = True
@@ -99,7 +99,7 @@ Partial Public Class frmMain
                                     If txDat <> "" Then
 
                                         resDat = Mid(txDat, 6)
-                                        resDatGM = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                        resDatGM = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                         Device.setResponse(resDatGM, 0)
 
                                     Else
@@ -114,7 +114,7 @@ Partial Public Class frmMain
                                     txDat = ConfigSend(Command)
                                     If txDat <> "" Then
                                         resDat = Mid(txDat, 6)
-                                        resDat10 = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                        resDat10 = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                         Device.setResponse(resDat10, 0)
                                     Else
                                         errorFlag = True
@@ -134,7 +134,7 @@ Partial Public Class frmMain
                                     If txDat <> "" Then
 
                                         resDat = Mid(txDat, 6)
-                                        resDatT1 = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                        resDatT1 = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                         Device.setResponse(resDatT1, 0)
 
                                     Else
@@ -163,7 +163,7 @@ Partial Public Class frmMain
                                         If txDat <> "" Then
 
                                             resDat = Mid(txDat, 6)
-                                            resDatT2 = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                            resDatT2 = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                             Device.setResponse(resDatT2, 0)
 
                                         Else
@@ -187,7 +187,7 @@ Partial Public Class frmMain
                                     If txDat <> "" Then
 
                                         resDat = Mid(txDat, 6)
-                                        resDatSM = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                        resDatSM = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                         Device.setResponse(resDatSM, 0)
 
                                     Else
@@ -204,7 +204,7 @@ Partial Public Class frmMain
                                 If txDat <> "" Then
 
                                     resDat = Mid(txDat, 6)
-                                    resDatT3 = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                                    resDatT3 = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                                     Device.setResponse(resDatT3, 0)
 
                                 Else
@@ -222,7 +222,7 @@ Partial Public Class frmMain
                         If txDat <> "" Then
 
                             resDat = Mid(txDat, 6)
-                            resDatString = Mid(resDat, 1, InStrRev(resDat, Convert.ToChar(&H3)) - 1)
+                            resDatString = Mid(resDat, 1, InStrRev(resDat, ETX) - 1)
                             Device.setResponse(resDatString, 0)
 
                         Else
@@ -289,7 +289,7 @@ Partial Public Class frmMain
             'リード成功時
             If sDat <> "" Then
                 rDat = Mid(sDat, 6)
-                rDat = Mid(rDat, 1, InStrRev(rDat, Convert.ToChar(&H3)) - 1)
+                rDat = Mid(rDat, 1, InStrRev(rDat, ETX) - 1)
                 Device.setResponse(rDat, 0)
             Else
                 errorFlag = True
@@ -328,7 +328,7 @@ Partial Public Class frmMain
                 If reply <> "" Then
                     Dim rDat As String
                     rDat = Mid(reply, 6)
-                    rDat = Mid(rDat, 1, InStrRev(rDat, Convert.ToChar(&H3)) - 1)
+                    rDat = Mid(rDat, 1, InStrRev(rDat, ETX) - 1)
                     Device.setResponse(rDat, 0)
                 Else
                     errorFlag = True
@@ -371,7 +371,7 @@ Partial Public Class frmMain
 
         'コマンド一致判断　応答もあるが
         'This process is for Station and Sensor, not for CF command
-        If Mid(RecStr, 6, 6) = Mid(SendCmd, 1, 5) & Chr(&H15) Then
+        If Mid(RecStr, 6, 6) = Mid(SendCmd, 1, 5) & NAK Then
             Return ""
         End If
         If resFail = True Then Return ""

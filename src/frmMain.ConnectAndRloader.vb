@@ -313,7 +313,7 @@ Partial Public Class frmMain
             ' The reply is rejected when the six characters from position 6 are "LA,R," followed
             ' by NAK (Chr(21)). RecStr is then overwritten with the same all-zero placeholder used
             ' for blocks 4 to 7 before leaving.
-            If Mid(RecStr, 6, 6) = "LA,R," & Chr(21) Then
+            If Mid(RecStr, 6, 6) = "LA,R," & NAK Then
                 RecStr = "12345678901234".PadRight(526, "0")
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "LAR", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 LAR = False
@@ -431,7 +431,7 @@ Partial Public Class frmMain
             End If
 
             ' Any failed block stops the loop. Blocks already sent stay written on the device.
-            If Mid(RecStr, 6, 6) = "LA,W," & Chr(21) Then
+            If Mid(RecStr, 6, 6) = "LA,W," & NAK Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "LAW", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 LAW = False
                 Exit Function
@@ -501,7 +501,7 @@ Partial Public Class frmMain
         If sendStr <> "" Then
             ' The payload begins at character 11 and ends before the last ETX (Chr(3)).
             GM = Mid(sendStr, 11)
-            GM = Mid(GM, 1, InStrRev(GM, Chr(3)) - 1)
+            GM = Mid(GM, 1, InStrRev(GM, ETX) - 1)
         Else
             err = True
             Return err

@@ -113,7 +113,7 @@ Partial Public Class frmMain
             ' after the command. Data piles up across replies until one ends in EOT or ETB.
             DumpStr = DumpStr & dx(1)
 
-            If Delim = Chr(4) Or Delim = Chr(23) Then
+            If Delim = EOT Or Delim = ETB Then
                 EFCount = 0
                 Do While Len(DumpStr) > 0
                     If Len(DumpStr) > 31 Then

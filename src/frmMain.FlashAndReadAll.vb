@@ -66,7 +66,7 @@ Partial Public Class frmMain
             ' Mid is 1-based, so this takes characters 6 to 11 and skips the first five characters
             ' of the reply. The device must echo the command followed by ChrW(6), which is ASCII
             ' ACK, or the mode switch is treated as refused.
-            If Mid(RecStr, 6, 6) <> "XY,W," & ChrW(6) Then
+            If Mid(RecStr, 6, 6) <> "XY,W," & ACK Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                                 MessageBoxIcon.Error)
                 Return bRet
@@ -143,7 +143,7 @@ Partial Public Class frmMain
                 Return bRet
             End If
 
-            If Mid(RecStr, 6, 6) <> "XC,W," & ChrW(6) Then
+            If Mid(RecStr, 6, 6) <> "XC,W," & ACK Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                 MessageBoxIcon.Error)
                 Return bRet
@@ -244,7 +244,7 @@ Partial Public Class frmMain
 
                 ' Only an explicit NAK reply (ChrW(21)) stops the dump. Any other reply counts as
                 ' success and the next block is requested.
-                If Mid(RecStr, 6, 6) = "EF,R," & ChrW(21) Then
+                If Mid(RecStr, 6, 6) = "EF,R," & NAK Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                     Return bRet
@@ -343,7 +343,7 @@ Partial Public Class frmMain
                     Return bRet
                 End If
 
-                If Mid(RecStr, 6, 6) = "EP,R," & ChrW(21) Then
+                If Mid(RecStr, 6, 6) = "EP,R," & NAK Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                     Return bRet

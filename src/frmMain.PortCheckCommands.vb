@@ -202,7 +202,7 @@ Partial Public Class frmMain
             End If
 
             ' 分析应答信息
-            If (Mid(RecStr, 6, 6) <> "UX,W," & Chr(6)) Then
+            If (Mid(RecStr, 6, 6) <> "UX,W," & ACK) Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "UXW", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Return bOK
             End If
@@ -271,7 +271,7 @@ Partial Public Class frmMain
                 Dim sData1 As String = Mid(sData, 6)
                 ' Together with Mid(sData, 6) above, this tests character 11 of the reply for ACK,
                 ' the same position UXW checks.
-                If (Mid(sData1, 6, 1) <> Chr(6)) Then
+                If (Mid(sData1, 6, 1) <> ACK) Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "FBR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Return False
                 End If
@@ -285,7 +285,7 @@ Partial Public Class frmMain
             If (sData <> "") Then
                 Dim sData1 As String = Mid(sData, 6)
 
-                If (Mid(sData1, 6, 1) <> Chr(6)) Then
+                If (Mid(sData1, 6, 1) <> ACK) Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "FBR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Return False
                 End If
@@ -378,7 +378,7 @@ Partial Public Class frmMain
             End If
 
             ' 分析应答信息
-            If (Mid(RecStr, 6, 6) <> "FB,W," & Chr(6)) Then
+            If (Mid(RecStr, 6, 6) <> "FB,W," & ACK) Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "FBW", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Return bOK
             End If
@@ -433,7 +433,7 @@ Partial Public Class frmMain
 
             If (sData <> "") Then
                 Dim sData1 As String = Mid(sData, 6)
-                If (Mid(sData1, 6, 1) <> Chr(6)) Then
+                If (Mid(sData1, 6, 1) <> ACK) Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "AJR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Return False
                 End If
@@ -447,7 +447,7 @@ Partial Public Class frmMain
 
             If (sData <> "") Then
                 Dim sData1 As String = Mid(sData, 6)
-                If (Mid(sData1, 6, 1) <> Chr(6)) Then
+                If (Mid(sData1, 6, 1) <> ACK) Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "AJR", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Return False
                 End If
@@ -489,7 +489,7 @@ Partial Public Class frmMain
                     ' Keeps the text between the first five characters and the last ETX (Chr(3)).
                     ' With no ETX, InStrRev returns 0 and Mid gets a length of -1, which throws.
                     ' The Catch below then skips the remaining indexes and the result is False.
-                    sstr = Mid(sstr, 1, InStrRev(sstr, Chr(3)) - 1)
+                    sstr = Mid(sstr, 1, InStrRev(sstr, ETX) - 1)
 
                     Device.setResponse(sstr, 0)
                 Else
@@ -559,7 +559,7 @@ Partial Public Class frmMain
             End If
 
             ' 分析应答信息
-            If (Mid(RecStr, 6, 6) <> "AJ,W," & Chr(6)) Then
+            If (Mid(RecStr, 6, 6) <> "AJ,W," & ACK) Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "AJW", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Return bOK
             End If
@@ -648,7 +648,7 @@ Partial Public Class frmMain
             End If
 
             ' 分析应答信息
-            If (Mid(RecStr, 6, 6) <> "XH,W," & Chr(6)) Then
+            If (Mid(RecStr, 6, 6) <> "XH,W," & ACK) Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "XHW", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Return bOK
             End If

@@ -127,14 +127,14 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) = Cmdsubcmd & ChrW(21) Then ' Receive negative response
+      If Mid(RecStr, 6, 6) = Cmdsubcmd & NAK Then ' Receive negative response
         code = -2
         ret = False
         Return ret
       End If
 
       ' A reply that is neither ACK nor NAK falls through, and the loop sends the command again.
-      If Mid(RecStr, 6, 6) = Cmdsubcmd & ChrW(6) Then ' Receive positive response
+      If Mid(RecStr, 6, 6) = Cmdsubcmd & ACK Then ' Receive positive response
         code = 0
         ret = True
         Return ret
@@ -214,7 +214,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "SH,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "SH,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -255,7 +255,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "SN,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "SN,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -315,7 +315,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "SZ,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "SZ,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -356,7 +356,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "S2,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "S2,W," & ACK Then
         Return ret
       End If
       ret = True

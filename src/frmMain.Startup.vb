@@ -201,7 +201,7 @@ Partial Public Class frmMain
             ' Mid(ts, 6) drops the first five characters, and this line keeps the text before the
             ' last Chr(3). For example, "12345ABC" & Chr(3) gives "ABC". If the reply has no
             ' Chr(3), the length is -1 and Mid throws.
-            str = Mid(str, 1, InStrRev(str, Chr(3)) - 1)
+            str = Mid(str, 1, InStrRev(str, ETX) - 1)
             Device.setResponse(str, 0)
         Else
             ' An empty reply stops the check here, so the function returns False.
@@ -210,7 +210,7 @@ Partial Public Class frmMain
         ts = ConfigSend("GJ,R,")
         If ts <> "" Then
             str = Mid(ts, 6)
-            str = Mid(str, 1, InStrRev(str, Chr(3)) - 1)
+            str = Mid(str, 1, InStrRev(str, ETX) - 1)
             Device.setResponse(str, 0)
         Else
             Return checkPID
@@ -230,7 +230,7 @@ Partial Public Class frmMain
             ts = ConfigSend("G1,R," & i.ToString("X2"))
             If ts <> "" Then
                 payload = Mid(ts, 6)
-                payload = Mid(payload, 1, InStrRev(payload, Chr(3)) - 1)
+                payload = Mid(payload, 1, InStrRev(payload, ETX) - 1)
                 ' flag is True only while this G1 reply is applied.
                 Device.flag = True
                 Device.setResponse(payload, 0)

@@ -68,7 +68,7 @@ Partial Public Class frmMain
                                         ' but not including, the last &H3. A reply without &H3
                                         ' gives a length of -1, which Mid rejects with an
                                         ' exception.
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
@@ -83,7 +83,7 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
@@ -98,7 +98,7 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
@@ -113,8 +113,8 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
-                                        If tmpstr1 = "LK,W," & Chr(&H6) Then
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
+                                        If tmpstr1 = "LK,W," & ACK Then
                                             Dim tmp As String = ""
                                             tmp = Mid(cmdSend.Replace(",W,", ",C,"), 1, 7)
                                             Dim code1 As Integer = 0
@@ -127,7 +127,7 @@ Partial Public Class frmMain
                                                 strResp = ConfigSend(tmp)
                                                 If strResp <> "" Then
                                                     tmpstr2 = Mid(strResp, 6)
-                                                    tmpstr1 = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                                    tmpstr1 = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                                     Device.setResponse(tmpstr1, 0)
                                                 End If
                                             End If
@@ -150,7 +150,7 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
@@ -164,7 +164,7 @@ Partial Public Class frmMain
                                 strResp = ConfigSend(cmdSend)
                                 If strResp <> "" Then
                                     Dim tmpstr2 As String = Mid(strResp, 6)
-                                    Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                    Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                     Device.setResponse(tmpstr1, 0)
                                 Else
                                     g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
@@ -182,7 +182,7 @@ Partial Public Class frmMain
                         strResp = ConfigSend(cmdSend)
                         If strResp <> "" Then
                             Dim tmpstr2 As String = Mid(strResp, 6)
-                            Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                            Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                             Device.setResponse(tmpstr1, 0)
                         Else
                             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
@@ -218,7 +218,7 @@ Partial Public Class frmMain
                 Dim tmpstr2 As String = Mid(strResp, 6)
                 ' The ACK must follow the five-character "DW,W," echo, which puts it at position 6
                 ' of the stripped reply.
-                If Mid(tmpstr2, 6, 1) = Chr(&H6) Then
+                If Mid(tmpstr2, 6, 1) = ACK Then
                     Dim code1 As Integer = 0
 
                     If cmdConfirm("DW,C,", code1) = False Then
@@ -329,7 +329,7 @@ CANCEL:
                 ' Characters 6 to 11 of the reply must be the command's first five characters
                 ' followed by ACK (&H6) to count as confirmed. A trailing &H1A means the device is
                 ' still busy and is polled again; anything else ends with code -2.
-                If Mid(RecStr, 6, 6) = Mid(cmdSubcmd, 1, 5) & Chr(&H6) Then
+                If Mid(RecStr, 6, 6) = Mid(cmdSubcmd, 1, 5) & ACK Then
                     code = 0
                     Exit Do
                 ElseIf Mid(RecStr, 6, 6) = Mid(cmdSubcmd, 1, 5) & Chr(&H1A) Then
@@ -464,7 +464,7 @@ CANCEL:
                 ' A timeout or a NAK returns an empty string without a message.
                 If tmrTimer.Tag = 0 Then Return rtnStr
 
-                If Mid(RecStr, 6, 6) = "RC,R," & Chr(&H15) Then
+                If Mid(RecStr, 6, 6) = "RC,R," & NAK Then
                     Return rtnStr
                 End If
 
@@ -504,7 +504,7 @@ CANCEL:
 
         If tmrTimer.Tag = 0 Then Return -1
 
-        If Mid(RecStr, 6, 6) = "D5,R," & Chr(&H15) Then Return -2
+        If Mid(RecStr, 6, 6) = "D5,R," & NAK Then Return -2
 
         ' Any value other than "0" or "1" at character 11 returns -3. Return codes: -1 means no
         ' reply, -2 means NAK (&H15), and 0 or 1 is the device value.
