@@ -541,7 +541,7 @@ Partial Public Class frmMain
         If sfdFile.FileName <> "" Then
             Try
                 Dim RloaderFile As String, Offset As Integer, fno As Integer
-                RloaderFile = CStr(sfdFile.FileName)
+                RloaderFile = sfdFile.FileName
                 Offset = &H1
                 ' A record that could not be copied from the screen is not saved.
                 If rdoR1.Checked Then
@@ -594,7 +594,7 @@ Partial Public Class frmMain
         If ofdFile.FileName <> "" Then
             Dim RloaderFile As String, fno As Integer
             Try
-                RloaderFile = CStr(ofdFile.FileName)
+                RloaderFile = ofdFile.FileName
                 fno = FreeFile()
                 FileOpen(fno, RloaderFile, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
                 ' The buffer is sized to 2048 bytes before FileGet, because FileGet reads as many

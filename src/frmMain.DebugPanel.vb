@@ -453,7 +453,7 @@ Partial Public Class frmMain
                         NumORG = CInt("&H" & bf)
                     ElseIf Len(bf) = 4 Then
                         ' Four digits are read as a 16-bit big-endian value; "0100" gives 256.
-                        NumORG = CLng("&H" & Mid(bf, 1, 2)) * CInt(&H100) + CInt("&H" & Mid(bf, 3, 2))
+                        NumORG = CLng("&H" & Mid(bf, 1, 2)) * &H100 + CInt("&H" & Mid(bf, 3, 2))
 
                     ElseIf Len(bf) = 8 Then
                         NumORG = Hex2Single(bf)
