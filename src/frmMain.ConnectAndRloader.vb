@@ -42,15 +42,13 @@ Partial Public Class frmMain
     Private Sub autoConnect_(ByVal pt As String)
         Try
             If StsLbl.Text <> "9000Series" Then
-                Dim objectSender As New Object
-                Dim e As New EventArgs
                 cmbCOMM.Text = pt
                 cmbCOM.Text = pt
                 g_PortName = pt
                 g_EnableComCheck = False
                 ' This sleep blocks the UI thread for one second before the port opens.
                 Thread.Sleep(1000)
-                btnConnect_Click(objectSender, e)
+                btnConnect_Click(New Object, New EventArgs)
 
                 ' The port stays connected only if RCR() reports "9000Series". Any other answer
                 ' disconnects at once.
@@ -87,9 +85,7 @@ Partial Public Class frmMain
 
     Private Sub autoDisConnect_()
         Try
-            Dim objectSender As New Object
-            Dim e As New EventArgs
-            btnDisconnect_Click(objectSender, e)
+            btnDisconnect_Click(New Object, New EventArgs)
             cmbCOMM.SelectedIndex = -1
             cmbCOM.SelectedIndex = -1
             btnConnect.Enabled = True

@@ -199,9 +199,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -240,9 +238,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -300,9 +296,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -341,9 +335,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -384,9 +376,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()

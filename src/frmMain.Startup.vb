@@ -298,9 +298,8 @@ Partial Public Class frmMain
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String44"), "log folder", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
             End Try
-            Dim CurrentValue As General.AppLog.EnumLogMode = General.AppLog.EnumLogMode.RELEASE
             g_AppLog = New General.AppLog
-            g_AppLog.Mode = CurrentValue
+            g_AppLog.Mode = General.AppLog.EnumLogMode.RELEASE
             Dim tempStr As String
             tempStr = Format(Now, "s")
 

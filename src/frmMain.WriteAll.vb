@@ -309,9 +309,7 @@ CANCEL:
                 txtCommand.Text = cmdSubcmd
                 RecvBuf_r = 0
                 RecvBuf_p = 0
-                Dim sender As New Object
-                Dim e As New System.EventArgs
-                btnSend_Click(sender, e)
+                btnSend_Click(New Object, New System.EventArgs)
                 ' The wait ends when resp becomes True or tmrTimer.Tag reaches 0. Tag 0 is treated
                 ' as no reply.
                 Do While resp = False
@@ -451,10 +449,8 @@ CANCEL:
             ' Loop While False runs the body exactly once, so each Return is a single-attempt
             ' exit.
             Do
-                Dim sender As New Object
-                Dim e As New System.EventArgs
                 resp = True
-                btnSend_Click(sender, e)
+                btnSend_Click(New Object, New System.EventArgs)
                 Do While resp = False
                     Application.DoEvents()
                     Thread.Sleep(10)
@@ -492,10 +488,7 @@ CANCEL:
         RecvBuf_r = 0
         RecvBuf_p = 0
 
-        Dim sender As New Object
-        Dim e As New System.EventArgs
-
-        btnSend_Click(sender, e)
+        btnSend_Click(New Object, New System.EventArgs)
         Do While resp = False
             Application.DoEvents()
             Thread.Sleep(10)
