@@ -29,13 +29,13 @@ Partial Public Class frmMain
     Public Function XYW() As Boolean
         Const FUNCTION_NAME As String = "XYW"
         Dim bRet As Boolean = False
-        Dim Phase As Integer
+        Dim confirmCode As Integer
 
         Application.UseWaitCursor = True
         enableButton(False)
         PauseAuto(True)
         nudTimeout.Value = 3
-        Phase = 0
+        confirmCode = 0
 
         Try
             txtCommand.Text = "XY,W,"
@@ -72,18 +72,18 @@ Partial Public Class frmMain
                 Return bRet
             End If
 
-            Phase = 0
-            If Not cmdConfirm("XY,C,", Phase) Then
+            confirmCode = 0
+            If Not cmdConfirm("XY,C,", confirmCode) Then
                 ' g_Suspend is tested before g_Cancel, so the suspend message wins when both are
-                ' set. Phase -1 and -2 show no message here.
+                ' set. confirmCode -1 and -2 show no message here.
                 If g_Suspend Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String50"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                 ElseIf g_Cancel Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String12"), "Configuration", MessageBoxButtons.OK, _
                     MessageBoxIcon.Information)
-                ElseIf Phase = -1 Or Phase = -2 Then
-                ElseIf Phase = -3 Then
+                ElseIf confirmCode = -1 Or confirmCode = -2 Then
+                ElseIf confirmCode = -3 Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), FUNCTION_NAME, MessageBoxButtons.OK, _
                                     MessageBoxIcon.Error)
                 End If
@@ -116,13 +116,13 @@ Partial Public Class frmMain
     Public Function XCW() As Boolean
         Const FUNCTION_NAME As String = "XCW"
         Dim bRet As Boolean = False
-        Dim Phase As Integer
+        Dim confirmCode As Integer
 
         Application.UseWaitCursor = True
         enableButton(False)
         PauseAuto(True)
         nudTimeout.Value = 3
-        Phase = 0
+        confirmCode = 0
 
         Try
             txtCommand.Text = "XC,W,"
@@ -149,16 +149,16 @@ Partial Public Class frmMain
                 Return bRet
             End If
 
-            Phase = 0
-            If Not cmdConfirm("XC,C,", Phase) Then
+            confirmCode = 0
+            If Not cmdConfirm("XC,C,", confirmCode) Then
                 If g_Suspend Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String50"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                 ElseIf g_Cancel Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String12"), "Configuration", MessageBoxButtons.OK, _
                     MessageBoxIcon.Information)
-                ElseIf Phase = -1 Or Phase = -2 Then
-                ElseIf Phase = -3 Then
+                ElseIf confirmCode = -1 Or confirmCode = -2 Then
+                ElseIf confirmCode = -3 Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                 End If
