@@ -547,7 +547,7 @@ Partial Public Class frmMain
             rdoeVs(1) = rdo100eV
             rdoeVs(2) = rdo117eV
             System.Windows.Forms.Application.UseWaitCursor = True
-            Dim isUploadd As Boolean
+            Dim isUploaded As Boolean
             If nUserLevel = UserLevel.Seizo Then
                 ' All three buttons are cleared first, because checking a button that is already
                 ' checked raises no CheckedChanged. Then eVselect could not switch the lamp before
@@ -561,20 +561,20 @@ Partial Public Class frmMain
                 ' suspend, or at the first failure, which gives the Abort message.
                 For I As Integer = 0 To rdoeVs.Length - 1
                     rdoeVs(I).Checked = True
-                    isUploadd = uploadPID()
+                    isUploaded = uploadPID()
 
                     If g_Cancel OrElse g_Suspend Then
                         Exit For
-                    ElseIf Not isUploadd Then
+                    ElseIf Not isUploaded Then
                         res = DialogResult.Abort
                         Exit For
                     End If
                 Next
             Else
                 ' Other levels upload only the energy that is currently selected.
-                isUploadd = uploadPID()
+                isUploaded = uploadPID()
 
-                If Not isUploadd Then
+                If Not isUploaded Then
                     res = DialogResult.Abort
                 End If
             End If

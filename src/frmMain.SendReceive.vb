@@ -170,7 +170,7 @@ Partial Public Class frmMain
             ResStr = Strings.Left(RecStr, tmpPos) 'テキストを取得する
             CheckToInputValue(ResStr)
 
-            If ChechSum(ResStr) = False Then
+            If CheckSum(ResStr) = False Then
               resFail = True
               SetSerialLog("SUM fail ", " | ")
             End If
@@ -390,7 +390,7 @@ Partial Public Class frmMain
   '   機能：チェックサムの計算
   ' 返り値：CheckSumが合っているか
   '--------------------------------------------------
-  Private Function ChechSum(ByVal cmdStr As String) As Boolean
+  Private Function CheckSum(ByVal cmdStr As String) As Boolean
 
     Dim calStr, chkSUM As String
     ' InStr is 1-based, so taking that many characters keeps ETX in the summed text, as reSend
