@@ -382,7 +382,7 @@ Partial Public Class frmMain
 
     Public Function LAW(ByVal sender As Object, ByVal e As System.EventArgs, ByVal pt As Integer) As Boolean
 
-        Dim index As Integer, block As Integer, i As Integer
+        Dim block As Integer, i As Integer
         Dim hexData As String
 
         LAW = True
