@@ -201,7 +201,7 @@ Partial Public Class frmMain
             ' Mid(ts, 6) drops the first five characters, and this line keeps the text before the
             ' last Chr(3). For example, "12345ABC" & Chr(3) gives "ABC". If the reply has no
             ' Chr(3), the length is -1 and Mid throws.
-            str = Mid(str, 1, InStrRev(str, Chr(3)) - 1)
+            str = Mid(str, 1, InStrRev(str, ETX) - 1)
             Device.setResponse(str, 0)
         Else
             ' An empty reply stops the check here, so the function returns False.
@@ -210,12 +210,12 @@ Partial Public Class frmMain
         ts = ConfigSend("GJ,R,")
         If ts <> "" Then
             str = Mid(ts, 6)
-            str = Mid(str, 1, InStrRev(str, Chr(3)) - 1)
+            str = Mid(str, 1, InStrRev(str, ETX) - 1)
             Device.setResponse(str, 0)
         Else
             Return checkPID
         End If
-        Dim zzz As String
+        Dim payload As String
         ' Only device channels 3 to 5 are checked. A channel is queried only if it is nonzero in
         ' the GM reply and its GJ sensor type is PIF.
         For i As Integer = 0 To 2
@@ -229,11 +229,11 @@ Partial Public Class frmMain
             ' and sends "G1,R,01".
             ts = ConfigSend("G1,R," & i.ToString("X2"))
             If ts <> "" Then
-                zzz = Mid(ts, 6)
-                zzz = Mid(zzz, 1, InStrRev(zzz, Chr(3)) - 1)
+                payload = Mid(ts, 6)
+                payload = Mid(payload, 1, InStrRev(payload, ETX) - 1)
                 ' flag is True only while this G1 reply is applied.
                 Device.flag = True
-                Device.setResponse(zzz, 0)
+                Device.setResponse(payload, 0)
                 Device.flag = False
             Else
                 Return checkPID
@@ -243,7 +243,7 @@ Partial Public Class frmMain
     End Function
 #End Region
 
-    Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Static keeps the mutex, and so the single-instance lock, for as long as the form lives.
         Static mutex As New Mutex(False, "Config9000")
         Try
@@ -298,9 +298,8 @@ Partial Public Class frmMain
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String44"), "log folder", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
             End Try
-            Dim CurrentValue As General.AppLog.EnumLogMode = General.AppLog.EnumLogMode.RELEASE
             g_AppLog = New General.AppLog
-            g_AppLog.Mode = CurrentValue
+            g_AppLog.Mode = General.AppLog.EnumLogMode.RELEASE
             Dim tempStr As String
             tempStr = Format(Now, "s")
 
@@ -423,13 +422,13 @@ Partial Public Class frmMain
             pnlConfigCmd.Visible = False
 
             'パスワード画面(frmPassword)から帰ってくる時
-            Dim exx As frmPassword
-            exx = New frmPassword
-            exx.PasswordType = enumPasswordTypes.enumUser
+            Dim passwordForm As frmPassword
+            passwordForm = New frmPassword
+            passwordForm.PasswordType = enumPasswordTypes.enumUser
             ' If the dialog is cancelled, the program ends here.
-            Dim dlgR As DialogResult = exx.ShowDialog
-            g_PasswordType = exx.PasswordType
-            exx.Dispose()
+            Dim dlgR As DialogResult = passwordForm.ShowDialog
+            g_PasswordType = passwordForm.PasswordType
+            passwordForm.Dispose()
             If dlgR = Windows.Forms.DialogResult.Cancel Then
                 End
             End If

@@ -29,13 +29,13 @@ Partial Public Class frmMain
     Public Function XYW() As Boolean
         Const FUNCTION_NAME As String = "XYW"
         Dim bRet As Boolean = False
-        Dim Phase As Integer
+        Dim confirmCode As Integer
 
         Application.UseWaitCursor = True
-        enableButton(0)
-        PauseAuto(1)
+        enableButton(False)
+        PauseAuto(True)
         nudTimeout.Value = 3
-        Phase = 0
+        confirmCode = 0
 
         Try
             txtCommand.Text = "XY,W,"
@@ -66,24 +66,24 @@ Partial Public Class frmMain
             ' Mid is 1-based, so this takes characters 6 to 11 and skips the first five characters
             ' of the reply. The device must echo the command followed by ChrW(6), which is ASCII
             ' ACK, or the mode switch is treated as refused.
-            If Mid(RecStr, 6, 6) <> "XY,W," & ChrW(6) Then
+            If Mid(RecStr, 6, 6) <> "XY,W," & ACK Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                                 MessageBoxIcon.Error)
                 Return bRet
             End If
 
-            Phase = 0
-            If Not cmdConfirm("XY,C,", Phase) Then
+            confirmCode = 0
+            If Not cmdConfirm("XY,C,", confirmCode) Then
                 ' g_Suspend is tested before g_Cancel, so the suspend message wins when both are
-                ' set. Phase -1 and -2 show no message here.
+                ' set. confirmCode -1 and -2 show no message here.
                 If g_Suspend Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String50"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                 ElseIf g_Cancel Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String12"), "Configuration", MessageBoxButtons.OK, _
                     MessageBoxIcon.Information)
-                ElseIf Phase = -1 Or Phase = -2 Then
-                ElseIf Phase = -3 Then
+                ElseIf confirmCode = -1 Or confirmCode = -2 Then
+                ElseIf confirmCode = -3 Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), FUNCTION_NAME, MessageBoxButtons.OK, _
                                     MessageBoxIcon.Error)
                 End If
@@ -103,8 +103,8 @@ Partial Public Class frmMain
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
+            enableButton(True)
+            PauseAuto(False)
         End Try
     End Function
 #End Region
@@ -116,13 +116,13 @@ Partial Public Class frmMain
     Public Function XCW() As Boolean
         Const FUNCTION_NAME As String = "XCW"
         Dim bRet As Boolean = False
-        Dim Phase As Integer
+        Dim confirmCode As Integer
 
         Application.UseWaitCursor = True
-        enableButton(0)
-        PauseAuto(1)
+        enableButton(False)
+        PauseAuto(True)
         nudTimeout.Value = 3
-        Phase = 0
+        confirmCode = 0
 
         Try
             txtCommand.Text = "XC,W,"
@@ -143,22 +143,22 @@ Partial Public Class frmMain
                 Return bRet
             End If
 
-            If Mid(RecStr, 6, 6) <> "XC,W," & ChrW(6) Then
+            If Mid(RecStr, 6, 6) <> "XC,W," & ACK Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                 MessageBoxIcon.Error)
                 Return bRet
             End If
 
-            Phase = 0
-            If Not cmdConfirm("XC,C,", Phase) Then
+            confirmCode = 0
+            If Not cmdConfirm("XC,C,", confirmCode) Then
                 If g_Suspend Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String50"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                 ElseIf g_Cancel Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String12"), "Configuration", MessageBoxButtons.OK, _
                     MessageBoxIcon.Information)
-                ElseIf Phase = -1 Or Phase = -2 Then
-                ElseIf Phase = -3 Then
+                ElseIf confirmCode = -1 Or confirmCode = -2 Then
+                ElseIf confirmCode = -3 Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                 End If
@@ -179,8 +179,8 @@ Partial Public Class frmMain
 
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
+            enableButton(True)
+            PauseAuto(False)
         End Try
     End Function
 #End Region
@@ -200,9 +200,9 @@ Partial Public Class frmMain
         '************End of Declarations*****************
 
         Application.UseWaitCursor = True
-        enableButton(0)
-        PauseAuto(1)
-        tspbCancel(1)
+        enableButton(False)
+        PauseAuto(True)
+        tspbCancel(True)
         nudTimeout.Value = 5
         x = 0
         '********\\Flash ROM\\***********
@@ -244,7 +244,7 @@ Partial Public Class frmMain
 
                 ' Only an explicit NAK reply (ChrW(21)) stops the dump. Any other reply counts as
                 ' success and the next block is requested.
-                If Mid(RecStr, 6, 6) = "EF,R," & ChrW(21) Then
+                If Mid(RecStr, 6, 6) = "EF,R," & NAK Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                     Return bRet
@@ -258,7 +258,7 @@ Partial Public Class frmMain
 
             ''''''''''check mcancel'''''''''''''
             If Not g_Cancel And Not g_Suspend Then
-                bCancel = tspbCancel(0)
+                bCancel = tspbCancel(False)
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String4"), "Configuration", MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
             End If
@@ -272,9 +272,9 @@ Partial Public Class frmMain
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
-            bCancel = tspbCancel(0)
+            enableButton(True)
+            PauseAuto(False)
+            bCancel = tspbCancel(False)
         End Try
         Return bRet
     End Function
@@ -298,9 +298,9 @@ Partial Public Class frmMain
 
         Application.UseWaitCursor = True
         chkUnnecessary.Checked = True
-        enableButton(0)
-        PauseAuto(1)
-        tspbCancel(1)
+        enableButton(False)
+        PauseAuto(True)
+        tspbCancel(True)
         nudTimeout.Value = 3
         x = sb
         Try
@@ -343,7 +343,7 @@ Partial Public Class frmMain
                     Return bRet
                 End If
 
-                If Mid(RecStr, 6, 6) = "EP,R," & ChrW(21) Then
+                If Mid(RecStr, 6, 6) = "EP,R," & NAK Then
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), FUNCTION_NAME, MessageBoxButtons.OK, _
                     MessageBoxIcon.Error)
                     Return bRet
@@ -359,7 +359,7 @@ Partial Public Class frmMain
 
             ''''''''''check mcancel'''''''''''''
             If Not g_Cancel And Not g_Suspend Then
-                bCancel = tspbCancel(0)
+                bCancel = tspbCancel(False)
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String4"), "Configuration", MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
             End If
@@ -376,9 +376,9 @@ Partial Public Class frmMain
             chkUnnecessary.Checked = False ' change back to standard view after reading
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            enableButton(1)
-            PauseAuto(0)
-            bCancel = tspbCancel(0)
+            enableButton(True)
+            PauseAuto(False)
+            bCancel = tspbCancel(False)
         End Try
         Return bRet
     End Function
@@ -392,9 +392,9 @@ Partial Public Class frmMain
         Dim bCancel As Boolean = False
 
         Application.UseWaitCursor = True
-        tspbCancel(1)
-        enableButton(0)
-        PauseAuto(1)
+        tspbCancel(True)
+        enableButton(False)
+        PauseAuto(True)
         Try
             Try
                 Do
@@ -443,12 +443,12 @@ Partial Public Class frmMain
         Finally
             Application.UseWaitCursor = False
             Cursor.Current = Cursors.Default
-            bCancel = tspbCancel(0)
-            enableButton(1)
-            PauseAuto(0)
+            bCancel = tspbCancel(False)
+            enableButton(True)
+            PauseAuto(False)
         End Try
 
-        ' tspbCancel(0) is called in Finally, and its result decides whether the results are shown
+        ' tspbCancel(False) is called in Finally, and its result decides whether the results are shown
         ' at all.
         If bCancel Then Return
 

@@ -127,14 +127,14 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) = Cmdsubcmd & ChrW(21) Then ' Receive negative response
+      If Mid(RecStr, 6, 6) = Cmdsubcmd & NAK Then ' Receive negative response
         code = -2
         ret = False
         Return ret
       End If
 
       ' A reply that is neither ACK nor NAK falls through, and the loop sends the command again.
-      If Mid(RecStr, 6, 6) = Cmdsubcmd & ChrW(6) Then ' Receive positive response
+      If Mid(RecStr, 6, 6) = Cmdsubcmd & ACK Then ' Receive positive response
         code = 0
         ret = True
         Return ret
@@ -199,9 +199,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -214,7 +212,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "SH,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "SH,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -240,9 +238,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -255,7 +251,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "SN,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "SN,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -300,9 +296,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -315,7 +309,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "SZ,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "SZ,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -341,9 +335,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -356,7 +348,7 @@ Partial Public Class frmMain
       End If
 
       ' Response confirm
-      If Mid(RecStr, 6, 6) <> "S2,W," & ChrW(6) Then
+      If Mid(RecStr, 6, 6) <> "S2,W," & ACK Then
         Return ret
       End If
       ret = True
@@ -384,9 +376,7 @@ Partial Public Class frmMain
       RecvBuf_r = 0
       RecvBuf_p = 0
 
-      Dim obj As New Object
-      Dim EA As New System.EventArgs
-      btnSend_Click(obj, EA)
+      btnSend_Click(New Object, New System.EventArgs)
 
       Do While resp = False               ' Wait process for filling receive buffer
         Application.DoEvents()
@@ -415,12 +405,12 @@ Partial Public Class frmMain
   '*******************************************************************************
   Private Sub txtSuffix_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSuffix.Validating
     '入力チェック
-    Dim LowUnit As String = "\/:|<>*?"""
+    Dim forbiddenChars As String = "\/:|<>*?"""
     ' Rejects the characters Windows does not allow in file names. Setting e.Cancel keeps the
     ' focus in the box.
     Dim i As Integer
-    For i = 1 To Len(LowUnit)
-      If InStr(sender.text, Mid(LowUnit, i, 1)) <> 0 Then
+    For i = 1 To Len(forbiddenChars)
+      If InStr(sender.text, Mid(forbiddenChars, i, 1)) <> 0 Then
         MessageBox.Show(g_ClsAppMessage.GetMessage("String43"), "Configuration", MessageBoxButtons.OK, MessageBoxIcon.Error)
         e.Cancel = True
         Exit For

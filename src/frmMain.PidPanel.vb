@@ -92,7 +92,7 @@ Partial Public Class frmMain
             ' At level 3 or above, CSV is also offered and selected by default with FilterIndex 2.
             ' Lower levels get only the gas list format of the current energy. If g_eV matches
             ' none of the three cases, the filter stays empty.
-            If nUserLevel >= 3 Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 '開くファイルの種類を設定する
                 Select Case g_PIDForm.g_eV
                     Case "10.6 eV"
@@ -165,7 +165,7 @@ Partial Public Class frmMain
     Private Sub btnExportPID_Click(sender As System.Object, e As System.EventArgs) Handles btnExportPID.Click
         Try
             Dim objDialog As New SaveFileDialog
-            If nUserLevel >= 3 Then
+            If nUserLevel >= UserLevel.SuperUser Then
                 '開くファイルの種類を設定する
                 Select Case g_PIDForm.g_eV
                     Case "10.6 eV"
@@ -328,11 +328,11 @@ Partial Public Class frmMain
                     Return Ret
                 End If
 
-                Dim grsize As Integer = 0
+                Dim confirmCode As Integer = 0
 
-                ' On failure, grsize tells the cases apart: -1 and -2 show nothing here, and -3
-                ' shows the String55 error. Suspend and cancel are checked before grsize.
-                If Not cmdConfirm(c + ",C,", grsize) Then
+                ' On failure, confirmCode tells the cases apart: -1 and -2 show nothing here, and -3
+                ' shows the String55 error. Suspend and cancel are checked before confirmCode.
+                If Not cmdConfirm(c + ",C,", confirmCode) Then
                     If g_Suspend Then
                         MessageBox.Show(g_ClsAppMessage.GetMessage("String50"), _
                       "erasePID", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -344,8 +344,8 @@ Partial Public Class frmMain
                                    MessageBoxIcon.Information)
                         'キャンセルしました。
                     Else
-                        If grsize = -1 Or grsize = -2 Then
-                        ElseIf grsize = -3 Then
+                        If confirmCode = -1 Or confirmCode = -2 Then
+                        ElseIf confirmCode = -3 Then
                             MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), _
                                                          "erasePID", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             'Measurement MC値エラーです。
@@ -451,7 +451,7 @@ Partial Public Class frmMain
         nudTimeout.Value = 3
         Dim response As String = ""
         Dim result As Boolean = False
-        Dim btnCancel As Boolean = False
+        Dim cancelled As Boolean = False
         System.Windows.Forms.Application.UseWaitCursor = True
         g_FailsCmd = ""
         Try
@@ -473,10 +473,10 @@ Partial Public Class frmMain
             g_PIDForm.gridGasTable.Enabled = True
             System.Windows.Forms.Application.UseWaitCursor = False
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            btnCancel = tspbCancel(False)
+            cancelled = tspbCancel(False)
             enableButton(True)
         End Try
-        If btnCancel Then Exit Sub
+        If cancelled Then Exit Sub
         ''ダウンロードおよびupload中はDisp2Buff　Butterを呼び出さないようにする
         doNot = True
         g_PIDForm.Buff2Disp()
@@ -526,7 +526,7 @@ Partial Public Class frmMain
 
     Private Sub btnUploadPID_Click(sender As System.Object, e As System.EventArgs) Handles btnUploadPID.Click
         Dim res As DialogResult = DialogResult.OK
-        Dim btnCancel As Boolean = False
+        Dim cancelled As Boolean = False
         Dim str As String
         str = g_ClsAppMessage.GetMessage("STRING_PID_034")
 
@@ -547,7 +547,7 @@ Partial Public Class frmMain
             rdoeVs(1) = rdo100eV
             rdoeVs(2) = rdo117eV
             System.Windows.Forms.Application.UseWaitCursor = True
-            Dim isUploadd As Boolean
+            Dim isUploaded As Boolean
             If nUserLevel = UserLevel.Seizo Then
                 ' All three buttons are cleared first, because checking a button that is already
                 ' checked raises no CheckedChanged. Then eVselect could not switch the lamp before
@@ -561,20 +561,20 @@ Partial Public Class frmMain
                 ' suspend, or at the first failure, which gives the Abort message.
                 For I As Integer = 0 To rdoeVs.Length - 1
                     rdoeVs(I).Checked = True
-                    isUploadd = uploadPID()
+                    isUploaded = uploadPID()
 
                     If g_Cancel OrElse g_Suspend Then
                         Exit For
-                    ElseIf Not isUploadd Then
+                    ElseIf Not isUploaded Then
                         res = DialogResult.Abort
                         Exit For
                     End If
                 Next
             Else
                 ' Other levels upload only the energy that is currently selected.
-                isUploadd = uploadPID()
+                isUploaded = uploadPID()
 
-                If Not isUploadd Then
+                If Not isUploaded Then
                     res = DialogResult.Abort
                 End If
             End If
@@ -588,12 +588,12 @@ Partial Public Class frmMain
             g_PIDForm.gridGasTable.Enabled = True
             System.Windows.Forms.Application.UseWaitCursor = False
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            btnCancel = tspbCancel(False)
+            cancelled = tspbCancel(False)
             enableButton(True)
         End Try
         ' After a cancel or suspend, tspbCancel has already shown its message, so the result
         ' message is skipped.
-        If btnCancel Then Exit Sub
+        If cancelled Then Exit Sub
 
         Select Case res
             Case DialogResult.OK

@@ -113,7 +113,7 @@ Partial Public Class frmMain
             ' after the command. Data piles up across replies until one ends in EOT or ETB.
             DumpStr = DumpStr & dx(1)
 
-            If Delim = Chr(4) Or Delim = Chr(23) Then
+            If Delim = EOT Or Delim = ETB Then
                 EFCount = 0
                 Do While Len(DumpStr) > 0
                     If Len(DumpStr) > 31 Then
@@ -301,7 +301,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Runs on every value change.
     ''' </summary>
-    Private Sub nudRepeat_msec_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles nudRepeat_msec.ValueChanged
+    Private Sub nudRepeat_msec_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles nudRepeat_msec.ValueChanged
         tmpRepeat.Interval = nudRepeat_msec.Value
     End Sub
 
@@ -453,7 +453,7 @@ Partial Public Class frmMain
                         NumORG = CInt("&H" & bf)
                     ElseIf Len(bf) = 4 Then
                         ' Four digits are read as a 16-bit big-endian value; "0100" gives 256.
-                        NumORG = CLng("&H" & Mid(bf, 1, 2)) * CInt(&H100) + CInt("&H" & Mid(bf, 3, 2))
+                        NumORG = CLng("&H" & Mid(bf, 1, 2)) * &H100 + CInt("&H" & Mid(bf, 3, 2))
 
                     ElseIf Len(bf) = 8 Then
                         NumORG = Hex2Single(bf)

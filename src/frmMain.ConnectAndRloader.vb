@@ -42,15 +42,13 @@ Partial Public Class frmMain
     Private Sub autoConnect_(ByVal pt As String)
         Try
             If StsLbl.Text <> "9000Series" Then
-                Dim objectSender As New Object
-                Dim e As New EventArgs
                 cmbCOMM.Text = pt
                 cmbCOM.Text = pt
                 g_PortName = pt
                 g_EnableComCheck = False
                 ' This sleep blocks the UI thread for one second before the port opens.
                 Thread.Sleep(1000)
-                btnConnect_Click(objectSender, e)
+                btnConnect_Click(New Object, New EventArgs)
 
                 ' The port stays connected only if RCR() reports "9000Series". Any other answer
                 ' disconnects at once.
@@ -87,9 +85,7 @@ Partial Public Class frmMain
 
     Private Sub autoDisConnect_()
         Try
-            Dim objectSender As New Object
-            Dim e As New EventArgs
-            btnDisconnect_Click(objectSender, e)
+            btnDisconnect_Click(New Object, New EventArgs)
             cmbCOMM.SelectedIndex = -1
             cmbCOM.SelectedIndex = -1
             btnConnect.Enabled = True
@@ -288,15 +284,15 @@ Partial Public Class frmMain
 
     Public Function LAR(ByVal sender As Object, ByVal e As EventArgs, ByVal pt As Integer) As Boolean
 
-        Dim Retry As Integer, i As Integer, index As Integer
+        Dim block As Integer, i As Integer, index As Integer
 
         LAR = True
         nudTimeout.Value = 3
 
         LABuf_p = 0
-        For Retry = 0 To 3
+        For block = 0 To 3
 
-            txtCommand.Text = "LA,R," & pt & "," & Retry
+            txtCommand.Text = "LA,R," & pt & "," & block
             RecvBuf_r = 0 : RecvBuf_p = 0
             btnSend_Click(sender, e)
 
@@ -313,7 +309,7 @@ Partial Public Class frmMain
             ' The reply is rejected when the six characters from position 6 are "LA,R," followed
             ' by NAK (Chr(21)). RecStr is then overwritten with the same all-zero placeholder used
             ' for blocks 4 to 7 before leaving.
-            If Mid(RecStr, 6, 6) = "LA,R," & Chr(21) Then
+            If Mid(RecStr, 6, 6) = "LA,R," & NAK Then
                 RecStr = "12345678901234".PadRight(526, "0")
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "LAR", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 LAR = False
@@ -338,7 +334,7 @@ Partial Public Class frmMain
         ' Only blocks 0 to 3 come from the device. Blocks 4 to 7 are filled with zeros from the
         ' placeholder string, which brings LABuf to 2048 bytes, the size btnReadFile_Click reads
         ' back.
-        For Retry = 4 To 7
+        For block = 4 To 7
             RecStr = "12345678901234".PadRight(526, "0")
             index = 15
             For i = 1 To 256
@@ -386,8 +382,8 @@ Partial Public Class frmMain
 
     Public Function LAW(ByVal sender As Object, ByVal e As System.EventArgs, ByVal pt As Integer) As Boolean
 
-        Dim index As Integer, Retry As Integer, i As Integer
-        Dim RECV As String
+        Dim block As Integer, i As Integer
+        Dim hexData As String
 
         LAW = True
         nudTimeout.Value = 3
@@ -402,17 +398,17 @@ Partial Public Class frmMain
             R1.LAWsetOxy()
         End If
 
-        For Retry = 0 To 3
+        For block = 0 To 3
 
-            RECV = "" : i = 0
+            hexData = "" : i = 0
             Do Until i = 256
                 ' Each byte becomes two upper-case hex digits. 10 gives "A", which is padded to
                 ' "0A", so each block is exactly 512 characters.
-                RECV = RECV & Hex(LABuf(Retry * 256 + i)).PadLeft(2, "0")
+                hexData = hexData & Hex(LABuf(block * 256 + i)).PadLeft(2, "0")
                 i = i + 1
             Loop
 
-            txtCommand.Text = "LA,W," & pt & "," & Retry & "," & RECV
+            txtCommand.Text = "LA,W," & pt & "," & block & "," & hexData
             RecvBuf_r = 0 : RecvBuf_p = 0
             btnSend_Click(sender, e)
 
@@ -431,7 +427,7 @@ Partial Public Class frmMain
             End If
 
             ' Any failed block stops the loop. Blocks already sent stay written on the device.
-            If Mid(RecStr, 6, 6) = "LA,W," & Chr(21) Then
+            If Mid(RecStr, 6, 6) = "LA,W," & NAK Then
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "LAW", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 LAW = False
                 Exit Function
@@ -501,7 +497,7 @@ Partial Public Class frmMain
         If sendStr <> "" Then
             ' The payload begins at character 11 and ends before the last ETX (Chr(3)).
             GM = Mid(sendStr, 11)
-            GM = Mid(GM, 1, InStrRev(GM, Chr(3)) - 1)
+            GM = Mid(GM, 1, InStrRev(GM, ETX) - 1)
         Else
             err = True
             Return err
@@ -541,7 +537,7 @@ Partial Public Class frmMain
         If sfdFile.FileName <> "" Then
             Try
                 Dim RloaderFile As String, Offset As Integer, fno As Integer
-                RloaderFile = CStr(sfdFile.FileName)
+                RloaderFile = sfdFile.FileName
                 Offset = &H1
                 ' A record that could not be copied from the screen is not saved.
                 If rdoR1.Checked Then
@@ -594,7 +590,7 @@ Partial Public Class frmMain
         If ofdFile.FileName <> "" Then
             Dim RloaderFile As String, fno As Integer
             Try
-                RloaderFile = CStr(ofdFile.FileName)
+                RloaderFile = ofdFile.FileName
                 fno = FreeFile()
                 FileOpen(fno, RloaderFile, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
                 ' The buffer is sized to 2048 bytes before FileGet, because FileGet reads as many

@@ -19,7 +19,7 @@ Partial Public Class frmMain
         Dim cmdSend As String
         Dim strResp As String = ""
         Dim Cancelled As Boolean = False
-        Dim seqComplete As Boolean
+        Dim seqFailed As Boolean
 
         If Not WriteCheck() Then
             Return
@@ -49,7 +49,7 @@ Partial Public Class frmMain
                 If CurSubCmd = "" Then Continue For
                 tspbMain.Value = i
                 If g_Cancel OrElse g_Suspend = True Then Exit For
-                seqComplete = False
+                seqFailed = False
 
                 ' Parameter selects which indexes are passed to setSendData. An empty value or
                 ' "NOFILE" sends once.
@@ -68,11 +68,11 @@ Partial Public Class frmMain
                                         ' but not including, the last &H3. A reply without &H3
                                         ' gives a length of -1, which Mid rejects with an
                                         ' exception.
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -83,11 +83,11 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -98,11 +98,11 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -113,21 +113,21 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
-                                        If tmpstr1 = "LK,W," & Chr(&H6) Then
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
+                                        If tmpstr1 = "LK,W," & ACK Then
                                             Dim tmp As String = ""
                                             tmp = Mid(cmdSend.Replace(",W,", ",C,"), 1, 7)
                                             Dim code1 As Integer = 0
 
                                             If cmdConfirm(tmp, code1) = False Then
                                                 g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + tmp)
-                                                seqComplete = True
+                                                seqFailed = True
                                             Else
                                                 tmp = tmp.Replace(",C,", ",R,")
                                                 strResp = ConfigSend(tmp)
                                                 If strResp <> "" Then
                                                     tmpstr2 = Mid(strResp, 6)
-                                                    tmpstr1 = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                                    tmpstr1 = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                                     Device.setResponse(tmpstr1, 0)
                                                 End If
                                             End If
@@ -136,7 +136,7 @@ Partial Public Class frmMain
                                         End If
                                     Else
                                         ' An empty reply stops the remaining indexes of this entry
-                                        ' without setting seqComplete, so the entry is not added
+                                        ' without setting seqFailed, so the entry is not added
                                         ' to the fail list.
                                         Exit For
                                     End If
@@ -150,11 +150,11 @@ Partial Public Class frmMain
                                     strResp = ConfigSend(cmdSend)
                                     If strResp <> "" Then
                                         Dim tmpstr2 As String = Mid(strResp, 6)
-                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                        Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                         Device.setResponse(tmpstr1, 0)
                                     Else
                                         g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                        seqComplete = True
+                                        seqFailed = True
                                     End If
                                 End If
                             Next
@@ -164,11 +164,11 @@ Partial Public Class frmMain
                                 strResp = ConfigSend(cmdSend)
                                 If strResp <> "" Then
                                     Dim tmpstr2 As String = Mid(strResp, 6)
-                                    Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                                    Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                                     Device.setResponse(tmpstr1, 0)
                                 Else
                                     g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                                    seqComplete = True
+                                    seqFailed = True
                                 End If
                             End If
                         Case Else
@@ -182,18 +182,18 @@ Partial Public Class frmMain
                         strResp = ConfigSend(cmdSend)
                         If strResp <> "" Then
                             Dim tmpstr2 As String = Mid(strResp, 6)
-                            Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, Chr(&H3)) - 1)
+                            Dim tmpstr1 As String = Mid(tmpstr2, 1, InStrRev(tmpstr2, ETX) - 1)
                             Device.setResponse(tmpstr1, 0)
                         Else
                             g_AppLog.WriteLine(General.AppLog.EnumLogMode.RELEASE, "WriteAll " + cmdSend)
-                            seqComplete = True
+                            seqFailed = True
                         End If
                     End If
                 End If
 
-                ' seqComplete set to True marks a failed send, and the entry's command is recorded
+                ' seqFailed set to True marks a failed send, and the entry's command is recorded
                 ' through FailCmdStr.
-                If seqComplete Then FailCmdStr(Device.WriteCmd(i).CmdSubCmd)
+                If seqFailed Then FailCmdStr(Device.WriteCmd(i).CmdSubCmd)
             Next
 
             ' The cancel flags are checked between stages. GoTo CANCEL skips the rest of the Try
@@ -211,14 +211,14 @@ Partial Public Class frmMain
             If g_Cancel OrElse g_Suspend = True Then GoTo CANCEL
 
             ' DW,W 
-            seqComplete = False
+            seqFailed = False
 
             strResp = ConfigSend("DW,W,")
             If strResp <> "" Then
                 Dim tmpstr2 As String = Mid(strResp, 6)
                 ' The ACK must follow the five-character "DW,W," echo, which puts it at position 6
                 ' of the stripped reply.
-                If Mid(tmpstr2, 6, 1) = Chr(&H6) Then
+                If Mid(tmpstr2, 6, 1) = ACK Then
                     Dim code1 As Integer = 0
 
                     If cmdConfirm("DW,C,", code1) = False Then
@@ -232,19 +232,19 @@ Partial Public Class frmMain
                         ElseIf code1 = -3 Then
                             MessageBox.Show(g_ClsAppMessage.GetMessage("String55"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
-                        seqComplete = True
+                        seqFailed = True
                     Else
                         System.Threading.Thread.Sleep(1000)
                     End If
                 Else
                     MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    seqComplete = True
+                    seqFailed = True
                 End If
             Else
                 MessageBox.Show(g_ClsAppMessage.GetMessage("String14"), "WriteAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                seqComplete = True
+                seqFailed = True
             End If
-            If seqComplete Then FailCmdStr("DW,W")
+            If seqFailed Then FailCmdStr("DW,W")
             If g_Cancel OrElse g_Suspend = True Then GoTo CANCEL
 
             If g_FactorySave Then
@@ -309,9 +309,7 @@ CANCEL:
                 txtCommand.Text = cmdSubcmd
                 RecvBuf_r = 0
                 RecvBuf_p = 0
-                Dim sender As New Object
-                Dim e As New System.EventArgs
-                btnSend_Click(sender, e)
+                btnSend_Click(New Object, New System.EventArgs)
                 ' The wait ends when resp becomes True or tmrTimer.Tag reaches 0. Tag 0 is treated
                 ' as no reply.
                 Do While resp = False
@@ -329,7 +327,7 @@ CANCEL:
                 ' Characters 6 to 11 of the reply must be the command's first five characters
                 ' followed by ACK (&H6) to count as confirmed. A trailing &H1A means the device is
                 ' still busy and is polled again; anything else ends with code -2.
-                If Mid(RecStr, 6, 6) = Mid(cmdSubcmd, 1, 5) & Chr(&H6) Then
+                If Mid(RecStr, 6, 6) = Mid(cmdSubcmd, 1, 5) & ACK Then
                     code = 0
                     Exit Do
                 ElseIf Mid(RecStr, 6, 6) = Mid(cmdSubcmd, 1, 5) & Chr(&H1A) Then
@@ -451,10 +449,8 @@ CANCEL:
             ' Loop While False runs the body exactly once, so each Return is a single-attempt
             ' exit.
             Do
-                Dim sender As New Object
-                Dim e As New System.EventArgs
                 resp = True
-                btnSend_Click(sender, e)
+                btnSend_Click(New Object, New System.EventArgs)
                 Do While resp = False
                     Application.DoEvents()
                     Thread.Sleep(10)
@@ -464,7 +460,7 @@ CANCEL:
                 ' A timeout or a NAK returns an empty string without a message.
                 If tmrTimer.Tag = 0 Then Return rtnStr
 
-                If Mid(RecStr, 6, 6) = "RC,R," & Chr(&H15) Then
+                If Mid(RecStr, 6, 6) = "RC,R," & NAK Then
                     Return rtnStr
                 End If
 
@@ -492,10 +488,7 @@ CANCEL:
         RecvBuf_r = 0
         RecvBuf_p = 0
 
-        Dim sender As New Object
-        Dim e As New System.EventArgs
-
-        btnSend_Click(sender, e)
+        btnSend_Click(New Object, New System.EventArgs)
         Do While resp = False
             Application.DoEvents()
             Thread.Sleep(10)
@@ -504,7 +497,7 @@ CANCEL:
 
         If tmrTimer.Tag = 0 Then Return -1
 
-        If Mid(RecStr, 6, 6) = "D5,R," & Chr(&H15) Then Return -2
+        If Mid(RecStr, 6, 6) = "D5,R," & NAK Then Return -2
 
         ' Any value other than "0" or "1" at character 11 returns -3. Return codes: -1 means no
         ' reply, -2 means NAK (&H15), and 0 or 1 is the device value.
