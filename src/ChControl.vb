@@ -1103,7 +1103,7 @@ Public Class ChControl
             e.Cancel = True
         End If
     End Sub
-    Private Sub rdo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoH_HH.CheckedChanged, rdoL_H.CheckedChanged, rdoL_LL.CheckedChanged
+    Private Sub rdoAlarmType_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoH_HH.CheckedChanged, rdoL_H.CheckedChanged, rdoL_LL.CheckedChanged
 
         ' Only the newly checked button re-checks, and only when both thresholds are numeric;
         ' check1st2nd would throw otherwise.
@@ -1186,7 +1186,7 @@ Public Class ChControl
     ''' the nearest allowed value, and a valid one is only reformatted. STEL and TWA are checked
     ''' against the same limits as the alarms.
     ''' </summary>
-    Private Sub rdoTWALo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub applyAlarmLimit(ByVal sender As Object, ByVal e As System.EventArgs)
         If sender.checked = False Then
             Exit Sub
         End If
@@ -1263,7 +1263,7 @@ Public Class ChControl
         ' re-applies the limits.
         If sender.checked Then
             If IsNumeric(tmpStr) Then
-                rdoTWALo_CheckedChanged(sender, e)
+                applyAlarmLimit(sender, e)
             End If
         End If
         'check1st2nd
