@@ -619,23 +619,23 @@ Public Class ChControl
                 tmpSng = CreateDenstSend(tmpSng, m_dev.cmdGJ.R.Ch(m_idx).Lo.Digit)
             Else
                 'unit
-                Dim maxHiVal, maxLoVal As Single
+                Dim hiDigit, maxLoVal As Single
                 ' Entry in the Hi range: it must lie above the whole Lo range, at least
                 ' Lo.FullScale + Hi.Digit. For example, with Lo.FullScale 100 and Hi.Digit 5 in
                 ' the same unit, the smallest accepted value is 105.
                 maxLoVal = m_dev.cmdGJ.R.Ch(m_idx).Lo.FullScale
-                maxHiVal = m_dev.cmdGJ.R.Ch(m_idx).Hi.Digit
+                hiDigit = m_dev.cmdGJ.R.Ch(m_idx).Hi.Digit
                 ' With different units, both sides are compared in ppm using the gas ratio. The
                 ' bound is then converted back to the Hi unit for display.
                 If Not (spanHi_unit = spanLo_unit) Then
                     Dim ppmVal1, ppmVal2 As Single
                     ppmVal1 = ppmVal(tmpSng, spanHi_unit, ratio)
-                    ppmVal2 = ppmVal(maxHiVal, spanHi_unit, ratio)
+                    ppmVal2 = ppmVal(hiDigit, spanHi_unit, ratio)
                     ppmVal2 += ppmVal(maxLoVal, spanLo_unit, ratio)
 
                     If ppmVal2 >= 0 AndAlso ppmVal1 < ppmVal2 Then
                         Limit = ppm2unitVal(ppmVal2, spanHi_unit, ratio)
-                        Limit = CreateDenstSend(Limit, maxHiVal)
+                        Limit = CreateDenstSend(Limit, hiDigit)
                         Return False
                     End If
                 Else
@@ -643,14 +643,14 @@ Public Class ChControl
                         Limit = minVal1
                         Return False
                     End If
-                    Dim maxVal As Single = maxLoVal + maxHiVal
+                    Dim maxVal As Single = maxLoVal + hiDigit
                     If tmpSng < maxVal Then
                         Limit = maxVal
                         Return False
                     End If
                 End If
                 'digit
-                tmpSng = CreateDenstSend(tmpSng, maxHiVal)
+                tmpSng = CreateDenstSend(tmpSng, hiDigit)
             End If
         End If
         'upper
@@ -1220,8 +1220,8 @@ Public Class ChControl
             limitLo = rdo2ndLo
         End If
         If IsNumeric(sender.Text) Then
-            Dim Single1 As Single = sender.text
-            Call CheckLimitValue(Single1, limitHi, limitLo, enumLimitType.enumAlarm, Limit)
+            Dim entered As Single = sender.text
+            Call CheckLimitValue(entered, limitHi, limitLo, enumLimitType.enumAlarm, Limit)
             sender.text = GasValueAtFormat(Limit, point)
 
         End If
@@ -1343,8 +1343,8 @@ Public Class ChControl
                 ' An empty reply is treated as a failed exchange. The error is shown and nothing
                 ' is read back.
                 If responseString = "" Then
-                    Dim ErrorMessou = g_ClsAppMessage.GetMessage("String14")
-                    MessageBox.Show(ErrorMessou, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Dim errorMessage = g_ClsAppMessage.GetMessage("String14")
+                    MessageBox.Show(errorMessage, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
                 ' Drops the first five characters of the reply and keeps the text up to the last
@@ -1358,8 +1358,8 @@ Public Class ChControl
                     ' first 7 characters.
                     checker = Mid(requestString.Replace(",W,", ",C,"), 1, 7)
                     If g_MainForm.cmdConfirm(checker, 0) = False Then
-                        Dim ErrorMessou = g_ClsAppMessage.GetMessage("String14")
-                        MessageBox.Show(ErrorMessou, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Dim errorMessage = g_ClsAppMessage.GetMessage("String14")
+                        MessageBox.Show(errorMessage, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
                 End If
@@ -1423,8 +1423,8 @@ Public Class ChControl
             limitLo = rdoSpanLo_unitLo
         End If
         If IsNumeric(sender.Text) Then
-            Dim Single1 As Single = sender.text
-            Call CheckLimitValue(Single1, limitHi, limitLo, limitType, Limit)
+            Dim entered As Single = sender.text
+            Call CheckLimitValue(entered, limitHi, limitLo, limitType, Limit)
             sender.text = GasValueAtFormat(Limit, point)
         End If
     End Sub
