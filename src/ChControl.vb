@@ -1348,11 +1348,10 @@ Public Class ChControl
                     Exit Sub
                 End If
                 ' Drops the first five characters of the reply and keeps the text up to the last
-                ' Chr(3) (ASCII ETX). An acknowledged write then reads "LK,W," followed by Chr(6)
-                ' (ASCII ACK).
+                ' ETX. An acknowledged write then reads "LK,W," followed by ACK.
                 Dim tmpStr As String = Mid(responseString, 6)
-                tmpStr = Mid(tmpStr, 1, InStrRev(tmpStr, Chr(3)) - 1)
-                If tmpStr = "LK,W," & Chr(6) Then
+                tmpStr = Mid(tmpStr, 1, InStrRev(tmpStr, ETX) - 1)
+                If tmpStr = "LK,W," & ACK Then
                     Dim checker As String = ""
                     ' The confirm command is the request with ",W," turned into ",C,", cut to its
                     ' first 7 characters.
