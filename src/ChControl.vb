@@ -554,7 +554,6 @@ Public Class ChControl
     ''' afterwards. A negative lower or upper limit disables that bound.
     ''' </summary>
     Private Function CheckLimitValue(ByVal tmpSng As Single, ByVal rdoHi As System.Windows.Forms.RadioButton, ByVal rdoLo As System.Windows.Forms.RadioButton, ByVal type As enumLimitType, Optional ByRef Limit As Single = 0) As Boolean
-        Dim Valid As Boolean = True
         Dim spanHi_unit As String = m_dev.cmdGJ.R.Ch(m_idx).Hi.Unit
         Dim spanLo_unit As String = m_dev.cmdGJ.R.Ch(m_idx).Lo.Unit
 
@@ -691,7 +690,7 @@ Public Class ChControl
                 tmpSng = CreateDenstSend(tmpSng, m_dev.cmdGJ.R.Ch(m_idx).Lo.Digit)
             End If
         End If
-        Return Valid
+        Return True
 
     End Function
     ''' <summary>
