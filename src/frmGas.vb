@@ -2,8 +2,7 @@ Option Explicit On
 Public Class frmGas
     ''' <summary>
     ''' nums(i) is the rowGasValues column for the text box in txts(i), so the two arrays must stay
-    ''' in step. The loops use 0 To 12, which must match itemCnt - 1. Columns 11, 16 and 17 are
-    ''' written separately in IDOK_Click.
+    ''' in step. Columns 11, 16 and 17 are written separately in IDOK_Click.
     ''' </summary>
     Private Const itemCnt As Integer = 13
     Private nums(itemCnt - 1) As Integer
@@ -60,7 +59,7 @@ Public Class frmGas
 
         ' An empty name column means a new entry, so defaults are loaded instead.
         If g_PIDForm.rowGasValues(nums(0)) <> "" Then
-            For i As Integer = 0 To 12
+            For i As Integer = 0 To itemCnt - 1
                 txts(i).Text = g_PIDForm.rowGasValues(nums(i))
             Next
             ' If the stored text matches none of the three cases, no button is checked, and
@@ -163,7 +162,7 @@ Public Class frmGas
             allSuccess = False
         End If
 
-        For i As Integer = 0 To 12
+        For i As Integer = 0 To itemCnt - 1
             If Not (g_PIDForm.CheckCellValue(nums(i), txts(i).Text)) Then
                 txts(i).Focus()
                 ' After Focus, the active control is the failing box, so the message starts with
