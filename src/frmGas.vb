@@ -17,19 +17,19 @@ Public Class frmGas
     Private Sub frmGas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Keep the normal colour before any box turns pink so check1st2nd can restore it.
         m_BackColor = txtPis001_Stel.BackColor
-        nums(0) = 2
-        nums(1) = 3
-        nums(2) = 4
-        nums(3) = 6
-        nums(4) = 7
-        nums(5) = 8
-        nums(6) = 9
-        nums(7) = 10
-        nums(8) = 12
-        nums(9) = 13
-        nums(10) = 14
-        nums(11) = 15
-        nums(12) = 5
+        nums(0) = ColNumber.GasName
+        nums(1) = ColNumber.Formula
+        nums(2) = ColNumber.Factor
+        nums(3) = ColNumber.ShortName
+        nums(4) = ColNumber.ppb1stAlarm
+        nums(5) = ColNumber.ppb2ndAlarm
+        nums(6) = ColNumber.ppbStel
+        nums(7) = ColNumber.ppbTwa
+        nums(8) = ColNumber.ppm1stAlarm
+        nums(9) = ColNumber.ppm2ndAlarm
+        nums(10) = ColNumber.ppmStel
+        nums(11) = ColNumber.ppmTwa
+        nums(12) = ColNumber.MolecularWeight
         txts(0) = txtGasName
         txts(1) = txtFormula
         txts(2) = txtFactor
@@ -64,7 +64,7 @@ Public Class frmGas
             Next
             ' If the stored text matches none of the three cases, no button is checked, and
             ' IDOK_Click then leaves column 11 unchanged.
-            Select Case g_PIDForm.rowGasValues(11)
+            Select Case g_PIDForm.rowGasValues(ColNumber.ppbAlarmType)
                 Case "H-HH"
                     rdoPis001H_HH.Checked = True
                 Case "L-LL"
@@ -72,7 +72,7 @@ Public Class frmGas
                 Case "L-H"
                     rdoPis001L_H.Checked = True
             End Select
-            Select Case g_PIDForm.rowGasValues(16)
+            Select Case g_PIDForm.rowGasValues(ColNumber.ppmAlarmType)
                 Case "H-HH"
                     rdoPis002H_HH.Checked = True
                 Case "L-LL"
@@ -178,7 +178,7 @@ Public Class frmGas
         For Each row As Windows.Forms.DataGridViewRow In g_PIDForm.gridGasTable.Rows
             ' The row being edited is skipped so that keeping its own name is not reported as a
             ' duplicate.
-            If Not (row.Index = g_PIDForm.editRowIndex) And txtGasName.Text = row.Cells(2).Value Then
+            If Not (row.Index = g_PIDForm.editRowIndex) And txtGasName.Text = row.Cells(ColNumber.GasName).Value Then
                 txtGasName.Focus()
                 MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_016"), g_ClsAppMessage.GetMessage("STRING_PID_003"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 allSuccess = False
@@ -187,35 +187,35 @@ Public Class frmGas
         Next
 
         If allSuccess Then
-            g_PIDForm.rowGasValues(2) = txtGasName.Text
-            g_PIDForm.rowGasValues(3) = txtFormula.Text
-            g_PIDForm.rowGasValues(4) = txtFactor.Text
-            g_PIDForm.rowGasValues(5) = ValidFloat(CSngComma(txtMolecularWeight.Text))
-            g_PIDForm.rowGasValues(6) = txtShortName.Text
-            g_PIDForm.rowGasValues(7) = txtPis001_1stAlm.Text
-            g_PIDForm.rowGasValues(8) = txtPis001_2ndAlm.Text
-            g_PIDForm.rowGasValues(9) = txtPis001_Stel.Text
-            g_PIDForm.rowGasValues(10) = txtPis001_Twa.Text
+            g_PIDForm.rowGasValues(ColNumber.GasName) = txtGasName.Text
+            g_PIDForm.rowGasValues(ColNumber.Formula) = txtFormula.Text
+            g_PIDForm.rowGasValues(ColNumber.Factor) = txtFactor.Text
+            g_PIDForm.rowGasValues(ColNumber.MolecularWeight) = ValidFloat(CSngComma(txtMolecularWeight.Text))
+            g_PIDForm.rowGasValues(ColNumber.ShortName) = txtShortName.Text
+            g_PIDForm.rowGasValues(ColNumber.ppb1stAlarm) = txtPis001_1stAlm.Text
+            g_PIDForm.rowGasValues(ColNumber.ppb2ndAlarm) = txtPis001_2ndAlm.Text
+            g_PIDForm.rowGasValues(ColNumber.ppbStel) = txtPis001_Stel.Text
+            g_PIDForm.rowGasValues(ColNumber.ppbTwa) = txtPis001_Twa.Text
             If rdoPis001H_HH.Checked Then
-                g_PIDForm.rowGasValues(11) = "H-HH"
+                g_PIDForm.rowGasValues(ColNumber.ppbAlarmType) = "H-HH"
             ElseIf rdoPis001L_LL.Checked Then
-                g_PIDForm.rowGasValues(11) = "L-LL"
+                g_PIDForm.rowGasValues(ColNumber.ppbAlarmType) = "L-LL"
             ElseIf rdoPis001L_H.Checked Then
-                g_PIDForm.rowGasValues(11) = "L-H"
+                g_PIDForm.rowGasValues(ColNumber.ppbAlarmType) = "L-H"
             End If
 
-            g_PIDForm.rowGasValues(12) = txtPis002_1stAlm.Text
-            g_PIDForm.rowGasValues(13) = txtPis002_2ndAlm.Text
-            g_PIDForm.rowGasValues(14) = txtPis002_Stel.Text
-            g_PIDForm.rowGasValues(15) = txtPis002_Twa.Text
+            g_PIDForm.rowGasValues(ColNumber.ppm1stAlarm) = txtPis002_1stAlm.Text
+            g_PIDForm.rowGasValues(ColNumber.ppm2ndAlarm) = txtPis002_2ndAlm.Text
+            g_PIDForm.rowGasValues(ColNumber.ppmStel) = txtPis002_Stel.Text
+            g_PIDForm.rowGasValues(ColNumber.ppmTwa) = txtPis002_Twa.Text
             If rdoPis002H_HH.Checked Then
-                g_PIDForm.rowGasValues(16) = "H-HH"
+                g_PIDForm.rowGasValues(ColNumber.ppmAlarmType) = "H-HH"
             ElseIf rdoPis002L_LL.Checked Then
-                g_PIDForm.rowGasValues(16) = "L-LL"
+                g_PIDForm.rowGasValues(ColNumber.ppmAlarmType) = "L-LL"
             ElseIf rdoPis002L_H.Checked Then
-                g_PIDForm.rowGasValues(16) = "L-H"
+                g_PIDForm.rowGasValues(ColNumber.ppmAlarmType) = "L-H"
             End If
-            g_PIDForm.rowGasValues(17) = True
+            g_PIDForm.rowGasValues(ColNumber.Upload) = True
             g_PIDForm.g_edit_sts = m_edited
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
