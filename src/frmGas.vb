@@ -131,7 +131,7 @@ Public Class frmGas
         End If
 
         ' Only user level 3 and above may change the gas identity fields.
-        If nUserLevel >= 3 Then
+        If nUserLevel >= UserLevel.SuperUser Then
             txtGasName.Enabled = True
             txtFormula.Enabled = True
             txtFactor.Enabled = True
