@@ -256,7 +256,7 @@ Public Class frmPID
     ''' Seizo closes without a prompt. Cancel keeps the form open with DialogResult Cancel;
     ''' otherwise DialogResult is Ignore.
     ''' </summary>
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmPID_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         If nUserLevel = UserLevel.Seizo Then
             Return
@@ -321,7 +321,7 @@ Public Class frmPID
 
 #Region "フォームイベント"
 
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPID_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim fname As String
 
