@@ -495,7 +495,7 @@ Public Class frmPID
             Dim FS As New System.IO.FileStream(fname, System.IO.FileMode.Create)
             ' Encoding.Default is the system ANSI code page, and both readers use the same
             ' encoding.
-            Dim swHTMLWrite As New StreamWriter(FS, System.Text.Encoding.Default)
+            Dim csvWriter As New StreamWriter(FS, System.Text.Encoding.Default)
             ' The header holds the default gas as its data line number in this file.
             For Each row As DataGridViewRow In gridGasTable.Rows
                 If Not IsEmptyRow(row) AndAlso (AllSave OrElse row.Cells(ColNumber.Upload).Value = True) Then
@@ -503,7 +503,7 @@ Public Class frmPID
                     If CType(row.Tag, stTag).id = defSelId Then SelectedPID = cnt
                 End If
             Next
-            swHTMLWrite.WriteLine("Gas name,Formula,Factor,Short name,1st Alarm,2nd Alarm,STEL,TWA,1st Alarm,2nd Alarm,STEL,TWA," & _
+            csvWriter.WriteLine("Gas name,Formula,Factor,Short name,1st Alarm,2nd Alarm,STEL,TWA,1st Alarm,2nd Alarm,STEL,TWA," & _
                                   SelectedPID & "," & DataVersion & ",ppbAlarmType, ppmAlarmType")
             cnt = 0
             For Each row As DataGridViewRow In gridGasTable.Rows
@@ -527,11 +527,11 @@ Public Class frmPID
                         strData(13) = escComma(row.Cells(ColNumber.MolecularWeight).Value)
                         strData(14) = escComma(row.Cells(ColNumber.ppbAlarmType).Value)
                         strData(15) = escComma(row.Cells(ColNumber.ppmAlarmType).Value)
-                        swHTMLWrite.WriteLine(String.Join(",", strData))
+                        csvWriter.WriteLine(String.Join(",", strData))
                     End If
                 End If
             Next
-            swHTMLWrite.Close()
+            csvWriter.Close()
             retc = True
         Catch ex As Exception
             retc = False
@@ -1478,12 +1478,12 @@ Public Class frmPID
                 ' kept and the edit mark is inserted.
                 Me.Text = TitleStr & " - " & IIf(g_edit_sts = True, g_ClsAppMessage.GetMessage("STRING_PID_024"), "") & " " & Mid(Me.Text, InStr(Me.Text, " - ") + 4)
             End If
-            Dim cby As String = CStr(gridGasTable.Rows(editRowIndex).Cells(ColNumber.GasName).Value)
+            Dim rowName As String = CStr(gridGasTable.Rows(editRowIndex).Cells(ColNumber.GasName).Value)
             Dim new_row As DataGridViewRow
             ' A row with an empty name is the add row, so the edited values go into a newly
             ' appended row. A named row is overwritten, and its favourites copy is updated as
             ' well.
-            If cby = "" Then
+            If rowName = "" Then
 
                 new_row = AddGridRow()
                 new_row.SetValues(rowGasValues)
