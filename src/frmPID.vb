@@ -1256,9 +1256,6 @@ Public Class frmPID
     ''' refuses to untick such rows.
     ''' </summary>
     Private Sub gridRowFormatting(ByRef row As DataGridViewRow)
-        Dim selstr As String = ""
-        Dim cby As String = row.Cells(1).Value
-
         Dim work As stTag = CType(row.Tag, stTag)
         If work.id = defSelId Then
             For Each cell As Object In row.Cells
@@ -1806,7 +1803,6 @@ Public Class frmPID
     End Sub
 
     Friend Sub eVselect(ByVal sender As Object, ByRef cancel As Boolean)
-        Dim t As String = g_eV
         Dim f As Boolean = False
         Dim fname As String
         If nUserLevel <> UserLevel.Seizo Then
