@@ -2024,15 +2024,15 @@ Public Class frmPID
         If g_eV = "10.6 eV" Then
             energyIdx = 1
             rate = 0
-            rate2 = CLng(ppmRangeBorder)
+            rate2 = ppmRangeBorder
         ElseIf g_eV = "10.0 eV" Then
             energyIdx = 2
             rate = 1
-            rate2 = CLng(ppmRangeBorder10)
+            rate2 = ppmRangeBorder10
         ElseIf g_eV = "11.7 eV" Then
             energyIdx = 1
             rate = 0
-            rate2 = CLng(ppmRangeBorder11)
+            rate2 = ppmRangeBorder11
         End If
 
         ' CSng throws on text that is not a number, and the exception reaches Disp2Buf's Catch. If
