@@ -80,7 +80,7 @@ Public Class frmPID
     ''' <summary>
     ''' Holds columns 0–17 of the row being edited.
     ''' </summary>
-    Public rowGasValues(17) As Object '選択された行の各列の値
+    Public rowGasValues(ColNumber.Count - 1) As Object '選択された行の各列の値
     Friend PANEL_WIDTH As Integer
     Public g_SelectedPID As Integer
     Public g_PortSelectedPID(2) As Integer
@@ -143,7 +143,7 @@ Public Class frmPID
 
         Dim ret As Boolean = False
         For Each row As DataGridViewRow In rows
-            If row.Cells(2).Value = ISOBUTYLENE Then
+            If row.Cells(ColNumber.GasName).Value = ISOBUTYLENE Then
                 ret = True
                 Exit For
             End If
@@ -353,7 +353,7 @@ Public Class frmPID
             PANEL_WIDTH = cntnRight.SplitterDistance
             cntnLeft.SplitterDistance = cntnLeft.Width
             For Each c As DataGridViewColumn In gridGasTable.Columns
-                If c.Index <> 17 Then 'CheckBox
+                If c.Index <> ColNumber.Upload Then 'CheckBox
                     ' A line break is added after "]" so the bracketed part ends the first header
                     ' line. Column 17, the upload checkbox, is skipped.
                     c.HeaderText = Replace(c.HeaderText, "]", "]" & vbCrLf)
@@ -364,7 +364,7 @@ Public Class frmPID
             ' btnAdd copies values by index.
             gridUsual.Columns.Clear()
             For Each c As DataGridViewColumn In gridGasTable.Columns
-                If c.Index <> 17 Then 'CheckBox
+                If c.Index <> ColNumber.Upload Then 'CheckBox
                     gridUsual.Columns.Add(c.Clone)
                 End If
             Next
@@ -834,12 +834,12 @@ Public Class frmPID
         Dim work As stTag = CType(row.Tag, stTag)
         If work.valid = True And retc = False Then
             work.valid = False
-            row.Cells(0).Value = WarningIcon
+            row.Cells(ColNumber.Icon).Value = WarningIcon
             errCnt += 1
 
         ElseIf work.valid = False And retc = True Then
             work.valid = True
-            row.Cells(0).Value = My.Resources.Empty
+            row.Cells(ColNumber.Icon).Value = My.Resources.Empty
             errCnt -= 1
         End If
         row.Tag = work
@@ -1269,15 +1269,15 @@ Public Class frmPID
             Next
         End If
 
-        If row.Cells(2).Value <> "" Then
+        If row.Cells(ColNumber.GasName).Value <> "" Then
             If dev.cmdG1(0).R.eV = dev.eV_idx AndAlso work.id = g_PortSelectedPID(0) Then
-                row.Cells(1).Value = "@"
+                row.Cells(ColNumber.SelectF).Value = "@"
             ElseIf dev.cmdG1(1).R.eV = dev.eV_idx AndAlso work.id = g_PortSelectedPID(1) Then
-                row.Cells(1).Value = "@"
+                row.Cells(ColNumber.SelectF).Value = "@"
             ElseIf dev.cmdG1(2).R.eV = dev.eV_idx AndAlso work.id = g_PortSelectedPID(2) Then
-                row.Cells(1).Value = "@"
+                row.Cells(ColNumber.SelectF).Value = "@"
             Else
-                row.Cells(1).Value = ""
+                row.Cells(ColNumber.SelectF).Value = ""
             End If
         End If
 
@@ -1338,7 +1338,7 @@ Public Class frmPID
                         urow.Cells(i).Value = row.Cells(i).Value
                     Next
                     urow.Tag = work.id
-                    row.Cells(17).Value = True
+                    row.Cells(ColNumber.Upload).Value = True
                 Else
                     MessageBox.Show(row.Cells(ColNumber.GasName).Value & " " & g_ClsAppMessage.GetMessage("STRING_PID_016"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
@@ -1460,7 +1460,7 @@ Public Class frmPID
 
         'VERSION 6.3.16
         Dim i As Integer
-        For i = 0 To 17 '列0～17の列のみが編集対象
+        For i = 0 To ColNumber.Count - 1 '列0～17の列のみが編集対象
             rowGasValues(i) = gridGasTable.Rows(editRowIndex).Cells(i).Value
         Next
 
@@ -1491,7 +1491,7 @@ Public Class frmPID
                 Dim row As DataGridViewRow = gridGasTable.Rows(editRowIndex)
                 row.SetValues(rowGasValues)
                 CheckValues(row)
-                rowGasValues(0) = row.Cells(ColNumber.Icon).Value
+                rowGasValues(ColNumber.Icon) = row.Cells(ColNumber.Icon).Value
                 Dim work As stTag = CType(row.Tag, stTag)
                 Dim index As Integer = FindUsualItem(work.id)
                 If index >= 0 Then
@@ -1529,7 +1529,7 @@ Public Class frmPID
             ContextMenuStrip1.Items("mnuSelectF3").Enabled = False
         Else
             ContextMenuStrip1.Items("mnuEdit").Enabled = True
-            If Trim(gridGasTable.SelectedRows(0).Cells(2).Value) = "" Then
+            If Trim(gridGasTable.SelectedRows(0).Cells(ColNumber.GasName).Value) = "" Then
                 ContextMenuStrip1.Items("mnuDelete").Enabled = False
                 ContextMenuStrip1.Items("mnuDefault").Enabled = False
                 ContextMenuStrip1.Items("mnuSelectF1").Enabled = False
@@ -1578,7 +1578,7 @@ Public Class frmPID
                         End If
                     End If
                 Next
-                If gridGasTable.SelectedRows(0).Cells(2).Value = ISOBUTYLENE Then
+                If gridGasTable.SelectedRows(0).Cells(ColNumber.GasName).Value = ISOBUTYLENE Then
                     ContextMenuStrip1.Items("mnuDelete").Enabled = False
                 End If
 
@@ -1600,7 +1600,7 @@ Public Class frmPID
                 If nUserLevel >= UserLevel.SuperUser And row.Index = gridGasTable.RowCount - 1 Then
                 Else
                     Dim work As stTag = CType(row.Tag, stTag)
-                    If row.Cells(0).Value Is WarningIcon Then
+                    If row.Cells(ColNumber.Icon).Value Is WarningIcon Then
                         errCnt -= 1
                     End If
                     ' The favourites copy is removed with the row. errCnt drops when the row
@@ -1747,7 +1747,7 @@ Public Class frmPID
                             If findx >= 0 Then
                                 MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_026"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Else
-                                If gridGasTable(1, e.RowIndex).Value <> "@" Then
+                                If gridGasTable(ColNumber.SelectF, e.RowIndex).Value <> "@" Then
                                     'CheckBoxを反転
                                     gridGasTable(e.ColumnIndex, e.RowIndex).Value = False
                                     DispItemCnt()
@@ -1932,8 +1932,8 @@ Public Class frmPID
                         ' ppm thresholds, alarm types, upload tick) come from the old list, while
                         ' columns 0–6 come from the file. Names that are new keep the file's
                         ' values.
-                        If gridGasTable.Item(2, gr).Value = predgv.Item(2, pdr).Value Then '比較してデータを反映（残せ押してる場合）
-                            For c As Integer = 7 To predgv.ColumnCount - 1
+                        If gridGasTable.Item(ColNumber.GasName, gr).Value = predgv.Item(ColNumber.GasName, pdr).Value Then '比較してデータを反映（残せ押してる場合）
+                            For c As Integer = ColNumber.ppb1stAlarm To predgv.ColumnCount - 1
                                 gridGasTable.Item(c, gr).Value = predgv.Item(c, pdr).Value
                             Next
                             Exit For
