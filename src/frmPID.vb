@@ -2130,47 +2130,45 @@ Public Class frmPID
 
                     row = AddGridRow()
 
-                    ' Literal indexes follow the designer column order: 2 name, 3 formula, 4
-                    ' factor, 5 molecular weight, 6 short name, 7–10 ppb, 11 ppb type, 12–15 ppm,
-                    ' 16 ppm type. Example: "007D" → 125 → "1.25".
-                    row.Cells(4).Value = Format(CUInt("&H" & strData(0)) / 100, "0.00")
-                    row.Cells(3).Value = strData(1)
-                    row.Cells(6).Value = strData(2)
-                    row.Cells(2).Value = strData(3)
+                    ' The factor arrives as hex of factor × 100: "007D" → 125 → "1.25".
+                    row.Cells(ColNumber.Factor).Value = Format(CUInt("&H" & strData(0)) / 100, "0.00")
+                    row.Cells(ColNumber.Formula).Value = strData(1)
+                    row.Cells(ColNumber.ShortName).Value = strData(2)
+                    row.Cells(ColNumber.GasName).Value = strData(3)
                     ' Field 4 holds the molecular weight × 1000 as written by Disp2Buf.
-                    row.Cells(5).Value = mdlMain.ValidFloat(Hex2Single(strData(4)) * 0.001)
+                    row.Cells(ColNumber.MolecularWeight).Value = mdlMain.ValidFloat(Hex2Single(strData(4)) * 0.001)
                     'ppb=PPB Alarm1
-                    row.Cells(7).Value = ppbPIDvalue(strData(5))
+                    row.Cells(ColNumber.ppb1stAlarm).Value = ppbPIDvalue(strData(5))
                     'ppb=PPB Alarm2
-                    row.Cells(8).Value = ppbPIDvalue(strData(6))
+                    row.Cells(ColNumber.ppb2ndAlarm).Value = ppbPIDvalue(strData(6))
                     'ppb=PPB Stel
-                    row.Cells(9).Value = ppbPIDvalue(strData(7))
+                    row.Cells(ColNumber.ppbStel).Value = ppbPIDvalue(strData(7))
                     'ppb=PPB Twa
-                    row.Cells(10).Value = ppbPIDvalue(strData(8))
+                    row.Cells(ColNumber.ppbTwa).Value = ppbPIDvalue(strData(8))
 
                     ' An unknown ppb type code is shown as received. An unknown ppm type leaves
                     ' column 16 empty, because AddGridRow sets no alarm types.
-                    row.Cells(11).Value = strData(9)
+                    row.Cells(ColNumber.ppbAlarmType).Value = strData(9)
                     If strData(9) = "0" Then
-                        row.Cells(11).Value = "H-HH"
+                        row.Cells(ColNumber.ppbAlarmType).Value = "H-HH"
                     ElseIf strData(9) = "1" Then
-                        row.Cells(11).Value = "L-LL"
+                        row.Cells(ColNumber.ppbAlarmType).Value = "L-LL"
                     ElseIf strData(9) = "2" Then
-                        row.Cells(11).Value = "L-H"
+                        row.Cells(ColNumber.ppbAlarmType).Value = "L-H"
                     End If
 
-                    row.Cells(12).Value = PIDvalue(strData(10))
-                    row.Cells(13).Value = PIDvalue(strData(11))
-                    row.Cells(14).Value = PIDvalue(strData(12))
-                    row.Cells(15).Value = PIDvalue(strData(13))
+                    row.Cells(ColNumber.ppm1stAlarm).Value = PIDvalue(strData(10))
+                    row.Cells(ColNumber.ppm2ndAlarm).Value = PIDvalue(strData(11))
+                    row.Cells(ColNumber.ppmStel).Value = PIDvalue(strData(12))
+                    row.Cells(ColNumber.ppmTwa).Value = PIDvalue(strData(13))
 
 
                     If strData(14) = "0" Then
-                        row.Cells(16).Value = "H-HH"
+                        row.Cells(ColNumber.ppmAlarmType).Value = "H-HH"
                     ElseIf strData(14) = "1" Then
-                        row.Cells(16).Value = "L-LL"
+                        row.Cells(ColNumber.ppmAlarmType).Value = "L-LL"
                     ElseIf strData(14) = "2" Then
-                        row.Cells(16).Value = "L-H"
+                        row.Cells(ColNumber.ppmAlarmType).Value = "L-H"
                     End If
 
                     work = CType(row.Tag, stTag)
