@@ -503,7 +503,7 @@ Public Class frmPID
                     If CType(row.Tag, stTag).id = defSelId Then SelectedPID = cnt
                 End If
             Next
-            csvWriter.WriteLine("Gas name,Formula,Factor,Short name,1st Alarm,2nd Alarm,STEL,TWA,1st Alarm,2nd Alarm,STEL,TWA," & _
+            csvWriter.WriteLine(CsvHeader2 & "," & _
                                   SelectedPID & "," & DataVersion & ",ppbAlarmType, ppmAlarmType")
             cnt = 0
             For Each row As DataGridViewRow In gridGasTable.Rows
