@@ -759,7 +759,7 @@ Public Class frmPID
                     ' up to 10, one above, max 100 (5.678 → "5.68"). 11.7 eV: one decimal up to
                     ' 100, whole above, max 1000. These borders match valuePID.
                     If g_eV = "10.6 eV" Then
-                        If CDbl(value) <= 400 Then
+                        If CDbl(value) <= ppmRangeBorder Then
                             changeValue = CInt(value * 10) / 10
                             ' Strings.Right keeps at most 5 characters, which is enough for
                             ' "400.0" or "100.0".
@@ -772,7 +772,7 @@ Public Class frmPID
                             value = ppmFsInt
                         End If
                     ElseIf g_eV = "10.0 eV" Then
-                        If CDbl(value) <= 10 Then
+                        If CDbl(value) <= ppmRangeBorder10 Then
                             changeValue = CInt(value * 100) / 100
                             value = Trim(Strings.Right(Format(changeValue, "0.00"), 5))
 
@@ -782,7 +782,7 @@ Public Class frmPID
                             value = Trim(Strings.Right(Format(changeValue, "0.0"), 5))
                         End If
                     Else
-                        If CDbl(value) <= 100 Then
+                        If CDbl(value) <= ppmRangeBorder11 Then
                             changeValue = CInt(value * 10) / 10
                             value = Trim(Strings.Right(Format(changeValue, "0.0"), 5))
                         Else
@@ -1035,19 +1035,19 @@ Public Class frmPID
         Else
             changeValue = CSngComma(Dat)
             If g_eV = "10.6 eV" Then
-                If changeValue <= 400 Then
+                If changeValue <= ppmRangeBorder Then
                     str = Format(changeValue, "0.0")
                 Else
                     str = Format(changeValue, "0")
                 End If
             ElseIf g_eV = "10.0 eV" Then
-                If changeValue <= 10 Then
+                If changeValue <= ppmRangeBorder10 Then
                     str = Format(changeValue, "0.00")
                 Else
                     str = Format(changeValue, "0.0")
                 End If
             Else
-                If changeValue <= 100 Then
+                If changeValue <= ppmRangeBorder11 Then
                     str = Format(changeValue, "0.0")
                 Else
                     str = Format(changeValue, "0")
