@@ -274,7 +274,7 @@ Public Class frmPID
     End Sub
 
     ''' <summary>
-    ''' Yes saves the current lamp's list: Mente and above save plain CSV, other levels save the
+    ''' Yes saves the current lamp's list: SuperUser and above save plain CSV, other levels save the
     ''' encrypted file. No discards the changes. cancel is True only for Cancel.
     ''' </summary>
     Private Sub Caution(ByRef cancel As Boolean)
@@ -329,7 +329,7 @@ Public Class frmPID
 
         Try
 
-            ' Manager is read-only: favourites buttons, select-all, version and the context menu
+            ' Seizo is read-only: favourites buttons, select-all, version and the context menu
             ' are all disabled.
             If nUserLevel >= UserLevel.SuperUser Then
                 cntnRight.Panel1.Enabled = True
@@ -369,7 +369,7 @@ Public Class frmPID
                 End If
             Next
 
-            ' Mente and above prefer the editable PIDlist.csv and fall back to the bundled
+            ' SuperUser and above prefer the editable PIDlist.csv and fall back to the bundled
             ' default. Seizo always uses the bundled default. Other levels use their own
             ' PIDlist.pgl, which is copied from the default on first use.
             If nUserLevel >= UserLevel.SuperUser Then
@@ -597,7 +597,7 @@ Public Class frmPID
                 OpenPglFile(fname)
                 '
             ElseIf (InStr(cLine, CsvHeader2, CompareMethod.Binary) = 1) Then
-                ' Plain CSV files load only for Mente and above. Other levels get STRING_PID_005.
+                ' Plain CSV files load only for SuperUser and above. Other levels get STRING_PID_005.
                 If nUserLevel >= UserLevel.SuperUser Then
                     strData = mdlMain.SplitCsv(cLine)
                     '暗号化対象外
@@ -1589,7 +1589,7 @@ Public Class frmPID
 
     Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
 
-        ' With Mente and above AllowUserToAddRows is on, so the last row is the grid's new-row
+        ' With SuperUser and above AllowUserToAddRows is on, so the last row is the grid's new-row
         ' placeholder and is never deleted.
         If nUserLevel >= UserLevel.SuperUser And gridGasTable.CurrentRow.Index = gridGasTable.RowCount - 1 Then
             Exit Sub
@@ -1808,7 +1808,7 @@ Public Class frmPID
         If nUserLevel <> UserLevel.Seizo Then
             f = False
             ' f is True when the title does not show this level's own encrypted list for the lamp,
-            ' so the user is asked before switching. Mente and above load the .csv list, so they
+            ' so the user is asked before switching. SuperUser and above load the .csv list, so they
             ' are always asked.
             If g_eV = "10.6 eV" Then
                 If InStr(Me.Text, g_ApplicationStartupPath & "\PIDlist.pgl") = 0 Then
