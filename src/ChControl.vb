@@ -554,7 +554,6 @@ Public Class ChControl
     ''' afterwards. A negative lower or upper limit disables that bound.
     ''' </summary>
     Private Function CheckLimitValue(ByVal tmpSng As Single, ByVal rdoHi As System.Windows.Forms.RadioButton, ByVal rdoLo As System.Windows.Forms.RadioButton, ByVal type As enumLimitType, Optional ByRef Limit As Single = 0) As Boolean
-        Dim Valid As Boolean = True
         Dim spanHi_unit As String = m_dev.cmdGJ.R.Ch(m_idx).Hi.Unit
         Dim spanLo_unit As String = m_dev.cmdGJ.R.Ch(m_idx).Lo.Unit
 
@@ -619,23 +618,23 @@ Public Class ChControl
                 tmpSng = CreateDenstSend(tmpSng, m_dev.cmdGJ.R.Ch(m_idx).Lo.Digit)
             Else
                 'unit
-                Dim maxHiVal, maxLoVal As Single
+                Dim hiDigit, maxLoVal As Single
                 ' Entry in the Hi range: it must lie above the whole Lo range, at least
                 ' Lo.FullScale + Hi.Digit. For example, with Lo.FullScale 100 and Hi.Digit 5 in
                 ' the same unit, the smallest accepted value is 105.
                 maxLoVal = m_dev.cmdGJ.R.Ch(m_idx).Lo.FullScale
-                maxHiVal = m_dev.cmdGJ.R.Ch(m_idx).Hi.Digit
+                hiDigit = m_dev.cmdGJ.R.Ch(m_idx).Hi.Digit
                 ' With different units, both sides are compared in ppm using the gas ratio. The
                 ' bound is then converted back to the Hi unit for display.
                 If Not (spanHi_unit = spanLo_unit) Then
                     Dim ppmVal1, ppmVal2 As Single
                     ppmVal1 = ppmVal(tmpSng, spanHi_unit, ratio)
-                    ppmVal2 = ppmVal(maxHiVal, spanHi_unit, ratio)
+                    ppmVal2 = ppmVal(hiDigit, spanHi_unit, ratio)
                     ppmVal2 += ppmVal(maxLoVal, spanLo_unit, ratio)
 
                     If ppmVal2 >= 0 AndAlso ppmVal1 < ppmVal2 Then
                         Limit = ppm2unitVal(ppmVal2, spanHi_unit, ratio)
-                        Limit = CreateDenstSend(Limit, maxHiVal)
+                        Limit = CreateDenstSend(Limit, hiDigit)
                         Return False
                     End If
                 Else
@@ -643,14 +642,14 @@ Public Class ChControl
                         Limit = minVal1
                         Return False
                     End If
-                    Dim maxVal As Single = maxLoVal + maxHiVal
+                    Dim maxVal As Single = maxLoVal + hiDigit
                     If tmpSng < maxVal Then
                         Limit = maxVal
                         Return False
                     End If
                 End If
                 'digit
-                tmpSng = CreateDenstSend(tmpSng, maxHiVal)
+                tmpSng = CreateDenstSend(tmpSng, hiDigit)
             End If
         End If
         'upper
@@ -691,7 +690,7 @@ Public Class ChControl
                 tmpSng = CreateDenstSend(tmpSng, m_dev.cmdGJ.R.Ch(m_idx).Lo.Digit)
             End If
         End If
-        Return Valid
+        Return True
 
     End Function
     ''' <summary>
@@ -1103,7 +1102,7 @@ Public Class ChControl
             e.Cancel = True
         End If
     End Sub
-    Private Sub rdo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoH_HH.CheckedChanged, rdoL_H.CheckedChanged, rdoL_LL.CheckedChanged
+    Private Sub rdoAlarmType_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoH_HH.CheckedChanged, rdoL_H.CheckedChanged, rdoL_LL.CheckedChanged
 
         ' Only the newly checked button re-checks, and only when both thresholds are numeric;
         ' check1st2nd would throw otherwise.
@@ -1186,7 +1185,7 @@ Public Class ChControl
     ''' the nearest allowed value, and a valid one is only reformatted. STEL and TWA are checked
     ''' against the same limits as the alarms.
     ''' </summary>
-    Private Sub rdoTWALo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub applyAlarmLimit(ByVal sender As Object, ByVal e As System.EventArgs)
         If sender.checked = False Then
             Exit Sub
         End If
@@ -1220,8 +1219,8 @@ Public Class ChControl
             limitLo = rdo2ndLo
         End If
         If IsNumeric(sender.Text) Then
-            Dim Single1 As Single = sender.text
-            Call CheckLimitValue(Single1, limitHi, limitLo, enumLimitType.enumAlarm, Limit)
+            Dim entered As Single = sender.text
+            Call CheckLimitValue(entered, limitHi, limitLo, enumLimitType.enumAlarm, Limit)
             sender.text = GasValueAtFormat(Limit, point)
 
         End If
@@ -1263,7 +1262,7 @@ Public Class ChControl
         ' re-applies the limits.
         If sender.checked Then
             If IsNumeric(tmpStr) Then
-                rdoTWALo_CheckedChanged(sender, e)
+                applyAlarmLimit(sender, e)
             End If
         End If
         'check1st2nd
@@ -1343,23 +1342,22 @@ Public Class ChControl
                 ' An empty reply is treated as a failed exchange. The error is shown and nothing
                 ' is read back.
                 If responseString = "" Then
-                    Dim ErrorMessou = g_ClsAppMessage.GetMessage("String14")
-                    MessageBox.Show(ErrorMessou, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Dim errorMessage = g_ClsAppMessage.GetMessage("String14")
+                    MessageBox.Show(errorMessage, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
                 ' Drops the first five characters of the reply and keeps the text up to the last
-                ' Chr(3) (ASCII ETX). An acknowledged write then reads "LK,W," followed by Chr(6)
-                ' (ASCII ACK).
+                ' ETX. An acknowledged write then reads "LK,W," followed by ACK.
                 Dim tmpStr As String = Mid(responseString, 6)
-                tmpStr = Mid(tmpStr, 1, InStrRev(tmpStr, Chr(3)) - 1)
-                If tmpStr = "LK,W," & Chr(6) Then
+                tmpStr = Mid(tmpStr, 1, InStrRev(tmpStr, ETX) - 1)
+                If tmpStr = "LK,W," & ACK Then
                     Dim checker As String = ""
                     ' The confirm command is the request with ",W," turned into ",C,", cut to its
                     ' first 7 characters.
                     checker = Mid(requestString.Replace(",W,", ",C,"), 1, 7)
                     If g_MainForm.cmdConfirm(checker, 0) = False Then
-                        Dim ErrorMessou = g_ClsAppMessage.GetMessage("String14")
-                        MessageBox.Show(ErrorMessou, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Dim errorMessage = g_ClsAppMessage.GetMessage("String14")
+                        MessageBox.Show(errorMessage, g_ClsAppMessage.GetMessage("String57"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
                 End If
@@ -1423,8 +1421,8 @@ Public Class ChControl
             limitLo = rdoSpanLo_unitLo
         End If
         If IsNumeric(sender.Text) Then
-            Dim Single1 As Single = sender.text
-            Call CheckLimitValue(Single1, limitHi, limitLo, limitType, Limit)
+            Dim entered As Single = sender.text
+            Call CheckLimitValue(entered, limitHi, limitLo, limitType, Limit)
             sender.text = GasValueAtFormat(Limit, point)
         End If
     End Sub

@@ -80,7 +80,7 @@ Public Class frmPID
     ''' <summary>
     ''' Holds columns 0–17 of the row being edited.
     ''' </summary>
-    Public rowGasValues(17) As Object '選択された行の各列の値
+    Public rowGasValues(ColNumber.Count - 1) As Object '選択された行の各列の値
     Friend PANEL_WIDTH As Integer
     Public g_SelectedPID As Integer
     Public g_PortSelectedPID(2) As Integer
@@ -143,7 +143,7 @@ Public Class frmPID
 
         Dim ret As Boolean = False
         For Each row As DataGridViewRow In rows
-            If row.Cells(2).Value = ISOBUTYLENE Then
+            If row.Cells(ColNumber.GasName).Value = ISOBUTYLENE Then
                 ret = True
                 Exit For
             End If
@@ -256,7 +256,7 @@ Public Class frmPID
     ''' Seizo closes without a prompt. Cancel keeps the form open with DialogResult Cancel;
     ''' otherwise DialogResult is Ignore.
     ''' </summary>
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmPID_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         If nUserLevel = UserLevel.Seizo Then
             Return
@@ -274,7 +274,7 @@ Public Class frmPID
     End Sub
 
     ''' <summary>
-    ''' Yes saves the current lamp's list: Mente and above save plain CSV, other levels save the
+    ''' Yes saves the current lamp's list: SuperUser and above save plain CSV, other levels save the
     ''' encrypted file. No discards the changes. cancel is True only for Cancel.
     ''' </summary>
     Private Sub Caution(ByRef cancel As Boolean)
@@ -321,7 +321,7 @@ Public Class frmPID
 
 #Region "フォームイベント"
 
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPID_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim fname As String
 
@@ -329,7 +329,7 @@ Public Class frmPID
 
         Try
 
-            ' Manager is read-only: favourites buttons, select-all, version and the context menu
+            ' Seizo is read-only: favourites buttons, select-all, version and the context menu
             ' are all disabled.
             If nUserLevel >= UserLevel.SuperUser Then
                 cntnRight.Panel1.Enabled = True
@@ -353,7 +353,7 @@ Public Class frmPID
             PANEL_WIDTH = cntnRight.SplitterDistance
             cntnLeft.SplitterDistance = cntnLeft.Width
             For Each c As DataGridViewColumn In gridGasTable.Columns
-                If c.Index <> 17 Then 'CheckBox
+                If c.Index <> ColNumber.Upload Then 'CheckBox
                     ' A line break is added after "]" so the bracketed part ends the first header
                     ' line. Column 17, the upload checkbox, is skipped.
                     c.HeaderText = Replace(c.HeaderText, "]", "]" & vbCrLf)
@@ -364,12 +364,12 @@ Public Class frmPID
             ' btnAdd copies values by index.
             gridUsual.Columns.Clear()
             For Each c As DataGridViewColumn In gridGasTable.Columns
-                If c.Index <> 17 Then 'CheckBox
+                If c.Index <> ColNumber.Upload Then 'CheckBox
                     gridUsual.Columns.Add(c.Clone)
                 End If
             Next
 
-            ' Mente and above prefer the editable PIDlist.csv and fall back to the bundled
+            ' SuperUser and above prefer the editable PIDlist.csv and fall back to the bundled
             ' default. Seizo always uses the bundled default. Other levels use their own
             ' PIDlist.pgl, which is copied from the default on first use.
             If nUserLevel >= UserLevel.SuperUser Then
@@ -495,7 +495,7 @@ Public Class frmPID
             Dim FS As New System.IO.FileStream(fname, System.IO.FileMode.Create)
             ' Encoding.Default is the system ANSI code page, and both readers use the same
             ' encoding.
-            Dim swHTMLWrite As New StreamWriter(FS, System.Text.Encoding.Default)
+            Dim csvWriter As New StreamWriter(FS, System.Text.Encoding.Default)
             ' The header holds the default gas as its data line number in this file.
             For Each row As DataGridViewRow In gridGasTable.Rows
                 If Not IsEmptyRow(row) AndAlso (AllSave OrElse row.Cells(ColNumber.Upload).Value = True) Then
@@ -503,7 +503,7 @@ Public Class frmPID
                     If CType(row.Tag, stTag).id = defSelId Then SelectedPID = cnt
                 End If
             Next
-            swHTMLWrite.WriteLine("Gas name,Formula,Factor,Short name,1st Alarm,2nd Alarm,STEL,TWA,1st Alarm,2nd Alarm,STEL,TWA," & _
+            csvWriter.WriteLine(CsvHeader2 & "," & _
                                   SelectedPID & "," & DataVersion & ",ppbAlarmType, ppmAlarmType")
             cnt = 0
             For Each row As DataGridViewRow In gridGasTable.Rows
@@ -527,11 +527,11 @@ Public Class frmPID
                         strData(13) = escComma(row.Cells(ColNumber.MolecularWeight).Value)
                         strData(14) = escComma(row.Cells(ColNumber.ppbAlarmType).Value)
                         strData(15) = escComma(row.Cells(ColNumber.ppmAlarmType).Value)
-                        swHTMLWrite.WriteLine(String.Join(",", strData))
+                        csvWriter.WriteLine(String.Join(",", strData))
                     End If
                 End If
             Next
-            swHTMLWrite.Close()
+            csvWriter.Close()
             retc = True
         Catch ex As Exception
             retc = False
@@ -597,7 +597,7 @@ Public Class frmPID
                 OpenPglFile(fname)
                 '
             ElseIf (InStr(cLine, CsvHeader2, CompareMethod.Binary) = 1) Then
-                ' Plain CSV files load only for Mente and above. Other levels get STRING_PID_005.
+                ' Plain CSV files load only for SuperUser and above. Other levels get STRING_PID_005.
                 If nUserLevel >= UserLevel.SuperUser Then
                     strData = mdlMain.SplitCsv(cLine)
                     '暗号化対象外
@@ -759,7 +759,7 @@ Public Class frmPID
                     ' up to 10, one above, max 100 (5.678 → "5.68"). 11.7 eV: one decimal up to
                     ' 100, whole above, max 1000. These borders match valuePID.
                     If g_eV = "10.6 eV" Then
-                        If CDbl(value) <= 400 Then
+                        If CDbl(value) <= ppmRangeBorder Then
                             changeValue = CInt(value * 10) / 10
                             ' Strings.Right keeps at most 5 characters, which is enough for
                             ' "400.0" or "100.0".
@@ -772,7 +772,7 @@ Public Class frmPID
                             value = ppmFsInt
                         End If
                     ElseIf g_eV = "10.0 eV" Then
-                        If CDbl(value) <= 10 Then
+                        If CDbl(value) <= ppmRangeBorder10 Then
                             changeValue = CInt(value * 100) / 100
                             value = Trim(Strings.Right(Format(changeValue, "0.00"), 5))
 
@@ -782,7 +782,7 @@ Public Class frmPID
                             value = Trim(Strings.Right(Format(changeValue, "0.0"), 5))
                         End If
                     Else
-                        If CDbl(value) <= 100 Then
+                        If CDbl(value) <= ppmRangeBorder11 Then
                             changeValue = CInt(value * 10) / 10
                             value = Trim(Strings.Right(Format(changeValue, "0.0"), 5))
                         Else
@@ -834,12 +834,12 @@ Public Class frmPID
         Dim work As stTag = CType(row.Tag, stTag)
         If work.valid = True And retc = False Then
             work.valid = False
-            row.Cells(0).Value = WarningIcon
+            row.Cells(ColNumber.Icon).Value = WarningIcon
             errCnt += 1
 
         ElseIf work.valid = False And retc = True Then
             work.valid = True
-            row.Cells(0).Value = My.Resources.Empty
+            row.Cells(ColNumber.Icon).Value = My.Resources.Empty
             errCnt -= 1
         End If
         row.Tag = work
@@ -1035,19 +1035,19 @@ Public Class frmPID
         Else
             changeValue = CSngComma(Dat)
             If g_eV = "10.6 eV" Then
-                If changeValue <= 400 Then
+                If changeValue <= ppmRangeBorder Then
                     str = Format(changeValue, "0.0")
                 Else
                     str = Format(changeValue, "0")
                 End If
             ElseIf g_eV = "10.0 eV" Then
-                If changeValue <= 10 Then
+                If changeValue <= ppmRangeBorder10 Then
                     str = Format(changeValue, "0.00")
                 Else
                     str = Format(changeValue, "0.0")
                 End If
             Else
-                If changeValue <= 100 Then
+                If changeValue <= ppmRangeBorder11 Then
                     str = Format(changeValue, "0.0")
                 Else
                     str = Format(changeValue, "0")
@@ -1256,9 +1256,6 @@ Public Class frmPID
     ''' refuses to untick such rows.
     ''' </summary>
     Private Sub gridRowFormatting(ByRef row As DataGridViewRow)
-        Dim selstr As String = ""
-        Dim cby As String = row.Cells(1).Value
-
         Dim work As stTag = CType(row.Tag, stTag)
         If work.id = defSelId Then
             For Each cell As Object In row.Cells
@@ -1272,15 +1269,15 @@ Public Class frmPID
             Next
         End If
 
-        If row.Cells(2).Value <> "" Then
+        If row.Cells(ColNumber.GasName).Value <> "" Then
             If dev.cmdG1(0).R.eV = dev.eV_idx AndAlso work.id = g_PortSelectedPID(0) Then
-                row.Cells(1).Value = "@"
+                row.Cells(ColNumber.SelectF).Value = "@"
             ElseIf dev.cmdG1(1).R.eV = dev.eV_idx AndAlso work.id = g_PortSelectedPID(1) Then
-                row.Cells(1).Value = "@"
+                row.Cells(ColNumber.SelectF).Value = "@"
             ElseIf dev.cmdG1(2).R.eV = dev.eV_idx AndAlso work.id = g_PortSelectedPID(2) Then
-                row.Cells(1).Value = "@"
+                row.Cells(ColNumber.SelectF).Value = "@"
             Else
-                row.Cells(1).Value = ""
+                row.Cells(ColNumber.SelectF).Value = ""
             End If
         End If
 
@@ -1341,7 +1338,7 @@ Public Class frmPID
                         urow.Cells(i).Value = row.Cells(i).Value
                     Next
                     urow.Tag = work.id
-                    row.Cells(17).Value = True
+                    row.Cells(ColNumber.Upload).Value = True
                 Else
                     MessageBox.Show(row.Cells(ColNumber.GasName).Value & " " & g_ClsAppMessage.GetMessage("STRING_PID_016"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
@@ -1463,7 +1460,7 @@ Public Class frmPID
 
         'VERSION 6.3.16
         Dim i As Integer
-        For i = 0 To 17 '列0～17の列のみが編集対象
+        For i = 0 To ColNumber.Count - 1 '列0～17の列のみが編集対象
             rowGasValues(i) = gridGasTable.Rows(editRowIndex).Cells(i).Value
         Next
 
@@ -1478,12 +1475,12 @@ Public Class frmPID
                 ' kept and the edit mark is inserted.
                 Me.Text = TitleStr & " - " & IIf(g_edit_sts = True, g_ClsAppMessage.GetMessage("STRING_PID_024"), "") & " " & Mid(Me.Text, InStr(Me.Text, " - ") + 4)
             End If
-            Dim cby As String = CStr(gridGasTable.Rows(editRowIndex).Cells(ColNumber.GasName).Value)
+            Dim rowName As String = CStr(gridGasTable.Rows(editRowIndex).Cells(ColNumber.GasName).Value)
             Dim new_row As DataGridViewRow
             ' A row with an empty name is the add row, so the edited values go into a newly
             ' appended row. A named row is overwritten, and its favourites copy is updated as
             ' well.
-            If cby = "" Then
+            If rowName = "" Then
 
                 new_row = AddGridRow()
                 new_row.SetValues(rowGasValues)
@@ -1494,7 +1491,7 @@ Public Class frmPID
                 Dim row As DataGridViewRow = gridGasTable.Rows(editRowIndex)
                 row.SetValues(rowGasValues)
                 CheckValues(row)
-                rowGasValues(0) = row.Cells(ColNumber.Icon).Value
+                rowGasValues(ColNumber.Icon) = row.Cells(ColNumber.Icon).Value
                 Dim work As stTag = CType(row.Tag, stTag)
                 Dim index As Integer = FindUsualItem(work.id)
                 If index >= 0 Then
@@ -1532,7 +1529,7 @@ Public Class frmPID
             ContextMenuStrip1.Items("mnuSelectF3").Enabled = False
         Else
             ContextMenuStrip1.Items("mnuEdit").Enabled = True
-            If Trim(gridGasTable.SelectedRows(0).Cells(2).Value) = "" Then
+            If Trim(gridGasTable.SelectedRows(0).Cells(ColNumber.GasName).Value) = "" Then
                 ContextMenuStrip1.Items("mnuDelete").Enabled = False
                 ContextMenuStrip1.Items("mnuDefault").Enabled = False
                 ContextMenuStrip1.Items("mnuSelectF1").Enabled = False
@@ -1581,7 +1578,7 @@ Public Class frmPID
                         End If
                     End If
                 Next
-                If gridGasTable.SelectedRows(0).Cells(2).Value = ISOBUTYLENE Then
+                If gridGasTable.SelectedRows(0).Cells(ColNumber.GasName).Value = ISOBUTYLENE Then
                     ContextMenuStrip1.Items("mnuDelete").Enabled = False
                 End If
 
@@ -1592,7 +1589,7 @@ Public Class frmPID
 
     Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
 
-        ' With Mente and above AllowUserToAddRows is on, so the last row is the grid's new-row
+        ' With SuperUser and above AllowUserToAddRows is on, so the last row is the grid's new-row
         ' placeholder and is never deleted.
         If nUserLevel >= UserLevel.SuperUser And gridGasTable.CurrentRow.Index = gridGasTable.RowCount - 1 Then
             Exit Sub
@@ -1603,7 +1600,7 @@ Public Class frmPID
                 If nUserLevel >= UserLevel.SuperUser And row.Index = gridGasTable.RowCount - 1 Then
                 Else
                     Dim work As stTag = CType(row.Tag, stTag)
-                    If row.Cells(0).Value Is WarningIcon Then
+                    If row.Cells(ColNumber.Icon).Value Is WarningIcon Then
                         errCnt -= 1
                     End If
                     ' The favourites copy is removed with the row. errCnt drops when the row
@@ -1750,7 +1747,7 @@ Public Class frmPID
                             If findx >= 0 Then
                                 MessageBox.Show(g_ClsAppMessage.GetMessage("STRING_PID_026"), "PID", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Else
-                                If gridGasTable(1, e.RowIndex).Value <> "@" Then
+                                If gridGasTable(ColNumber.SelectF, e.RowIndex).Value <> "@" Then
                                     'CheckBoxを反転
                                     gridGasTable(e.ColumnIndex, e.RowIndex).Value = False
                                     DispItemCnt()
@@ -1806,13 +1803,12 @@ Public Class frmPID
     End Sub
 
     Friend Sub eVselect(ByVal sender As Object, ByRef cancel As Boolean)
-        Dim t As String = g_eV
         Dim f As Boolean = False
         Dim fname As String
         If nUserLevel <> UserLevel.Seizo Then
             f = False
             ' f is True when the title does not show this level's own encrypted list for the lamp,
-            ' so the user is asked before switching. Mente and above load the .csv list, so they
+            ' so the user is asked before switching. SuperUser and above load the .csv list, so they
             ' are always asked.
             If g_eV = "10.6 eV" Then
                 If InStr(Me.Text, g_ApplicationStartupPath & "\PIDlist.pgl") = 0 Then
@@ -1936,8 +1932,8 @@ Public Class frmPID
                         ' ppm thresholds, alarm types, upload tick) come from the old list, while
                         ' columns 0–6 come from the file. Names that are new keep the file's
                         ' values.
-                        If gridGasTable.Item(2, gr).Value = predgv.Item(2, pdr).Value Then '比較してデータを反映（残せ押してる場合）
-                            For c As Integer = 7 To predgv.ColumnCount - 1
+                        If gridGasTable.Item(ColNumber.GasName, gr).Value = predgv.Item(ColNumber.GasName, pdr).Value Then '比較してデータを反映（残せ押してる場合）
+                            For c As Integer = ColNumber.ppb1stAlarm To predgv.ColumnCount - 1
                                 gridGasTable.Item(c, gr).Value = predgv.Item(c, pdr).Value
                             Next
                             Exit For
@@ -2028,15 +2024,15 @@ Public Class frmPID
         If g_eV = "10.6 eV" Then
             energyIdx = 1
             rate = 0
-            rate2 = CLng(ppmRangeBorder)
+            rate2 = ppmRangeBorder
         ElseIf g_eV = "10.0 eV" Then
             energyIdx = 2
             rate = 1
-            rate2 = CLng(ppmRangeBorder10)
+            rate2 = ppmRangeBorder10
         ElseIf g_eV = "11.7 eV" Then
             energyIdx = 1
             rate = 0
-            rate2 = CLng(ppmRangeBorder11)
+            rate2 = ppmRangeBorder11
         End If
 
         ' CSng throws on text that is not a number, and the exception reaches Disp2Buf's Catch. If
@@ -2134,47 +2130,45 @@ Public Class frmPID
 
                     row = AddGridRow()
 
-                    ' Literal indexes follow the designer column order: 2 name, 3 formula, 4
-                    ' factor, 5 molecular weight, 6 short name, 7–10 ppb, 11 ppb type, 12–15 ppm,
-                    ' 16 ppm type. Example: "007D" → 125 → "1.25".
-                    row.Cells(4).Value = Format(CUInt("&H" & strData(0)) / 100, "0.00")
-                    row.Cells(3).Value = strData(1)
-                    row.Cells(6).Value = strData(2)
-                    row.Cells(2).Value = strData(3)
+                    ' The factor arrives as hex of factor × 100: "007D" → 125 → "1.25".
+                    row.Cells(ColNumber.Factor).Value = Format(CUInt("&H" & strData(0)) / 100, "0.00")
+                    row.Cells(ColNumber.Formula).Value = strData(1)
+                    row.Cells(ColNumber.ShortName).Value = strData(2)
+                    row.Cells(ColNumber.GasName).Value = strData(3)
                     ' Field 4 holds the molecular weight × 1000 as written by Disp2Buf.
-                    row.Cells(5).Value = mdlMain.ValidFloat(Hex2Single(strData(4)) * 0.001)
+                    row.Cells(ColNumber.MolecularWeight).Value = mdlMain.ValidFloat(Hex2Single(strData(4)) * 0.001)
                     'ppb=PPB Alarm1
-                    row.Cells(7).Value = ppbPIDvalue(strData(5))
+                    row.Cells(ColNumber.ppb1stAlarm).Value = ppbPIDvalue(strData(5))
                     'ppb=PPB Alarm2
-                    row.Cells(8).Value = ppbPIDvalue(strData(6))
+                    row.Cells(ColNumber.ppb2ndAlarm).Value = ppbPIDvalue(strData(6))
                     'ppb=PPB Stel
-                    row.Cells(9).Value = ppbPIDvalue(strData(7))
+                    row.Cells(ColNumber.ppbStel).Value = ppbPIDvalue(strData(7))
                     'ppb=PPB Twa
-                    row.Cells(10).Value = ppbPIDvalue(strData(8))
+                    row.Cells(ColNumber.ppbTwa).Value = ppbPIDvalue(strData(8))
 
                     ' An unknown ppb type code is shown as received. An unknown ppm type leaves
                     ' column 16 empty, because AddGridRow sets no alarm types.
-                    row.Cells(11).Value = strData(9)
+                    row.Cells(ColNumber.ppbAlarmType).Value = strData(9)
                     If strData(9) = "0" Then
-                        row.Cells(11).Value = "H-HH"
+                        row.Cells(ColNumber.ppbAlarmType).Value = "H-HH"
                     ElseIf strData(9) = "1" Then
-                        row.Cells(11).Value = "L-LL"
+                        row.Cells(ColNumber.ppbAlarmType).Value = "L-LL"
                     ElseIf strData(9) = "2" Then
-                        row.Cells(11).Value = "L-H"
+                        row.Cells(ColNumber.ppbAlarmType).Value = "L-H"
                     End If
 
-                    row.Cells(12).Value = PIDvalue(strData(10))
-                    row.Cells(13).Value = PIDvalue(strData(11))
-                    row.Cells(14).Value = PIDvalue(strData(12))
-                    row.Cells(15).Value = PIDvalue(strData(13))
+                    row.Cells(ColNumber.ppm1stAlarm).Value = PIDvalue(strData(10))
+                    row.Cells(ColNumber.ppm2ndAlarm).Value = PIDvalue(strData(11))
+                    row.Cells(ColNumber.ppmStel).Value = PIDvalue(strData(12))
+                    row.Cells(ColNumber.ppmTwa).Value = PIDvalue(strData(13))
 
 
                     If strData(14) = "0" Then
-                        row.Cells(16).Value = "H-HH"
+                        row.Cells(ColNumber.ppmAlarmType).Value = "H-HH"
                     ElseIf strData(14) = "1" Then
-                        row.Cells(16).Value = "L-LL"
+                        row.Cells(ColNumber.ppmAlarmType).Value = "L-LL"
                     ElseIf strData(14) = "2" Then
-                        row.Cells(16).Value = "L-H"
+                        row.Cells(ColNumber.ppmAlarmType).Value = "L-H"
                     End If
 
                     work = CType(row.Tag, stTag)
