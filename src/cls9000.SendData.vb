@@ -14,10 +14,8 @@ Partial Public Class cls9000
         ' Stays empty for any command not listed below and for the cases that skip sending.
         setSendData = ""
         Try
-            Dim cmdVal As String
             Dim i As Integer
-            cmdVal = cmd
-            Select Case cmdVal
+            Select Case cmd
                 ' The index is written in decimal but the value as at least four hex digits. For
                 ' example, Idx 2 with value 300 gives "CP,W,2,012C".
                 Case "CP,W," : setSendData = cmd & Idx & "," & m_CP(Idx).ToString("X4")
