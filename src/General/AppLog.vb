@@ -109,7 +109,7 @@ Namespace General
 				Try
 					' Example line: "14:05:09.37 Started". Any write exception is swallowed and
 					' the line is lost.
-					m_StreamWriter.WriteLine(CStr(Format(Now, "HH:mm:ss.ff")) & " " & logText)
+					m_StreamWriter.WriteLine(Format(Now, "HH:mm:ss.ff") & " " & logText)
 				Catch e As Exception
 					'If log file is locked, don't write the line.
 				End Try

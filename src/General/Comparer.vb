@@ -102,7 +102,7 @@ Public Class Comparer
 		Me.m_intCol = Col
 		Me.m_enmSort = SortKind
 		Me.m_SortType = SortType.ByString
-		Return CType(Me, IComparer)
+		Return Me
 
 	End Function
 
@@ -110,7 +110,7 @@ Public Class Comparer
 		Me.m_intCol = Col
 		Me.m_enmSort = SortKind
 		Me.m_SortType = Type
-		Return CType(Me, IComparer)
+		Return Me
 
 	End Function
 
