@@ -1,7 +1,6 @@
 Imports System.Timers
 Imports Config9000.General
 Imports System.Management
-Imports Config9000.My.MyApplication.Log
 
 
 Partial Public Class cls9000

@@ -1,8 +1,5 @@
 Imports Config9000.General
-Imports Config9000.General.define
 Imports Config9000.General.IniFile
-Imports Config9000.General.CHexValueAddInfo
-Imports Config9000.General.common
 Imports System.Drawing.Printing
 
 Partial Public Class frmMain

@@ -2,8 +2,6 @@ Imports System.Threading
 Imports System.Net.Sockets
 
 Imports Config9000.General
-Imports Config9000.General.clsFile
-Imports Config9000.General.Snippet
 Imports Config9000.cls9000
 Imports System.ComponentModel
 
